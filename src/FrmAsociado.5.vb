@@ -1,0 +1,245 @@
+Imports modEntidad
+Imports modFunciones
+Imports modWebServices
+Imports modEntities
+Imports modPermisos
+
+Partial Public Class FrmAsociado
+    Inherits System.Windows.Forms.Form
+
+#Region "Diagnosticos Medicos"
+
+    Private Sub btnBuscarDiagMed_Click(sender As Object, e As EventArgs) Handles btnBuscarDiagMed.Click
+
+        Dim frm As Form = New FrmCaracteristica(ClsVariablesSesion.Instancia, True, "DIAGNOSTICO", True)
+        If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' On OK the dialog returns its selected characteristics in Tag.
+            For Each caracteristica As caracteristica In frm.Tag
+                Dim entCarac As entidad_caracteristica = Cls.Cliente.Entidad.lstEntidadCaracteristica.Find(Function(x) x.caracteristica_id = caracteristica.id)
+                If entCarac Is Nothing Then
+                    entCarac = New entidad_caracteristica With {
+                        .Entidad = Cls.Cliente.Entidad,
+                        .caracteristica_id = caracteristica.id
+                    }
+                    Cls.Cliente.Entidad.lstEntidadCaracteristica.Add(entCarac)
+                Else
+                    ' Picking a characteristic that already exists clears its pending "D" mark, so
+                    ' the row reappears instead of being added twice.
+                    entCarac.EstadoFila = Nothing
+                End If
+            Next
+
+
+            ' The grid is bound to a fresh filtered copy, which does not follow later list
+            ' changes. It has to be reassigned after every add or remove.
+            dgvEntidadCaracteristicas.DataSource = Cls.Cliente.Entidad.lstEntidadCaracteristica.FindAll(Function(x) x.EstadoFila <> "D").ToList
+        End If
+    End Sub
+
+    Private Sub dgvEntidadCaracteristicas_SelectionChanged(sender As Object, e As EventArgs) Handles dgvEntidadCaracteristicas.SelectionChanged
+        If dgvEntidadCaracteristicas.CurrentRow IsNot Nothing Then
+            Cls.EntidadCaracteristica = dgvEntidadCaracteristicas.CurrentRow.DataBoundItem
+        Else
+            Cls.EntidadCaracteristica = Nothing
+        End If
+    End Sub
+
+    Private Sub btnQuitarCaracteristica_Click(sender As Object, e As EventArgs) Handles btnQuitarCaracteristica.Click
+        For Each row As DataGridViewRow In dgvEntidadCaracteristicas.SelectedRows
+            Cls.EntidadCaracteristica = row.DataBoundItem
+            ' Rows with entidad_id 0 are dropped from the list outright. Other rows stay in the
+            ' list marked "D" and are only hidden from the grid.
+            If Cls.EntidadCaracteristica.entidad_id = 0 Then
+                Cls.Cliente.Entidad.lstEntidadCaracteristica.Remove(Cls.EntidadCaracteristica)
+            Else
+                Cls.EntidadCaracteristica.EstadoFila = "D"
+            End If
+        Next
+        dgvEntidadCaracteristicas.DataSource = Cls.Cliente.Entidad.lstEntidadCaracteristica.FindAll(Function(x) x.EstadoFila <> "D").ToList
+    End Sub
+#End Region
+
+
+#Region "Intolerancia de Productos"
+
+    Private Sub dgvProductos_SelectionChanged(sender As Object, e As EventArgs) Handles dgvProductos.SelectionChanged
+        If dgvProductos.RowCount > 0 Then
+            ' The current item is read through the binding source position rather than the grid's
+            ' CurrentRow.
+            Cls.ClienteIntolerancias = bgsIntoleranciaProductos(bgsIntoleranciaProductos.Position)
+        Else
+            Cls.ClienteIntolerancias = Nothing
+        End If
+    End Sub
+
+    Private Sub EliminarToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EliminarToolStripMenuItem.Click
+        If bgsIntoleranciaProductos.Position > -1 Then
+            ' Rows still marked "N" are removed from the list. Any other row is marked "D" and
+            ' kept.
+            If Cls.ClienteIntolerancias.EstadoFila = "N" Then
+                Cls.lstClienteIntolerancias.Remove(Cls.ClienteIntolerancias)
+            Else
+                Cls.ClienteIntolerancias.EstadoFila = "D"
+            End If
+            ' Besides hiding "D" rows, the filter leaves out intolerances whose Producto id is 0.
+            bgsIntoleranciaProductos.DataSource = Cls.lstClienteIntolerancias.FindAll(Function(x) x.EstadoFila <> "D" And x.Producto.id <> 0)
+            bgsIntoleranciaProductos.ResetBindings(False)
+        End If
+    End Sub
+
+#End Region
+
+#Region "Motivaciones"
+
+    Private Sub cmsMotivaciones_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmsMotivaciones.Opening
+        ' With no current row the menu does not open, so its items never act on an empty
+        ' selection.
+        If dgvMotivaciones.CurrentRow Is Nothing Then
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub btnFuenBuscar_Click(sender As Object, e As EventArgs) Handles btnFuenBuscar.Click
+        Dim frm As Form = ClsPermisos.loadForm(New DlgFuente, True)
+        If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ' Tag holds the chosen sources. Each one becomes a new motivation dated today.
+            For Each fuente As fuente In CType(frm.Tag, List(Of fuente))
+                Cls.Motivacion = Nothing
+                With Cls.Motivacion
+                    .entidad_id = Cls.Cliente.entidad_id
+                    .Fuente = fuente
+                    .fuente_id = .Fuente.id
+                    .fecha_alta = ClsMain.FechaHoy
+                End With
+                Cls.Cliente.lst_Motivacion.Add(Cls.Motivacion)
+            Next
+            dgvMotivaciones.DataSource = Cls.Cliente.lst_Motivacion.FindAll(Function(x) x.EstadoFila <> "D").ToList
+        End If
+    End Sub
+
+    Private Sub btnQuitarMotivacion_Click(sender As Object, e As EventArgs) Handles btnQuitarMotivacion.Click
+        Cls.Motivacion.EstadoFila = "D"
+        dgvMotivaciones.DataSource = Cls.Cliente.lst_Motivacion.FindAll(Function(x) x.EstadoFila <> "D").ToList
+    End Sub
+
+    Private Sub dgvMotivaciones_SelectionChanged(sender As Object, e As EventArgs) Handles dgvMotivaciones.SelectionChanged
+        If dgvMotivaciones.CurrentRow IsNot Nothing Then
+            Cls.Motivacion = dgvMotivaciones.CurrentRow.DataBoundItem
+        Else
+            Cls.Motivacion = Nothing
+        End If
+    End Sub
+
+#End Region
+
+    Public Sub InicializarArbol()
+        Me.trvCategoriaCliente.Nodes.Clear()
+        Cls.ArmarArbolClienteCategorias(Me.trvCategoriaCliente)
+    End Sub
+
+    ''' <summary>
+    ''' Setting Checked on each child raises AfterCheck again. The cascade therefore reaches every
+    ''' level, and ControlarCheckCategoria runs once per node.
+    ''' </summary>
+    Private Sub trvCategoriaCliente_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles trvCategoriaCliente.AfterCheck
+        Cls.ControlarCheckCategoria(e.Node)
+        If e.Node.Checked Then
+            e.Node.Expand()
+        End If
+        For Each subnodo As TreeNode In e.Node.Nodes
+            subnodo.Checked = e.Node.Checked
+        Next
+    End Sub
+
+    Private Sub HobbieTreeView_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles HobbieTreeView.AfterCheck
+        Cls.ControlarCheckHobbie(e.Node)
+    End Sub
+
+    Private Sub btnVerZoom_Click(sender As Object, e As EventArgs) Handles btnVerZoom.Click
+        ' nroFoto is a 1-based position among photos not marked "D". For example, nroFoto 2 with 3
+        ' visible photos opens the second one (index 1).
+        If nroFoto > 0 And Cls.Cliente.lstFoto.FindAll(Function(x) x.EstadoFila <> "D").Count > 0 And nroFoto <= Cls.Cliente.lstFoto.FindAll(Function(x) x.EstadoFila <> "D").Count Then
+            Dim frmfoto As New FrmVerFoto(Cls.Cliente.lstFoto.FindAll(Function(x) x.EstadoFila <> "D")(nroFoto - 1), ClsVariablesSesion.Instancia)
+            frmfoto.ShowDialog()
+        End If
+    End Sub
+
+    Private Sub FrmAsociado_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
+        ' Enter (13) is swallowed and sent on as Tab, so focus moves to the next control.
+        If e.KeyChar = ChrW(13) Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub NavegarConEnter(sender As Object, e As KeyPressEventArgs)
+        If e.KeyChar = ChrW(13) Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub DGVlst_Telefono_KeyDown(sender As Object, e As KeyEventArgs) Handles DGVlst_Telefono.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            txtCuil.Focus()
+            txtCuil.Select(0, txtCuil.ToString.Length)
+            e.SuppressKeyPress = True
+        End If
+    End Sub
+
+    Private Sub cbxPais_KeyDown(sender As Object, e As KeyEventArgs) Handles cbxPais.KeyDown
+        ' KeyValue 13 is Enter. In these combos it moves focus to the next field instead of
+        ' committing the list.
+        If e.KeyValue = 13 Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub cbxProvincia_KeyDown(sender As Object, e As KeyEventArgs) Handles cbxProvincia.KeyDown
+        If e.KeyValue = 13 Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub cbxLocalidad_KeyDown(sender As Object, e As KeyEventArgs) Handles cbxLocalidad.KeyDown
+        If e.KeyValue = 13 Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub cbxOcupacion_KeyDown(sender As Object, e As KeyEventArgs) Handles cbxOcupacion.KeyDown
+        If e.KeyValue = 13 Then
+            e.Handled = True
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+
+    Private Sub btnCopiar_Click(sender As Object, e As EventArgs) Handles btnCopiar.Click
+        ' Hyphens are stripped, so "12-345" is copied as "12345".
+        My.Computer.Clipboard.SetText(dgvCuenta.CurrentCell.Value.ToString.Replace("-", ""))
+    End Sub
+
+    Private Sub btnHabilitarCategoria_Click(sender As Object, e As EventArgs) Handles btnHabilitarCategoria.Click
+        If cbxCategoria.Enabled = False Then
+            ' The same permission is checked with the third argument False and then True. Passing
+            ' either one unlocks the category.
+            If ClsPermisos.EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, "MODIFICAR CATEGORIA CLIENTE", False, "", "Creado dinamicamente, agregar descripcion") OrElse ClsPermisos.EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, "MODIFICAR CATEGORIA CLIENTE", True, "", "Creado dinamicamente, agregar descripcion") Then
+                cbxCategoria.Enabled = True
+                ' After unlocking, the button is disabled and the combo stays enabled for the rest
+                ' of the form's life.
+                btnHabilitarCategoria.Enabled = False
+            End If
+        End If
+    End Sub
+
+    Private Sub TraerFotosWebService()
+        If Cls.UsaFotosWebService Then
+            ' The flag is cleared only when photos come from the web service.
+            traerFotosWS = False
+            ClsFoto.GetWsFotos(Cls.Cliente.lstFoto, True)
+        End If
+    End Sub
+End Class

@@ -1,0 +1,4 @@
+Partial Class FrmGestionSucursal
+    Inherits System.Windows.Forms.Form
+
+End Class
