@@ -1,0 +1,8 @@
+Namespace Global.modEntities
+    Public Class rol
+        Inherits EntidadBase
+
+        Public Property id As Integer
+        Public Property nombre As String = ""
+    End Class
+End Namespace
