@@ -754,10 +754,10 @@ Public Class ClsCliente
 
     Public Function getArbolClienteCat(Id As Integer, Separador As String) As List(Of cliente_categoria)
         Dim objlist As New List(Of cliente_categoria)
-        For Each x In Me.lstClienteCategoria.Where(Function(c) c.padre_id = Id).Select(Function(c) c)
-            x.DescripcionModif = Separador & x.categoria
-            objlist.Add(x)
-            objlist.AddRange(getArbolClienteCat(x.id, x.DescripcionModif & " -> "))
+        For Each cat In Me.lstClienteCategoria.Where(Function(c) c.padre_id = Id).Select(Function(c) c)
+            cat.DescripcionModif = Separador & cat.categoria
+            objlist.Add(cat)
+            objlist.AddRange(getArbolClienteCat(cat.id, cat.DescripcionModif & " -> "))
         Next
         Return objlist
     End Function

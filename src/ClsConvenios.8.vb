@@ -60,10 +60,6 @@ Partial Public Class ClsConvenios
         Public Property Dni As String
     End Class
 
-    Partial Public Class ArchivoCABAL
-        Public Property IdentificacionSocio As String
-    End Class
-
 
     ''' <summary>
     ''' Builds one CABAL record per ledger entry whose invoice is found. cantErr is only incremented

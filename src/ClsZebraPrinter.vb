@@ -24,6 +24,14 @@ Public Class ClsZebraPrinter
     Public Declare Function EndPagePrinter Lib "winspool.Drv" (ByVal hPrinter As IntPtr) As Boolean
 
     Public Declare Function WritePrinter Lib "winspool.Drv" (ByVal hPrinter As IntPtr, ByVal pBytes As IntPtr, ByVal dwCount As Int32, ByRef dwWritten As Int32) As Boolean
+
+    ''' <summary>The DOC_INFO_1 structure that StartDocPrinter takes: document name, output file and data type.</summary>
+    <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Ansi)>
+    Public Class DOCINFOA
+        <MarshalAs(UnmanagedType.LPStr)> Public pDocName As String
+        <MarshalAs(UnmanagedType.LPStr)> Public pOutputFile As String
+        <MarshalAs(UnmanagedType.LPStr)> Public pDataType As String
+    End Class
 #End Region
     'CODIGO PARA LA IMPRESORA ZEBRA
     Public Shared Sub ImprimirEtiquetaBelvitix(productoStk As producto_stk, cantidad As Int32)

@@ -12,6 +12,14 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        ''' <summary>What a user may do with a deposit's stock.</summary>
+        Public Enum PermisoDeposito
+            Ninguno = 0
+            ParaStockLeer = 1
+            SoloLecturaEscritura = 2
+            Todos = 3
+        End Enum
+
         ''' <summary>Who may see and change a parametro.</summary>
         Public Enum Acceso
             Sistema = 0

@@ -251,7 +251,10 @@ Namespace Global.modEntities
 
 #Region "adicionales"
         ''' <summary>Key/value pairs of the row, kept in the table adicional and written with it.</summary>
-        Private ReadOnly Property Adicionales As Dictionary(Of String, String)
+        Public Property adicionales As Dictionary(Of String, String)
+            Set(ByVal value As Dictionary(Of String, String))
+                _adicionales = If(value Is Nothing, Nothing, New Dictionary(Of String, String)(value))
+            End Set
             Get
                 If _adicionales Is Nothing Then
                     _adicionales = New Dictionary(Of String, String)
@@ -267,16 +270,16 @@ Namespace Global.modEntities
 
         Public Function getAdicional(ByVal nombre As String) As String
             Dim v As String = Nothing
-            If Adicionales.TryGetValue(nombre, v) Then Return v
+            If adicionales.TryGetValue(nombre, v) Then Return v
             Return ""
         End Function
 
         Public Sub setAdicional(ByVal nombre As String, ByVal valor As Object)
-            Adicionales(nombre) = If(valor Is Nothing, "", CStr(valor))
+            adicionales(nombre) = If(valor Is Nothing, "", CStr(valor))
         End Sub
 
         Public Function hasAdicional(ByVal nombre As String, Optional ByVal valor As String = Nothing) As Boolean
-            Return Adicionales.ContainsKey(nombre) AndAlso (valor Is Nothing OrElse Adicionales(nombre) = valor)
+            Return adicionales.ContainsKey(nombre) AndAlso (valor Is Nothing OrElse adicionales(nombre) = valor)
         End Function
 
         Private Sub GuardarAdicionales(conn As MySqlConnection, trn As MySqlTransaction)
@@ -289,7 +292,7 @@ Namespace Global.modEntities
 #End Region
 
         ''' <summary>A related row, loaded on first use and again when its id changes.</summary>
-        Protected Shared Function CargarRelacion(Of T As {EntidadBase, New})(ByRef cache As T, ByVal id As Integer) As T
+        Protected Shared Function FilaRelacionada(Of T As {EntidadBase, New})(ByRef cache As T, ByVal id As Integer) As T
             If cache Is Nothing OrElse cache.IdFila <> id Then
                 cache = New T
                 If id <> 0 Then cache.FillBy(id)
@@ -298,7 +301,7 @@ Namespace Global.modEntities
         End Function
 
         ''' <summary>Related rows, read by the query on first use.</summary>
-        Protected Shared Function CargarRelaciones(Of T As {EntidadBase, New})(ByRef cache As List(Of T), ByVal sql As String, ByVal ParamArray p() As Object) As List(Of T)
+        Protected Shared Function FilasRelacionadas(Of T As {EntidadBase, New})(ByRef cache As List(Of T), ByVal sql As String, ByVal ParamArray p() As Object) As List(Of T)
             If cache Is Nothing Then cache = ListaSQL(Of T)(Nothing, sql, p)
             Return cache
         End Function

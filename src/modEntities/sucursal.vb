@@ -11,7 +11,7 @@ Namespace Global.modEntities
         Private _Empresa As empresa
         Public ReadOnly Property Empresa As empresa
             Get
-                Return CargarRelacion(_Empresa, empresa_id)
+                Return FilaRelacionada(_Empresa, empresa_id)
             End Get
         End Property
     End Class

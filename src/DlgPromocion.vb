@@ -1,0 +1,3 @@
+Public Class DlgPromocion
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,4 @@
+Namespace Global.modCompras
+    Public Class Cfg_RemitosProveedor
+    End Class
+End Namespace

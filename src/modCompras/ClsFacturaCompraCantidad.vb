@@ -1,0 +1,4 @@
+Namespace Global.modCompras
+    Public Class ClsFacturaCompraCantidad
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modCompras
+    Public Class ClsRemitosProveedor
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modComunicacion
+    Public Class ClsComunicacion
+    End Class
+End Namespace

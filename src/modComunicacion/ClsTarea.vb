@@ -1,0 +1,4 @@
+Namespace Global.modComunicacion
+    Public Class ClsTarea
+    End Class
+End Namespace

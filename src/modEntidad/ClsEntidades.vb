@@ -1,0 +1,4 @@
+Namespace Global.modEntidad
+    Public Class ClsEntidades
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modEntidad
+    Public Class WebCam
+    End Class
+End Namespace

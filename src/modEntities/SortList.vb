@@ -1,0 +1,4 @@
+Namespace Global.modEntities
+    Public Class SortList
+    End Class
+End Namespace

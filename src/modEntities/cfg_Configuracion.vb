@@ -1,0 +1,4 @@
+Namespace Global.modEntities
+    Public Class cfg_Configuracion
+    End Class
+End Namespace

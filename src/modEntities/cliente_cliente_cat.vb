@@ -1,0 +1,7 @@
+Namespace Global.modEntities
+    Public Class cliente_cliente_cat
+        Inherits EntidadBase
+
+        Public Property id As Integer
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modEntities
+    Public Class dbCOLUMNS
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.modEntities
+    Public Class tarea_tarea_finalizacion
+        Inherits EntidadBase
+
+        Public Property id As Integer
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modEstilos
+    Public Class ClsEstilo
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modFiscal
+    Public Class ClsFacturaElectronica
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modFiscal
+    Public Class ClsFiscal
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modFunciones
+    Public Class ClsDiffObject
+    End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Global.modFunciones
+    Public Class DlgSeleccionarFecha
+        Inherits System.Windows.Forms.Form
+    End Class
+End Namespace

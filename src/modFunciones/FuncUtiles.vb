@@ -1,0 +1,4 @@
+Namespace Global.modFunciones
+    Public Module FuncUtiles
+    End Module
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modFunciones
+    Public Class ObjetoFilaCsv
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modGeografia
+    Public Class ClsGeografia
+    End Class
+End Namespace

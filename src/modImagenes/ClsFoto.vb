@@ -1,0 +1,4 @@
+Namespace Global.modImagenes
+    Public Class ClsFoto
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modImagenes
+    Public Class ClsImagenFoto
+    End Class
+End Namespace

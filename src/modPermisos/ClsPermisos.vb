@@ -1,0 +1,4 @@
+Namespace Global.modPermisos
+    Public Class ClsPermisos
+    End Class
+End Namespace

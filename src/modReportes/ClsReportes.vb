@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class ClsReportes
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class ClsRptTareasBelvitix
+    End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Global.modReportes
+    Public Class FrmConsultaReports
+        Inherits System.Windows.Forms.Form
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class RptLibroIVAVentaCross
+    End Class
+End Namespace

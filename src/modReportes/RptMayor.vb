@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class RptMayor
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class RptSumasYSaldos
+    End Class
+End Namespace

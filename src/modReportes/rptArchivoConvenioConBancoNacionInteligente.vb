@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptArchivoConvenioConBancoNacionInteligente
+    End Class
+End Namespace

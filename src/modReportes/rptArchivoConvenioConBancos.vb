@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptArchivoConvenioConBancos
+    End Class
+End Namespace

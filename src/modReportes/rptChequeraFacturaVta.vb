@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptChequeraFacturaVta
+    End Class
+End Namespace

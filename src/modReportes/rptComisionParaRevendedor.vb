@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptComisionParaRevendedor
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptComprobanteVenta
+    End Class
+End Namespace

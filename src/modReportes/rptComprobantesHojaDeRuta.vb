@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptComprobantesHojaDeRuta
+    End Class
+End Namespace

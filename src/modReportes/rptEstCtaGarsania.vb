@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptEstCtaGarsania
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptEstadoCuentaBelvitix
+    End Class
+End Namespace

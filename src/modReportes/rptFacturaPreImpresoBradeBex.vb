@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptFacturaPreImpresoBradeBex
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptFacturaPreImpresoOyDBelvitix
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptGastosBancarios
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptHojaDeRutaCargaDeProductos
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptMorososDistribuidoraBelvitix
+    End Class
+End Namespace

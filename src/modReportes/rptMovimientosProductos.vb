@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptMovimientosProductos
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptMovimientosProductosAgr
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptPreVentasYKmsPorVendedores
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptPreVentasYProductos
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptPreVentasYProductosSinRefinanciacion
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptRankingIncobrablesPorVendedor
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptReciboDetallado
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptRemitoCantidadACliente
+    End Class
+End Namespace

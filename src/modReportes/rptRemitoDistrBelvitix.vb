@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptRemitoDistrBelvitix
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptRemitoReposicion
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptResumenReposiciones
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptStockMinimo
+    End Class
+End Namespace

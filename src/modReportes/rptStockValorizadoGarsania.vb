@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptStockValorizadoGarsania
+    End Class
+End Namespace

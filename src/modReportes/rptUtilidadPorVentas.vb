@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptUtilidadPorVentas
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptVentasPorRubros
+    End Class
+End Namespace

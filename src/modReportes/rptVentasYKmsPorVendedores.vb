@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptVentasYKmsPorVendedores
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modReportes
+    Public Class rptVentasYProductosSinRefinanciacion
+    End Class
+End Namespace

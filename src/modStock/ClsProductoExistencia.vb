@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class ClsProductoExistencia
+    End Class
+End Namespace

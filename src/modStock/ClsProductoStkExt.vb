@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class ClsProductoStkExt
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class ClsRemito
+    End Class
+End Namespace

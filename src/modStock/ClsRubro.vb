@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class ClsRubro
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class npProductoExistencia
+    End Class
+End Namespace

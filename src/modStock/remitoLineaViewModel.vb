@@ -1,0 +1,4 @@
+Namespace Global.modStock
+    Public Class remitoLineaViewModel
+    End Class
+End Namespace

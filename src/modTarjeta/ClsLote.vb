@@ -1,0 +1,4 @@
+Namespace Global.modTarjeta
+    Public Class ClsLote
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modTesoreria
+    Public Class ClsAnticipos
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modTesoreria
+    Public Class ClsCobranzas
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modTesoreria
+    Public Class ClsPagosProveedores
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modTesoreria
+    Public Class GridFinder
+    End Class
+End Namespace

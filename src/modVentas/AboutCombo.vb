@@ -1,0 +1,4 @@
+Namespace Global.modVentas
+    Public Class AboutCombo
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modVentas
+    Public Class ClsFacturaVta
+    End Class
+End Namespace

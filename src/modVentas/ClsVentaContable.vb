@@ -1,0 +1,4 @@
+Namespace Global.modVentas
+    Public Class ClsVentaContable
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modVentas
+    Public Class FacturaAux
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace Global.modWebServices
+    Public Class mercadopago_responseJson
+    End Class
+End Namespace
