@@ -70,10 +70,10 @@ Class ClsProcesoEcom : Inherits ClsMain
             ' per line.
             customer = cliente.FillListByClienteDnis(lstClientesDocu, getConn)
 
-            For Each x In lstArchivoEcom
+            For Each fila In lstArchivoEcom
                 ' Find gives Nothing when no member matches. The Asociado getter then hands back a
                 ' new empty cliente instead.
-                x.Asociado = customer.Find(Function(c) CType(c, entidad).nro_documento = x.documento)
+                fila.Asociado = customer.Find(Function(c) CType(c, entidad).nro_documento = fila.documento)
             Next
 
             ' Progress counted only line lengths without line breaks, so the bar is set to full
@@ -135,8 +135,8 @@ Class ClsProcesoEcom : Inherits ClsMain
             Dim lstClientesDocu = lstArchivoEcom.Select(Function(ae) ae.documento).Distinct().ToList
             customer = cliente.FillListByClienteDnis(lstClientesDocu, getConn)
 
-            For Each x In lstArchivoEcom
-                x.Asociado = customer.Find(Function(c) CType(c, entidad).nro_documento = x.documento)
+            For Each fila In lstArchivoEcom
+                fila.Asociado = customer.Find(Function(c) CType(c, entidad).nro_documento = fila.documento)
             Next
 
             Progress.Value = Progress.Maximum
@@ -152,8 +152,8 @@ Class ClsProcesoEcom : Inherits ClsMain
 
         ' Builds a comma list of the child accounts of the parent account. At least one child is
         ' required, or Remove(-1) throws.
-        For Each x In ClsEnumerados.Instancia.Cuentas.Where(Function(cu) cu.madre_id = madre_cta_ctes).ToList
-            prnts &= x.id & ","
+        For Each cta In ClsEnumerados.Instancia.Cuentas.Where(Function(cu) cu.madre_id = madre_cta_ctes).ToList
+            prnts &= cta.id & ","
         Next
         prnts = prnts.Remove(prnts.Length - 1)
 
@@ -162,11 +162,11 @@ Class ClsProcesoEcom : Inherits ClsMain
         ' transaction as the entry.
         prc.Insert(getConn, gettrn)
         lstLibroDiario = New List(Of libro_diario)
-        For Each x In lstArchivoEcom
-            Dim monto_a_desc = x.importe_servicio + x.cuota_soc
+        For Each fila In lstArchivoEcom
+            Dim monto_a_desc = fila.importe_servicio + fila.cuota_soc
             Dim ch As New List(Of libro_diario)
             ' Debts come ordered by the configured account priority, then by due date.
-            ch = libro_diario.FillSaldosClienteAlFechaCuentas(x.Asociado, Vencimiento, prnts, fpcbte & ",l.vencimiento")
+            ch = libro_diario.FillSaldosClienteAlFechaCuentas(fila.Asociado, Vencimiento, prnts, fpcbte & ",l.vencimiento")
             If ch.Count > 0 Then
                 For Each z In ch
                     If monto_a_desc > 0 Then
