@@ -1,4 +1,24 @@
+Imports MySql.Data.MySqlClient
+
 Namespace Global.modGeografia
+    ''' <summary>
+    ''' The country → province → locality lists that the address combos cascade through.
+    ''' </summary>
     Public Class ClsGeografia
+        Inherits ClsMain
+
+        Public Function getPaises(Optional ByVal conn As MySqlConnection = Nothing) As List(Of pais)
+            Return pais.FillList(conn)
+        End Function
+
+        ''' <summary>The provinces of a country, by name.</summary>
+        Public Function getProvincias(ByVal pais_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of provincia)
+            Return provincia.FillListByPais(pais_id, conn)
+        End Function
+
+        ''' <summary>The localities of a province, by name.</summary>
+        Public Function getLocalidades(ByVal provincia_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of localidad)
+            Return localidad.FillListByProvincia(provincia_id, conn)
+        End Function
     End Class
 End Namespace

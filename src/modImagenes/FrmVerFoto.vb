@@ -1,5 +1,16 @@
 Namespace Global.modImagenes
+    ''' <summary>Shows a photo at full size (zoomed to the window).</summary>
     Public Class FrmVerFoto
-        Inherits System.Windows.Forms.Form
+        Private ReadOnly _foto As foto
+
+        Public Sub New(ByVal f As foto, ByVal sesion As ClsVariablesSesion)
+            InitializeComponent()
+            _foto = f
+        End Sub
+
+        Private Sub FrmVerFoto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            pbFoto.Image = ClsFoto.BytesAImagen(_foto.foto)
+            If _foto.observacion <> "" Then Text = "Foto - " & _foto.observacion
+        End Sub
     End Class
 End Namespace
