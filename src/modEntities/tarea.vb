@@ -87,6 +87,12 @@ Namespace Global.modEntities
             End Get
         End Property
 
+        Public ReadOnly Property vEntidadAyN As String
+            Get
+                Return If(entidad_id = 0, "", Entidad.AyN)
+            End Get
+        End Property
+
         Public ReadOnly Property vCategoria As String
             Get
                 Return If(tarea_categoria_id = 0, "", Tarea_categoria.descripcion)
