@@ -5,3 +5,49 @@ INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Di
 INSERT INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (1, 'Casa Central', 1, 1, 0);
 INSERT INTO rol (id, nombre) VALUES (1, 'ADMINISTRADOR');
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1, 'admin', 'Ana', 'Gómez', 0, 1);
+
+-- clientes
+INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');
+INSERT INTO provincia (id, nombre, pais_id) VALUES (1, 'Chaco', 1), (2, 'Corrientes', 1), (3, 'Buenos Aires', 1), (4, 'Central', 2);
+INSERT INTO localidad (id, nombre, cp, provincia_id) VALUES (1, 'Resistencia', '3500', 1), (2, 'Barranqueras', '3503', 1), (3, 'Presidencia Roque Sáenz Peña', '3700', 1),
+  (4, 'Corrientes', '3400', 2), (5, 'Goya', '3450', 2), (6, 'La Plata', '1900', 3), (7, 'Mar del Plata', '7600', 3), (8, 'San Lorenzo', '2160', 4);
+INSERT INTO profesion (id, profesion) VALUES (1, 'SIN ESPECIFICAR'), (2, 'DOCENTE'), (3, 'COMERCIANTE'), (4, 'EMPLEADO'), (5, 'JUBILADO'), (6, 'PROFESIONAL');
+INSERT INTO ocupacion (id, ocupacion) VALUES (1, 'SIN ESPECIFICAR'), (2, 'EMPLEADO PUBLICO'), (3, 'EMPLEADO PRIVADO'), (4, 'INDEPENDIENTE'), (5, 'DESOCUPADO');
+INSERT INTO estado (id, nombre) VALUES (1, 'ACTIVO'), (2, 'INACTIVO');
+INSERT INTO cliente_categoria (id, categoria, descripcion, padre_id) VALUES (1, 'CONSUMIDOR', 'Consumidor final', 0), (2, 'ADM. PUBLICA', 'Empleados de la administración pública', 1),
+  (3, 'COMERCIO', 'Comercios', 0), (8, 'MAYORISTA', 'Clientes mayoristas', 3);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('cliente_categoria', 8, 'mayorista', '1');
+INSERT INTO hobbie (id, nombre, fecha_celebracion) VALUES (1, 'Fútbol', ''), (2, 'Lectura', '23/04'), (3, 'Música', '22/11'), (4, 'Pesca', '');
+INSERT INTO fuente (id, tipo, nombre) VALUES (1, 'PUBLICIDAD', 'Radio'), (2, 'PUBLICIDAD', 'Diario'), (3, 'REFERIDO', 'Otro cliente'), (4, 'INTERNET', 'Redes sociales');
+INSERT INTO caracteristica (id, tipo, descripcion, padre_id, baja) VALUES (1, 'DIAGNOSTICO', 'Diabetes', 0, 0), (2, 'DIAGNOSTICO', 'Hipertensión', 0, 0), (3, 'DIAGNOSTICO', 'Celiaquía', 0, 0),
+  (4, 'DOCUMENTO CLIENTE', 'Fotocopia de DNI', 0, 0), (5, 'DOCUMENTO CLIENTE', 'Recibo de sueldo', 0, 0), (6, 'DOCUMENTO CLIENTE', 'Servicio a su nombre', 0, 0);
+INSERT INTO zona (id, nombre, sucursal_id) VALUES (1, 'CENTRO', 1), (2, 'NORTE', 1), (3, 'SUR', 1);
+INSERT INTO comunicacion_cat (id, descripcion, origen, activa) VALUES (1, 'VENTA', 'CLIENTE', 1), (2, 'CONSULTA', 'CLIENTE', 1), (3, 'RECLAMO', 'CLIENTE', 1), (4, 'COBRANZA', 'EMPRESA', 1);
+INSERT INTO comunicacion_estado (id, nombre, baja) VALUES (1, 'INICIADA', 0), (2, 'PROCESANDO', 0), (3, 'FINALIZADA', 0);
+INSERT INTO motivo (id, descripcion, padre_id) VALUES (1, 'PREFACTURA', 0), (2, 'CONSULTA', 0), (3, 'PRECIOS', 2), (4, 'RECLAMO', 0), (5, 'ENTREGA', 4);
+INSERT INTO tarea_categoria (id, descripcion) VALUES (1, 'REVERIFICAR PREFACTURA'), (2, 'LLAMADO');
+-- Customers and a supplier (entity ids from 1001; a customer's row takes its entity's id).
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+  (1001, 'Fernández', 'María Laura', '27-28456789-3', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
+  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-7', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
+  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-1', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
+INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
+  (1001, 1001, 501, 150000, '2005-03-19', 0, '', 'Escuela 12', 1, 2, 2, 0, 1, 1, 1),
+  (1002, 1002, 502, 80000, '1900-01-01', 0, '', '', 1, 3, 4, 0, 0, 1, 1);
+INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario_manana, horario_tarde) VALUES
+  (1001, 'CELULAR', '362', '4551234', '', '8 - 12', '16 - 20'), (1001, 'PARTICULAR', '362', '4423344', '', '8 - 12', '16 - 20'),
+  (1002, 'CELULAR', '362', '4667788', '', '8 - 12', '16 - 20'), (1003, 'TRABAJO', '362', '4430000', '', '8 - 12', '16 - 20');
+INSERT INTO mail (entidad_id, email, tipo) VALUES (1001, 'mlfernandez@example.com', 'PARTICULAR'), (1003, 'ventas@litoral.example.com', 'LABORAL');
+INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1001, 2), (1002, 1);
+INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-3', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
+INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (1, 1003, 'Distribuidora Litoral S.R.L.', 'P001', '001');
+-- The agenda of the first customer, with tasks to verify its pre-invoices.
+INSERT INTO comunicacion (id, entidad_id, comunicacion_cat_id, comunicacion_estado_id, fecha_hora, sucursal_id, usuario_id) VALUES
+  (1, 1001, 1, 1, NOW() - INTERVAL 3 DAY, 1, 1), (2, 1002, 2, 3, NOW() - INTERVAL 20 DAY, 1, 1);
+INSERT INTO comunicacion_linea (id, comunicacion_id, entidad_id, usuario_id, sucursal_id, motivo_id, fechahora, observaciones, valoracion) VALUES
+  (1, 1, 1001, 1, 1, 1, NOW() - INTERVAL 3 DAY, 'Alta de pre venta. Verificar datos laborales.', 'Buena'),
+  (2, 2, 1002, 1, 1, 3, NOW() - INTERVAL 20 DAY, 'Consulta por precios de electrodomésticos.', 'Regular');
+INSERT INTO tarea (entidad_id, comunicacion_linea_id, tarea_categoria_id, descripcion, estado, fecha_hora, fecha_hora_fin, fecha_hora_tarea, telefono_contacto, usuario_id_registro, usuario_id_responsable) VALUES
+  (1001, 1, 1, 'Llamar al cliente Fernández María Laura para constatar datos de la pre venta.', 'INICIADA', NOW() - INTERVAL 3 DAY, NOW() - INTERVAL 1 DAY, NOW() - INTERVAL 3 DAY, '(362) 4551234', 1, 1),
+  (1001, 1, 1, 'Confirmar domicilio de entrega con el cliente.', 'PROCESANDO', NOW() - INTERVAL 2 DAY, NOW() + INTERVAL 2 DAY, NOW() - INTERVAL 2 DAY, '(362) 4423344', 1, 1),
+  (1002, 2, 1, 'Reverificar prefactura del cliente Benítez Carlos Alberto.', 'FINALIZADA', NOW() - INTERVAL 20 DAY, NOW() - INTERVAL 18 DAY, NOW() - INTERVAL 20 DAY, '(362) 4667788', 1, 1);

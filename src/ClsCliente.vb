@@ -395,7 +395,7 @@ Public Class ClsCliente
             cliCat.Delete(Me.getConn, gettrn)
         Next
         For Each cliCat As cliente_cliente_cat In Me.Cliente.lst_ClienteClienteCat
-            If cliCat.EstadoFila = "N" Then
+            If cliCat.EstadoFila <> "D" Then
                 cliCat.entidad_id = Me.Cliente.entidad_id
                 cliCat.Insert(Me.getConn, gettrn)
             ElseIf cliCat.EstadoFila = "D" Then
@@ -778,6 +778,27 @@ Public Class ClsCliente
     Public Sub CargarUsuarioCliente()
         Me.sfgUser.FillByCliente(Me.Cliente.id, Me.getConn)
     End Sub
+
+    ''' <summary>
+    ''' Whether another entity (not this customer's) already has that document number (of that
+    ''' document type, when one is given).
+    ''' </summary>
+    Public Function IsExistNroDoc(ByVal nroDoc As String, ByVal tipoDocumento As String) As Boolean
+        If Not IsNumeric(nroDoc) Then Return False
+        Return CInt(EntidadBase.EscalarSQL(Me.getConn, Nothing, "SELECT COUNT(*) FROM entidad WHERE nro_documento=@p0 AND id<>@p1 AND (@p2='' OR tipo_documento=@p2)",
+                                          CLng(nroDoc), Me.Cliente.entidad_id, If(tipoDocumento, ""))) > 0
+    End Function
+
+    ''' <summary>
+    ''' Whether the customer is blocked (a blocking date set and reached); when it is, the user
+    ''' is told so.
+    ''' </summary>
+    Public Shared Function EstaBloqueado(ByVal cli As cliente) As Boolean
+        If cli Is Nothing OrElse Not cli.vTieneFechaBloqueo OrElse cli.fecha_bloqueo.Date > ClsMain.FechaHoy.Date Then Return False
+        MessageBox.Show("El cliente " & cli.AyN & " está bloqueado desde el " & cli.fecha_bloqueo.ToString("dd/MM/yyyy") & ".", "Cliente bloqueado",
+                        MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Return True
+    End Function
 
     Public Function MensajeTelRepetidos(ByVal TelRepetido As telefono) As String
         Dim listaTelserepetidos As List(Of telefono.TelefonosRepetidos) = TelRepetido.BuscarDatosTelRepetidos

@@ -110,7 +110,7 @@ Public Class ClsTarea
     Public Function PersistirListaTareas(ByRef list_tarea As List(Of tarea)) As Boolean
         IniciarTrn()
         Try
-            For Each tarea In list_tarea
+            For Each tarea As modEntities.tarea In list_tarea
 
                 Select Case tarea.EstadoFila
                     Case "N"

@@ -242,4 +242,136 @@ Partial Public Class FrmAsociado
             ClsFoto.GetWsFotos(Cls.Cliente.lstFoto, True)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Adds the pages that depend on parameters: the customer's documents (characteristics of
+    ''' type DOCUMENTO CLIENTE) and its images, and keeps or removes the credit, nutrition and
+    ''' loyalty pages (the loyalty trees are built here).
+    ''' </summary>
+    Private Sub AgregarPestanias()
+        If parametro.GetValor("MOSTRAR DATOS CREDITICIOS CLIENTE", "SI", "Muestra la pestaña de datos crediticios en los datos del cliente") <> "SI" Then tabGeneral.TabPages.Remove(tabDatosComple)
+        If parametro.GetValor("MOSTRAR DATOS NUTRICIONALES CLIENTE", "SI", "Muestra la pestaña de datos nutricionales en los datos del cliente") <> "SI" Then
+            tabGeneral.TabPages.Remove(TabDatosNutricionales)
+        Else
+            dgvProductos.AutoGenerateColumns = False
+            bgsIntoleranciaProductos.DataSource = Cls.lstClienteIntolerancias.FindAll(Function(x) x.EstadoFila <> "D")
+            dgvProductos.DataSource = bgsIntoleranciaProductos
+        End If
+        If parametro.GetValor("MOSTRAR FIDELIZACION CLIENTE", "SI", "Muestra la pestaña de fidelización (categorías, motivaciones y hobbies) en los datos del cliente") <> "SI" Then
+            tabGeneral.TabPages.Remove(TabFidelizacion)
+        Else
+            InicializarArbol()
+            HobbieTreeView.Nodes.Clear()
+            Cls.ArmarArbolClienteHobbie(HobbieTreeView)
+            dgvMotivaciones.DataSource = Cls.Cliente.lst_Motivacion.FindAll(Function(x) x.EstadoFila <> "D").ToList
+        End If
+        If parametro.GetValor("MOSTRAR DOCUMENTACION CLIENTE", "SI", "Muestra la pestaña de documentación (características " & tipoCarDocumentoCli & ") en los datos del cliente") = "SI" Then
+            frmCaracDim = New FrmCaracteristicasDinam(ClsVariablesSesion.Instancia, tipoCarDocumentoCli, Cls.Cliente)
+            Dim tp As New TabPage("Documentación") With {.Name = "tabDocumentacion"}
+            tp.Controls.Add(frmCaracDim)
+            frmCaracDim.Show()
+            tabGeneral.TabPages.Add(tp)
+        End If
+        If parametro.GetValor("MOSTRAR IMAGENES CLIENTE", "SI", "Muestra la pestaña de imágenes en los datos del cliente") = "SI" Then
+            frmImgAdm = New modImagenes.FrmImagenesEntidadAdm(ClsVariablesSesion.Instancia, Cls.Cliente)
+            Dim tp As New TabPage("Imágenes") With {.Name = "tabImagenes"}
+            tp.Controls.Add(frmImgAdm)
+            frmImgAdm.Show()
+            tabGeneral.TabPages.Add(tp)
+            AddHandler tabGeneral.SelectedIndexChanged, Sub(s, e) If tabGeneral.SelectedTab Is tp Then frmImgAdm.Refrescar()
+        End If
+    End Sub
+
+    Private Sub CheckBoxAniversario_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxAniversario.CheckedChanged
+        dtpFechaCasamiento.Enabled = CheckBoxAniversario.Checked
+    End Sub
+
+    Private Sub chkFechaNacimiento_CheckedChanged(sender As Object, e As EventArgs) Handles chkFechaNacimiento.CheckedChanged
+        dtpFechaNacimiento.Enabled = chkFechaNacimiento.Checked
+    End Sub
+
+    Private Sub chkVendedor_CheckedChanged(sender As Object, e As EventArgs) Handles chkVendedor.CheckedChanged
+        ' The salesperson can be chosen only once btnBloqueoVendedor has granted the permission.
+        cbxVendedor.Enabled = chkVendedor.Checked AndAlso _tienePermisoVendedor
+    End Sub
+
+    Private Sub btnCerrarCliente_Click(sender As Object, e As EventArgs) Handles btnCerrarCliente.Click
+        Me.Close()
+    End Sub
+
+    Private Sub txtApellido_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtApellido.Validating
+        If txtApellido.Text.Trim.Length = 0 Then
+            ErrorProvider1.SetError(txtApellido, "Debe ingresar el Apellido")
+            e.Cancel = True
+        Else
+            ErrorProvider1.SetError(txtApellido, Nothing)
+        End If
+    End Sub
+
+    Private Sub txtDocumento_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDocumento.KeyPress
+        ' The document number is numeric: only digits and editing keys pass; Enter moves on.
+        If e.KeyChar = ChrW(13) Then
+            NavegarConEnter(sender, e)
+        ElseIf Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub cbxPais_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxPais.SelectedIndexChanged
+        Dim p = TryCast(cbxPais.SelectedItem, pais)
+        With cbxProvincia
+            .DisplayMember = "nombre"
+            .ValueMember = "id"
+            .DataSource = If(p Is Nothing, New List(Of provincia), ClsGeo.getProvincias(p.id))
+        End With
+    End Sub
+
+    Private Sub cbxProvincia_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxProvincia.SelectedIndexChanged
+        Dim p = TryCast(cbxProvincia.SelectedItem, provincia)
+        With cbxLocalidad
+            .DisplayMember = "nombre"
+            .ValueMember = "id"
+            .DataSource = If(p Is Nothing, New List(Of localidad), ClsGeo.getLocalidades(p.id))
+        End With
+    End Sub
+
+    Private Sub cbxSucursal_SelectedValueChanged(sender As Object, e As EventArgs) Handles cbxSucursal.SelectedValueChanged
+        ' The customer follows the branch chosen (the save writes it again from the combo).
+        If TypeOf cbxSucursal.SelectedValue Is Integer Then Cls.Cliente.sucursal_id = CInt(cbxSucursal.SelectedValue)
+    End Sub
+
+    Private Sub cbxEstadoPropiedad_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxEstadoPropiedad.SelectedIndexChanged
+        ' "Otros" is described in its own box; a home that isn't owned has a payment.
+        txtOtrosCasos.Enabled = cbxEstadoPropiedad.Text = "Otros"
+        cbxPagoPropiedad.Enabled = cbxEstadoPropiedad.Text <> "" AndAlso Not cbxEstadoPropiedad.Text.ToUpper.StartsWith("PROPIA") AndAlso cbxEstadoPropiedad.Text <> "Otros"
+        cbxPagoPropiedad_SelectedIndexChanged(sender, e)
+    End Sub
+
+    Private Sub cbxPagoPropiedad_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxPagoPropiedad.SelectedIndexChanged
+        ' A payment (rent, mortgage) runs until the date "Hasta".
+        dtpFechaFin.Enabled = cbxPagoPropiedad.Enabled AndAlso cbxPagoPropiedad.Text <> ""
+    End Sub
+
+    Private Sub btnBuscarProducto_Click(sender As Object, e As EventArgs) Handles btnBuscarProducto.Click
+        Dim dlg As New modStock.DlgProducto(ClsVariablesSesion.Instancia)
+        If dlg.ShowDialog = DialogResult.OK AndAlso dlg.Tag IsNot Nothing Then
+            ' The product found waits in the box's Tag until Agregar adds it.
+            txtDescProd.Tag = dlg.Tag
+            txtDescProd.Text = CType(dlg.Tag, producto).descripcion
+        End If
+    End Sub
+
+    Private Sub btnAgregar_Click(sender As Object, e As EventArgs) Handles btnAgregar.Click
+        Dim prod = TryCast(txtDescProd.Tag, producto)
+        If prod Is Nothing Then Exit Sub
+        If Not Cls.lstClienteIntolerancias.Exists(Function(x) x.EstadoFila <> "D" And x.producto_id = prod.id) Then
+            Cls.ClienteIntolerancias = New cliente_intolerancias With {.entidad_id = Cls.Cliente.entidad_id, .producto_id = prod.id, .Producto = prod, .EstadoFila = "N"}
+            Cls.lstClienteIntolerancias.Add(Cls.ClienteIntolerancias)
+        End If
+        txtDescProd.Tag = Nothing
+        txtDescProd.Text = ""
+        bgsIntoleranciaProductos.DataSource = Cls.lstClienteIntolerancias.FindAll(Function(x) x.EstadoFila <> "D" And x.Producto.id <> 0)
+        dgvProductos.DataSource = bgsIntoleranciaProductos
+        bgsIntoleranciaProductos.ResetBindings(False)
+    End Sub
 End Class

@@ -202,6 +202,19 @@ Namespace Global.modEntities
         End Function
 #End Region
 
+        ''' <summary>
+        ''' The customer's balance on its current account: debe minus haber of its ledger lines on
+        ''' the accounts to collect (cuenta.acobrar), due between the dates, either of the
+        ''' conciliated documents or of the others.
+        ''' </summary>
+        Public Function Saldo(ByVal hasta As Date, ByVal conciliado As Boolean, Optional ByVal conn As MySqlConnection = Nothing,
+                              Optional ByVal desde As Date = Nothing) As Decimal
+            Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(l.debe) - SUM(l.haber) FROM libro_diario l JOIN cuenta c ON c.id=l.cuenta_id " &
+                               "WHERE l.entidad_id=@p0 AND c.acobrar=1 AND IFNULL(l.conciliado,0)=@p1 AND DATE(l.vencimiento) BETWEEN DATE(@p2) AND DATE(@p3)",
+                               entidad_id, conciliado, If(desde = Date.MinValue, New Date(1900, 1, 1), desde), hasta)
+            Return If(v Is Nothing, 0D, CDec(v))
+        End Function
+
 #Region "finders"
         ''' <summary>Loads the customer of that entity.</summary>
         Public Overrides Function FillByEntidad(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean

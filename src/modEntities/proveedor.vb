@@ -49,7 +49,7 @@ Namespace Global.modEntities
         Public Function Saldo(Optional ByVal hasta As Date = Nothing, Optional ByVal conn As MySqlConnection = Nothing) As Decimal
             If hasta = Date.MinValue Then hasta = Date.MaxValue
             Dim cuenta = CInt(parametro.GetValor("CUENTA_PROVEEDORES", "21110001", "Cuenta de las deudas con proveedores (facturas de compra)"))
-            Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(haber) - SUM(debe) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=@p1 AND DATE(fecha)<=DATE(@p2)",
+            Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(haber) - SUM(debe) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=@p1 AND DATE(vencimiento)<=DATE(@p2)",
                                entidad_id, cuenta, hasta)
             Return If(v Is Nothing, 0D, CDec(v))
         End Function
