@@ -127,7 +127,7 @@ Namespace Global.modComunicacion
                         t.InsertUpdate(getConn, gettrn)
                     Next
                 End With
-                If Not Comunicacion.lst_ComunicacionLinea.Contains(Comunicacion_linea) Then Comunicacion.lst_ComunicacionLinea.Add(Comunicacion_linea)
+                If Not Comunicacion.lst_ComunicacionLinea.Exists(Function(l) l Is Comunicacion_linea OrElse l.id = Comunicacion_linea.id) Then Comunicacion.lst_ComunicacionLinea.Add(Comunicacion_linea)
                 If propia Then gettrn.Commit()
             Catch ex As Exception
                 If Not propia Then Throw
