@@ -44,5 +44,42 @@ Namespace Global.modReportes
             If lista Is Nothing OrElse Not lista.Any Then Return Nothing
             Return lista.Select(Function(e) e.IdFila).ToList
         End Function
+
+        ''' <summary>The account ids of the customers' current accounts: the children of the account in the parameter.</summary>
+        Public Function SqlCuentasCorrientes(ByVal parametroMadre As String) As String
+            Return "(SELECT cm.id FROM cuenta cm WHERE cm.madre_id = " & parametroMadre & ")"
+        End Function
+
+        Public Function CuentaMadreCtasCtes() As Integer
+            Return CInt(parametro.GetValor("MADRE_CTAS_CTES", "11410000", "Cuenta madre de las cuentas corrientes"))
+        End Function
+
+        Public Function IdCategoriaMayorista() As Integer
+            Return CInt(parametro.GetValor("ID CATEGORIA MAYORISTA", "8", "Id de la categoria que corresponde a los mayoristas"))
+        End Function
+
+        ''' <summary>
+        ''' The condition that the entity in columnaEntidad is a wholesale customer (in the category
+        ''' of the given parameter or in one of its children) when mayorista, or is not one
+        ''' otherwise. sufijo tells apart the aliases of two such conditions in one query.
+        ''' </summary>
+        Public Function FiltroMayorista(ByVal columnaEntidad As String, ByVal mayorista As Boolean, ByVal parametroCategoria As String,
+                                        Optional ByVal sufijo As String = "") As String
+            Dim c = "cmy" & sufijo, cc = "ccmy" & sufijo, ca = "camy" & sufijo
+            Return " AND " & If(mayorista, "", "NOT ") & "EXISTS (SELECT 1 FROM cliente " & c & " JOIN cliente_cliente_cat " & cc & " ON " & cc & ".cliente_id = " & c & ".id " &
+                   "LEFT JOIN cliente_categoria " & ca & " ON " & ca & ".id = " & cc & ".cliente_categoria_id WHERE " & c & ".entidad_id = " & columnaEntidad &
+                   " AND (" & cc & ".cliente_categoria_id = " & parametroCategoria & " OR " & ca & ".padre_id = " & parametroCategoria & "))"
+        End Function
+
+        ''' <summary>The condition that the entity in columnaEntidad is a customer of one of the categories (a list parameter).</summary>
+        Public Function FiltroCategorias(ByVal columnaEntidad As String, ByVal parametroLista As String) As String
+            Return " AND EXISTS (SELECT 1 FROM cliente cct JOIN cliente_cliente_cat cccc ON cccc.cliente_id = cct.id " &
+                   "WHERE cct.entidad_id = " & columnaEntidad & " AND cccc.cliente_categoria_id IN (" & parametroLista & "))"
+        End Function
+
+        ''' <summary>The SQL of an entity's name (surname and name) from the alias of its entidad row.</summary>
+        Public Function SqlNombre(ByVal aliasEntidad As String) As String
+            Return "TRIM(CONCAT_WS(' ', " & aliasEntidad & ".apellido, " & aliasEntidad & ".nombre))"
+        End Function
     End Module
 End Namespace
