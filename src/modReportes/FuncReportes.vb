@@ -81,5 +81,25 @@ Namespace Global.modReportes
         Public Function SqlNombre(ByVal aliasEntidad As String) As String
             Return "TRIM(CONCAT_WS(' ', " & aliasEntidad & ".apellido, " & aliasEntidad & ".nombre))"
         End Function
+
+        ''' <summary>The sign of a sale's amounts: credit notes subtract.</summary>
+        Public Function SqlSigno(ByVal aliasFactura As String) As String
+            Return "(CASE WHEN " & aliasFactura & ".tipo_factura = 'NOTA DE CREDITO' THEN -1 ELSE 1 END)"
+        End Function
+
+        ''' <summary>The sales that count: invoices and credit notes not voided.</summary>
+        Public Function SqlFacturasValidas(ByVal aliasFactura As String) As String
+            Return aliasFactura & ".tipo_factura IN ('VENTA', 'NOTA DE CREDITO') AND IFNULL(" & aliasFactura & ".anulado, 0) = 0"
+        End Function
+
+        ''' <summary>The net amount of a sale or pre-sale line: quantity by price less the discount.</summary>
+        Public Function SqlNetoLinea(ByVal aliasLinea As String) As String
+            Return "(IFNULL(" & aliasLinea & ".cantidad, 0) * IFNULL(" & aliasLinea & ".precio, 0) - IFNULL(" & aliasLinea & ".bonificacion, 0))"
+        End Function
+
+        ''' <summary>The condition that a line is not a refinancing (its service is not of that kind).</summary>
+        Public Function SqlSinRefinanciacion(ByVal aliasLinea As String) As String
+            Return " AND NOT EXISTS (SELECT 1 FROM servicio srf WHERE srf.id = " & aliasLinea & ".servicio_id AND srf.tipo = 'REFINANCIACION')"
+        End Function
     End Module
 End Namespace

@@ -51,6 +51,12 @@ Namespace Global.modReportes
             Return CStr(f(0)("nombre") & "") & If(doc = "", "", " (" & doc & ")")
         End Function
 
+        ''' <summary>"    Sucursal: name", or "    Todas las sucursales" for 0.</summary>
+        Protected Friend Function TextoSucursal(ByVal sucursalId As Integer) As String
+            If sucursalId = 0 Then Return "    Todas las sucursales"
+            Return "    Sucursal: " & CStr(EntidadBase.EscalarSQL(Conn, Nothing, "SELECT nombre FROM sucursal WHERE id = @p0", sucursalId) & "")
+        End Function
+
         ''' <summary>The report's rows as a table (Nothing until the data is loaded).</summary>
         Public ReadOnly Property Datos As DataTable
             Get
