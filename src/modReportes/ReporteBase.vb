@@ -57,6 +57,13 @@ Namespace Global.modReportes
             Return "    Sucursal: " & CStr(EntidadBase.EscalarSQL(Conn, Nothing, "SELECT nombre FROM sucursal WHERE id = @p0", sucursalId) & "")
         End Function
 
+        ''' <summary>The session the report reads with.</summary>
+        Protected Friend ReadOnly Property SesionReporte As ClsVariablesSesion
+            Get
+                Return Sesion
+            End Get
+        End Property
+
         ''' <summary>The report's rows as a table (Nothing until the data is loaded).</summary>
         Public ReadOnly Property Datos As DataTable
             Get

@@ -1,4 +1,49 @@
 Namespace Global.modReportes
+    ''' <summary>
+    ''' The distribution remito of a sale or pre-sale: sender, recipient and carrier on top and one
+    ''' line with the packages, their description and the declared value.
+    ''' </summary>
     Public Class rptRemitoDistrBelvitix
+        Inherits ReporteBase
+
+        Public Sub New()
+            MyBase.New()
+            Title = "Remito"
+        End Sub
+
+        Public Sub CargarDatos(ByVal fac As factura, ByVal observacion As String, ByVal descripcion As String, ByVal cantidad As Integer,
+                               ByVal valorDeclarado As Decimal, ByVal transporte As String)
+            Dim doc As Object = fac
+            Cargar(CInt(doc.entidad_id), "Comprobante: " & CStr(doc.tipo & "") & " " & CStr(doc.nro_factura & ""), observacion, descripcion, cantidad, valorDeclarado, transporte)
+        End Sub
+
+        Public Sub CargarDatos(ByVal pre As prefactura, ByVal observacion As String, ByVal descripcion As String, ByVal cantidad As Integer,
+                               ByVal valorDeclarado As Decimal, ByVal transporte As String)
+            Dim doc As Object = pre
+            Cargar(CInt(doc.entidad_id), "Pre Venta: " & CStr(doc.nro_prefactura & ""), observacion, descripcion, cantidad, valorDeclarado, transporte)
+        End Sub
+
+        Private Sub Cargar(ByVal entidadId As Integer, ByVal comprobante As String, ByVal observacion As String, ByVal descripcion As String,
+                           ByVal cantidad As Integer, ByVal valorDeclarado As Decimal, ByVal transporte As String)
+            Dim l As New List(Of String)
+            l.Add("Remitente: " & Sesion.Empresa.razonsocial & "    CUIT: " & Sesion.Empresa.cuit)
+            Dim ent = EntidadBase.LeerSQL(Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento, e.domicilio FROM entidad e WHERE e.id = @p0", entidadId)
+            If ent.Count > 0 Then
+                l.Add("Destinatario: " & CStr(ent(0)("nombre") & "") & "    Documento: " & CStr(ent(0)("nro_documento") & ""))
+                l.Add("Domicilio: " & CStr(ent(0)("domicilio") & ""))
+            End If
+            l.Add(comprobante & "    Fecha: " & ClsMain.FechaHoy.ToString("dd/MM/yyyy"))
+            l.Add("Transporte: " & If(transporte, ""))
+            If Not String.IsNullOrEmpty(observacion) Then l.Add("Observaciones: " & observacion)
+            Subtitle = String.Join(vbCrLf, l)
+            Dim t As New DataTable
+            t.Columns.Add("Bultos", GetType(String))
+            t.Columns.Add("Descripcion", GetType(String))
+            t.Columns.Add("ValorDeclarado", GetType(Decimal))
+            ' No count (0) prints none.
+            t.Rows.Add(If(cantidad > 0, CStr(cantidad), ""), If(descripcion, ""), valorDeclarado)
+            DataSource = t
+            Footer = "Valor declarado: " & valorDeclarado.ToString("N2")
+        End Sub
     End Class
 End Namespace
