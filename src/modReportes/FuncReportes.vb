@@ -92,9 +92,14 @@ Namespace Global.modReportes
             Return aliasFactura & ".tipo_factura IN ('VENTA', 'NOTA DE CREDITO') AND IFNULL(" & aliasFactura & ".anulado, 0) = 0"
         End Function
 
-        ''' <summary>The net amount of a sale or pre-sale line: quantity by price less the discount.</summary>
-        Public Function SqlNetoLinea(ByVal aliasLinea As String) As String
+        ''' <summary>The amount of a sale or pre-sale line: quantity by price (VAT included) less the discount.</summary>
+        Public Function SqlImporteLinea(ByVal aliasLinea As String) As String
             Return "(IFNULL(" & aliasLinea & ".cantidad, 0) * IFNULL(" & aliasLinea & ".precio, 0) - IFNULL(" & aliasLinea & ".bonificacion, 0))"
+        End Function
+
+        ''' <summary>The amount of a line without the VAT its price includes.</summary>
+        Public Function SqlNetoLinea(ByVal aliasLinea As String) As String
+            Return "(" & SqlImporteLinea(aliasLinea) & " * 100 / (100 + IFNULL(" & aliasLinea & ".iva, 0)))"
         End Function
 
         ''' <summary>The condition that a line is not a refinancing (its service is not of that kind).</summary>

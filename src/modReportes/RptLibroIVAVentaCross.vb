@@ -17,7 +17,7 @@ Namespace Global.modReportes
             Dim ids = FuncReportes.Ids(ptosVenta)
             Dim lineas = Tabla("SELECT f.id, f.fecha, f.tipo_factura, f.tipo, pv.nro AS pto_vta, f.nro_factura, " & FuncReportes.SqlNombre("e") & " AS cliente, " &
                                "e.nro_documento, e.iva AS condicion, IFNULL(fl.iva, 0) AS alicuota, " &
-                               "SUM(" & FuncReportes.SqlSigno("f") & " * " & FuncReportes.SqlNetoLinea("fl") & ") AS neto " &
+                               "SUM(" & FuncReportes.SqlSigno("f") & " * " & FuncReportes.SqlImporteLinea("fl") & ") AS importe " &
                                "FROM factura f JOIN factura_linea fl ON fl.factura_id = f.id LEFT JOIN pto_vta pv ON pv.id = f.pto_vta_id " &
                                "LEFT JOIN entidad e ON e.id = f.entidad_id " &
                                "WHERE " & FuncReportes.SqlFacturasValidas("f") & " AND IFNULL(f.conciliado, 0) = 1 " &
@@ -61,15 +61,16 @@ Namespace Global.modReportes
                 End If
                 Dim fila = filas(id)
                 Dim alicuota = CDec(l("alicuota"))
-                Dim neto = Math.Round(CDec(l("neto")), 2)
-                Dim iva = Math.Round(neto * alicuota / 100, 2)
+                Dim importe = Math.Round(CDec(l("importe")), 2)
+                Dim neto = Math.Round(importe * 100 / (100 + alicuota), 2)
+                Dim iva = importe - neto
                 If alicuota = 0 Then
                     fila("Exento") = CDec(fila("Exento")) + neto
                 Else
                     fila("Neto " & alicuota.ToString("0.##") & "%") = CDec(fila("Neto " & alicuota.ToString("0.##") & "%")) + neto
                     fila("IVA " & alicuota.ToString("0.##") & "%") = CDec(fila("IVA " & alicuota.ToString("0.##") & "%")) + iva
                 End If
-                fila("Total") = CDec(fila("Total")) + neto + iva
+                fila("Total") = CDec(fila("Total")) + importe
             Next
 
             Dim nombres = If(ptosVenta Is Nothing, "", String.Join(", ", ptosVenta.Select(Function(p) CStr(CType(p, Object).nombre & ""))))

@@ -52,7 +52,7 @@ Namespace Global.modReportes
 
         ''' <summary>
         ''' The lines of the document (those not marked for deletion): quantity, code and
-        ''' description, and with importes the unit price, VAT rate, discount, net and total.
+        ''' description, and with importes the unit price (VAT included), VAT rate, discount, net and total.
         ''' </summary>
         Friend Shared Function Lineas(ByVal doc As Object, ByVal esFactura As Boolean, ByVal importes As Boolean) As DataTable
             Dim t As New DataTable
@@ -74,12 +74,12 @@ Namespace Global.modReportes
                 f("Codigo") = CStr(ln.cod_bar & "")
                 f("Descripcion") = CStr(ln.descripcion & "")
                 If importes Then
-                    Dim neto = CDec(ln.cantidad) * CDec(ln.precio) - CDec(ln.bonificacion)
+                    Dim importe = CDec(ln.cantidad) * CDec(ln.precio) - CDec(ln.bonificacion)
                     f("Precio") = CDec(ln.precio)
                     f("IVA") = CDec(ln.iva)
                     f("Bonificacion") = CDec(ln.bonificacion)
-                    f("Neto") = Math.Round(neto, 2)
-                    f("Total") = Math.Round(neto * (100 + CDec(ln.iva)) / 100, 2)
+                    f("Neto") = Math.Round(importe * 100 / (100 + CDec(ln.iva)), 2)
+                    f("Total") = Math.Round(importe, 2)
                 End If
                 t.Rows.Add(f)
             Next

@@ -32,7 +32,7 @@ Namespace Global.modReportes
             Return "SELECT " & cab & ".fecha AS Fecha, " & If(esFactura, "f.nro_factura", "pf.nro_prefactura") & " AS Comprobante, " &
                    FuncReportes.SqlNombre("e") & " AS Cliente, " & FuncReportes.SqlNombre("u") & " AS Vendedor, " &
                    "IFNULL(p.descripcion, l.descripcion) AS Producto, " & signo & " * IFNULL(l.cantidad, 0) AS Cantidad, " &
-                   signo & " * " & FuncReportes.SqlNetoLinea("l") & " * (100 + IFNULL(l.iva, 0)) / 100 AS Importe " &
+                   signo & " * " & FuncReportes.SqlImporteLinea("l") & " AS Importe " &
                    "FROM " & If(esFactura, "factura_linea l JOIN factura f ON f.id = l.factura_id ", "prefactura_linea l JOIN prefactura pf ON pf.id = l.prefactura_id ") &
                    "LEFT JOIN producto_stk ps ON ps.id = l.producto_stk_id " &
                    "LEFT JOIN producto p ON p.id = IF(IFNULL(l.producto_id, 0) <> 0, l.producto_id, ps.producto_id) " &

@@ -23,7 +23,7 @@ Namespace Global.modReportes
                       If(detallado, "IFNULL(p.descripcion, fl.descripcion) AS Producto, ", "") &
                       "SUM(" & signo & " * IFNULL(fl.cantidad, 0)) AS Cantidad, " &
                       "SUM(" & signo & " * " & FuncReportes.SqlNetoLinea("fl") & ") AS Neto, " &
-                      "SUM(" & signo & " * " & FuncReportes.SqlNetoLinea("fl") & " * (100 + IFNULL(fl.iva, 0)) / 100) AS Total " &
+                      "SUM(" & signo & " * " & FuncReportes.SqlImporteLinea("fl") & ") AS Total " &
                       SqlDesdeVentas(ids, suc, conciliado) &
                       " GROUP BY r.id, r.descripcion" & If(detallado, ", IFNULL(p.descripcion, fl.descripcion)", "") &
                       " ORDER BY Rubro" & If(detallado, ", Producto", "")
