@@ -151,7 +151,7 @@ Namespace Global.modReportes
             AgrLabel("Depósito:")
             Dim lista As List(Of deposito)
             If soloSucursal Then
-                lista = EntidadBase.ListaSQL(Of deposito)(Nothing, "SELECT * FROM deposito WHERE sucursal_id=@p0 ORDER BY nombre", ClsVariablesSesion.Instancia.Sucursal.id)
+                lista = EntidadBase.ListaSQL(Of deposito)(Nothing, "SELECT d.* FROM deposito d JOIN sector s ON s.id = d.sector_id WHERE s.sucursal_id=@p0 ORDER BY d.nombre", ClsVariablesSesion.Instancia.Sucursal.id)
             Else
                 lista = EntidadBase.ListaSQL(Of deposito)(Nothing, "SELECT * FROM deposito ORDER BY nombre")
             End If

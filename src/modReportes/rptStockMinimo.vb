@@ -1,4 +1,35 @@
 Namespace Global.modReportes
+    ''' <summary>
+    ''' Products under their minimum stock: the products of the rubros with a minimum (stockminimo
+    ''' above 0) whose units in stock in the branch's deposits are fewer, with what is missing.
+    ''' </summary>
     Public Class rptStockMinimo
+        Inherits ReporteBase
+
+        Public Sub New(ByVal sesion As ClsVariablesSesion)
+            MyBase.New(sesion)
+            Title = "Stock Mínimo"
+        End Sub
+
+        Public Sub CargarDatos(ByVal rubros As List(Of rubro), ByVal suc As sucursal)
+            Dim ids = FuncReportes.Ids(rubros)
+            Dim sql = "SELECT IFNULL(r.descripcion, 'SIN RUBRO') AS Rubro, p.id AS Codigo, p.descripcion AS Producto, p.stockminimo AS Minimo, " &
+                      "(SELECT COUNT(*) FROM stock_actual sa JOIN producto_stk ps ON ps.id = sa.producto_stk_id " &
+                      " JOIN deposito d ON d.id = sa.deposito_id JOIN sector s ON s.id = d.sector_id " &
+                      " WHERE ps.producto_id = p.id AND s.sucursal_id = @p1) AS Stock " &
+                      "FROM producto p LEFT JOIN rubro r ON r.id = p.rubro_id " &
+                      "WHERE IFNULL(p.stockminimo, 0) > 0 AND IFNULL(p.baja, '1900-01-01') <= '1900-01-01'" &
+                      If(ids Is Nothing, "", " AND p.rubro_id IN (@p0)") &
+                      " HAVING Stock < Minimo ORDER BY Rubro, Producto"
+            Dim t = Tabla(sql, ids, suc.id)
+            t.Columns.Add("Faltante", GetType(Integer))
+            For Each f As DataRow In t.Rows
+                f("Faltante") = CInt(f("Minimo")) - CInt(f("Stock"))
+            Next
+            Subtitle = "Sucursal: " & CStr(CType(suc, Object).nombre & "") & "    Al " & ClsMain.FechaHora.ToString("dd/MM/yyyy HH:mm") &
+                       rptStockValorizadoGarsania.TextoRubros(rubros)
+            DataSource = t
+            Footer = "Productos: " & t.Rows.Count & "    " & FuncReportes.Totales(t, "Faltante")
+        End Sub
     End Class
 End Namespace
