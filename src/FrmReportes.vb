@@ -636,7 +636,7 @@ Public Class FrmReportes
             Else
 
             Dim rpt As New rptResumenReposiciones
-
+            rpt.CargarDatos(fecha1, fecha2)
             ReportViewer1.Report = rpt
             ReportViewer1.RefreshReport()
             End If
