@@ -385,6 +385,19 @@ Namespace Global.modEntities
             Return ListaSQL(Of libro_diario)(conn, sql, entidad_id, comprobante, cuenta_id, cuota)
         End Function
 
+        ''' <summary>
+        ''' What the business owes an entity on the accounts listed (a supplier's unpaid
+        ''' documents): one row per account and document due up to the date, with the amount still
+        ''' owed in haber (debe 0).
+        ''' </summary>
+        Public Shared Function FillSaldosAcreedores(ByVal entidad_id As Integer, ByVal lstCuentas As List(Of Integer), ByVal hasta As Date,
+                                                    Optional ByVal conn As MySqlConnection = Nothing) As List(Of libro_diario)
+            Dim sql = SelectSaldo(False) & ", 0 AS debe, SUM(l.haber) - SUM(l.debe) AS haber FROM libro_diario l " &
+                      "WHERE l.entidad_id = @p0 AND l.cuenta_id IN (@p1) AND DATE(l.vencimiento) <= DATE(@p2)" & GroupSaldo(False) &
+                      " HAVING SUM(l.haber) - SUM(l.debe) > 0 ORDER BY vencimiento, id"
+            Return ListaSQL(Of libro_diario)(conn, sql, entidad_id, lstCuentas, hasta)
+        End Function
+
         ''' <summary>The ledger lines of the documents listed, of one entity when entidad_id is given.</summary>
         Public Shared Function FillListByComprobantes(ByVal comprobantes As List(Of String), ByVal conn As MySqlConnection,
                                                       Optional ByVal entidad_id As Integer = 0) As List(Of libro_diario)
