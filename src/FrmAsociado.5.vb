@@ -341,15 +341,16 @@ Partial Public Class FrmAsociado
     End Sub
 
     Private Sub cbxEstadoPropiedad_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxEstadoPropiedad.SelectedIndexChanged
-        ' "Otros" is described in its own box; a home that isn't owned has a payment.
+        ' "Otros" is described in its own box; only an owned home has a payment state.
         txtOtrosCasos.Enabled = cbxEstadoPropiedad.Text = "Otros"
-        cbxPagoPropiedad.Enabled = cbxEstadoPropiedad.Text <> "" AndAlso Not cbxEstadoPropiedad.Text.ToUpper.StartsWith("PROPIA") AndAlso cbxEstadoPropiedad.Text <> "Otros"
+        cbxPagoPropiedad.Enabled = cbxEstadoPropiedad.Text.ToUpper.StartsWith("PROPIA")
         cbxPagoPropiedad_SelectedIndexChanged(sender, e)
     End Sub
 
     Private Sub cbxPagoPropiedad_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxPagoPropiedad.SelectedIndexChanged
-        ' A payment (rent, mortgage) runs until the date "Hasta".
-        dtpFechaFin.Enabled = cbxPagoPropiedad.Enabled AndAlso cbxPagoPropiedad.Text <> ""
+        ' A home still being paid (mortgage, instalments) or rented has an end date ("Hasta").
+        dtpFechaFin.Enabled = (cbxPagoPropiedad.Enabled AndAlso cbxPagoPropiedad.Text <> "" AndAlso cbxPagoPropiedad.Text <> "Pagada") OrElse
+                              cbxEstadoPropiedad.Text = "Alquilada"
     End Sub
 
     Private Sub btnBuscarProducto_Click(sender As Object, e As EventArgs) Handles btnBuscarProducto.Click
