@@ -177,7 +177,7 @@ Namespace Global.modComunicacion
                         alto += CInt(Int(g.MeasureString(s, fuente).Width / Math.Max(1, txtObservaciones.Width)))
                     Next
                 End Using
-                txtObservaciones.Height = alto * 15
+                txtObservaciones.Height = alto * 15 + 4
                 Dim pbxValoracion As New PictureBox With {.Name = "pbxValoracion", .Image = imgValoracion, .SizeMode = PictureBoxSizeMode.Zoom,
                                                           .Size = New Size(16, 16), .Left = Separacion, .Top = txtObservaciones.Bottom + 4, .Visible = linea.valoracion <> ""}
                 Dim lblValoracion As New Label With {.Name = "lblValoracion", .AutoSize = True, .ForeColor = _colorTexto, .Text = linea.valoracion,

@@ -17,6 +17,8 @@ Namespace Global.modEntidad
 
         Private Sub DlgProveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             dgvProveedores.AutoGenerateColumns = False
+            ' Typed from the start, so the columns keep their bindings when a list arrives.
+            If bgsProveedor.DataSource Is Nothing Then bgsProveedor.DataSource = GetType(proveedor)
             dgvProveedores.DataSource = bgsProveedor
             txtFiltro.Select()
         End Sub
