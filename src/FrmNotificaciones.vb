@@ -19,6 +19,7 @@ Public Class FrmNotificaciones
         CrearEditor()
     End Sub
     Public Sub CrearEditor()
+        If SinNavegador() Then SetContenido("") : Exit Sub
         Dim ruta As String = System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "tinymce\jscripts\tiny_mce\tiny_mce.js")
         If System.IO.File.Exists(ruta) Then
             webNuevo.Url = New Uri("file:///" & System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "tinymce\tinymce.htm").Replace("\"c, "/"c))
@@ -34,7 +35,7 @@ Public Class FrmNotificaciones
             Cls.ArmarArbolRoles(trvRolesAsignados, True)
             Cls.ArmarArbolUsuarios(trvUsuariosAdignados, True)
 
-            webMostrar.DocumentText = ClsNotificaciones.MostrarNotificaciones(Cls.Notificacion)
+            MostrarHtml(ClsNotificaciones.MostrarNotificaciones(Cls.Notificacion))
         End If
 
 
@@ -79,7 +80,7 @@ Public Class FrmNotificaciones
 
             ' SetContent exists only once tinymce.htm has loaded in webNuevo, which CrearEditor
             ' skips when the script file is missing.
-            webNuevo.Document.InvokeScript("SetContent", {.mensaje})
+            SetContenido(.mensaje)
 
 
             ' A receptor with usuario_id > 0 is a user, otherwise one with rol_id > 0 is a role;
@@ -101,7 +102,7 @@ Public Class FrmNotificaciones
 
     Private Sub btnGuardar_Click(sender As Object, e As EventArgs) Handles btnGuardar.Click
 
-        Dim myvar As Object = webNuevo.Document.InvokeScript("GetContent")
+        Dim myvar As Object = GetContenido()
         With Cls.Notificacion
             .mensaje = CStr(myvar)
             .fecha_inicio = dtpInicio.Value
@@ -147,5 +148,48 @@ Public Class FrmNotificaciones
 
     Dim frmTareas As modComunicacion.FrmAdmTareas
 
+#Region "Editor without a browser engine"
+    ' Under Mono the WebBrowser has no engine (no Document): the notice is then edited as HTML
+    ' text in a plain box, and shown as its text, in place of the two browsers.
+    Private txtEditor As TextBox
+    Private txtMostrar As TextBox
+
+    Private Function SinNavegador() As Boolean
+        Return Type.GetType("Mono.Runtime") IsNot Nothing
+    End Function
+
+    Private Function CajaTexto(ByVal panel As Control, ByVal soloLectura As Boolean) As TextBox
+        Dim t As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Fill, .ReadOnly = soloLectura}
+        panel.Controls.Add(t)
+        t.BringToFront()
+        Return t
+    End Function
+
+    Private Sub SetContenido(ByVal html As String)
+        If SinNavegador() Then
+            If txtEditor Is Nothing Then txtEditor = CajaTexto(webNuevo.Parent, False)
+            txtEditor.Text = html
+        Else
+            webNuevo.Document.InvokeScript("SetContent", {html})
+        End If
+    End Sub
+
+    Private Function GetContenido() As Object
+        If SinNavegador() Then
+            If txtEditor Is Nothing Then txtEditor = CajaTexto(webNuevo.Parent, False)
+            Return txtEditor.Text
+        End If
+        Return webNuevo.Document.InvokeScript("GetContent")
+    End Function
+
+    Private Sub MostrarHtml(ByVal html As String)
+        If SinNavegador() Then
+            If txtMostrar Is Nothing Then txtMostrar = CajaTexto(webMostrar.Parent, True)
+            txtMostrar.Text = System.Text.RegularExpressions.Regex.Replace(html.Replace("<br>", vbCrLf).Replace("</div>", vbCrLf), "<[^>]*>", "").Trim
+        Else
+            webMostrar.DocumentText = html
+        End If
+    End Sub
+#End Region
 
 End Class
