@@ -124,18 +124,24 @@ Namespace Global.modEntities
         End Function
 
         Private _Cliente As cliente
-        ''' <summary>The customer row of this entity (the object itself when it is a customer).</summary>
+        Private _ClienteDe As Integer = -1
+        ''' <summary>
+        ''' The customer row of this entity (the object itself when it is a customer; an empty one
+        ''' when the entity isn't a customer), loaded on first use.
+        ''' </summary>
         Public Property Cliente As cliente
             Get
                 If TypeOf Me Is cliente Then Return DirectCast(Me, cliente)
-                If _Cliente Is Nothing OrElse _Cliente.entidad_id <> id Then
+                If _Cliente Is Nothing OrElse _ClienteDe <> id Then
                     _Cliente = New cliente
                     If id <> 0 Then _Cliente.FillByEntidad(id)
+                    _ClienteDe = id
                 End If
                 Return _Cliente
             End Get
             Set(ByVal value As cliente)
                 _Cliente = value
+                _ClienteDe = id
             End Set
         End Property
 #End Region
@@ -223,7 +229,7 @@ Namespace Global.modEntities
         Protected Sub LimpiarRelacionadas()
             _Localidad = Nothing : _lst_Telefono = Nothing : _lstMail = Nothing : _lstFoto = Nothing
             _lstEntidadCuenta = Nothing : _lstEntidadCaracteristica = Nothing : _lst_Relacion = Nothing
-            _lst_Proveedor = Nothing : _lstDepositoEntidad = Nothing : _Cliente = Nothing
+            _lst_Proveedor = Nothing : _lstDepositoEntidad = Nothing : _Cliente = Nothing : _ClienteDe = -1
         End Sub
 
         ''' <summary>
