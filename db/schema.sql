@@ -10,3 +10,14 @@ CREATE TABLE rol (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100));
 CREATE TABLE parametro (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(150), valor TEXT, descripcion TEXT, sucursal_id INT DEFAULT 0, acceso INT, categoria VARCHAR(100), KEY (nombre));
 CREATE TABLE log (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, log TEXT, tabla VARCHAR(64), clave INT, log_categoria_id INT, usuario_id INT);
 CREATE TABLE log_categoria (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100));
+-- shared
+-- A user's password (clave: hex SHA-256) and whether it is active; a branch's locality and icon.
+ALTER TABLE usuario ADD COLUMN clave VARCHAR(64), ADD COLUMN activo TINYINT(1) DEFAULT 1;
+ALTER TABLE sucursal ADD COLUMN localidad_id INT, ADD COLUMN pic_icon LONGBLOB;
+CREATE TABLE usuario_rol (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, rol_id INT, KEY (usuario_id));
+CREATE TABLE permiso (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(150), descripcion TEXT, KEY (nombre));
+CREATE TABLE rol_permiso (id INT AUTO_INCREMENT PRIMARY KEY, rol_id INT, permiso_id INT, KEY (rol_id));
+CREATE TABLE usuario_autorizado (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, autorizado_id INT, permiso_id INT, fechahora DATETIME, observacion TEXT);
+CREATE TABLE usuario_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT);
+CREATE TABLE deposito_entidad (id INT AUTO_INCREMENT PRIMARY KEY, deposito_id INT, entidad_id INT, permiso INT, KEY (entidad_id));
+CREATE TABLE enumerado (id INT AUTO_INCREMENT PRIMARY KEY, lista VARCHAR(100), valor VARCHAR(255), orden INT, KEY (lista));

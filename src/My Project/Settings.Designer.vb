@@ -34,6 +34,29 @@ Namespace My
                 Return CType(Me("SucursalId"), Integer)
             End Get
         End Property
+        ''' <summary>The label printer's name, chosen once and kept for the user.</summary>
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property ImpresoraEtiqueta() As String
+            Get
+                Return CType(Me("ImpresoraEtiqueta"), String)
+            End Get
+            Set(ByVal value As String)
+                Me("ImpresoraEtiqueta") = value
+            End Set
+        End Property
+
+        ''' <summary>Whether the label printer has been sent its default settings.</summary>
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>
+        Public Property ImpresoraDefaults() As Boolean
+            Get
+                Return CType(Me("ImpresoraDefaults"), Boolean)
+            End Get
+            Set(ByVal value As Boolean)
+                Me("ImpresoraDefaults") = value
+            End Set
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
