@@ -21,3 +21,4 @@ CREATE TABLE usuario_autorizado (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id I
 CREATE TABLE usuario_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT);
 CREATE TABLE deposito_entidad (id INT AUTO_INCREMENT PRIMARY KEY, deposito_id INT, entidad_id INT, permiso INT, KEY (entidad_id));
 CREATE TABLE enumerado (id INT AUTO_INCREMENT PRIMARY KEY, lista VARCHAR(100), valor VARCHAR(255), orden INT, KEY (lista));
+CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_acobrar INT);

@@ -91,3 +91,4 @@ INSERT INTO enumerado (lista, valor, orden) VALUES
   ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
   ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
   ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);

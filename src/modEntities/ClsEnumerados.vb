@@ -357,6 +357,30 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        Private _lst_impuesto As List(Of impuesto)
+        ''' <summary>The taxes.</summary>
+        Public Property lst_impuesto As List(Of impuesto)
+            Get
+                If _lst_impuesto Is Nothing Then _lst_impuesto = EntidadBase.ListaSQL(Of impuesto)(Nothing, "SELECT * FROM impuesto ORDER BY id")
+                Return _lst_impuesto
+            End Get
+            Set(ByVal value As List(Of impuesto))
+                _lst_impuesto = value
+            End Set
+        End Property
+
+        Private _lst_ComunicacionCatActivas As List(Of comunicacion_cat)
+        ''' <summary>The communication categories in use.</summary>
+        Public Property lst_ComunicacionCatActivas As List(Of comunicacion_cat)
+            Get
+                If _lst_ComunicacionCatActivas Is Nothing Then _lst_ComunicacionCatActivas = EntidadBase.ListaSQL(Of comunicacion_cat)(Nothing, "SELECT * FROM comunicacion_cat WHERE activa = 1 ORDER BY id")
+                Return _lst_ComunicacionCatActivas
+            End Get
+            Set(ByVal value As List(Of comunicacion_cat))
+                _lst_ComunicacionCatActivas = value
+            End Set
+        End Property
+
         Private _lst_CondicionIVA As List(Of String)
         ''' <summary>The VAT conditions.</summary>
         Public Property lst_CondicionIVA As List(Of String)
