@@ -381,6 +381,66 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        Private _Paises As List(Of pais)
+        ''' <summary>The countries.</summary>
+        Public Property Paises As List(Of pais)
+            Get
+                If _Paises Is Nothing Then _Paises = EntidadBase.ListaSQL(Of pais)(Nothing, "SELECT * FROM pais ORDER BY nombre")
+                Return _Paises
+            End Get
+            Set(ByVal value As List(Of pais))
+                _Paises = value
+            End Set
+        End Property
+
+        Private _Profesiones As List(Of profesion)
+        ''' <summary>The professions.</summary>
+        Public Property Profesiones As List(Of profesion)
+            Get
+                If _Profesiones Is Nothing Then _Profesiones = EntidadBase.ListaSQL(Of profesion)(Nothing, "SELECT * FROM profesion ORDER BY profesion")
+                Return _Profesiones
+            End Get
+            Set(ByVal value As List(Of profesion))
+                _Profesiones = value
+            End Set
+        End Property
+
+        Private _Ocupaciones As List(Of ocupacion)
+        ''' <summary>The occupations.</summary>
+        Public Property Ocupaciones As List(Of ocupacion)
+            Get
+                If _Ocupaciones Is Nothing Then _Ocupaciones = EntidadBase.ListaSQL(Of ocupacion)(Nothing, "SELECT * FROM ocupacion ORDER BY ocupacion")
+                Return _Ocupaciones
+            End Get
+            Set(ByVal value As List(Of ocupacion))
+                _Ocupaciones = value
+            End Set
+        End Property
+
+        Private _Hobbies As List(Of hobbie)
+        ''' <summary>The hobbies.</summary>
+        Public Property Hobbies As List(Of hobbie)
+            Get
+                If _Hobbies Is Nothing Then _Hobbies = EntidadBase.ListaSQL(Of hobbie)(Nothing, "SELECT * FROM hobbie ORDER BY nombre")
+                Return _Hobbies
+            End Get
+            Set(ByVal value As List(Of hobbie))
+                _Hobbies = value
+            End Set
+        End Property
+
+        Private _Estados As List(Of estado)
+        ''' <summary>The customer states, the one a new customer takes first.</summary>
+        Public Property Estados As List(Of estado)
+            Get
+                If _Estados Is Nothing Then _Estados = EntidadBase.ListaSQL(Of estado)(Nothing, "SELECT * FROM estado ORDER BY id")
+                Return _Estados
+            End Get
+            Set(ByVal value As List(Of estado))
+                _Estados = value
+            End Set
+        End Property
+
         Private _lst_CondicionIVA As List(Of String)
         ''' <summary>The VAT conditions.</summary>
         Public Property lst_CondicionIVA As List(Of String)

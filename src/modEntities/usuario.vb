@@ -40,17 +40,6 @@ Namespace Global.modEntities
             End Set
         End Property
 
-        Private _lstDepositoEntidad As List(Of deposito_entidad)
-        ''' <summary>The deposits linked to the user's person.</summary>
-        Public Property lstDepositoEntidad As List(Of deposito_entidad)
-            Get
-                Return FilasRelacionadas(_lstDepositoEntidad, "SELECT * FROM deposito_entidad WHERE entidad_id=@p0", entidad_id)
-            End Get
-            Set(ByVal value As List(Of deposito_entidad))
-                _lstDepositoEntidad = value
-            End Set
-        End Property
-
         Private _lst_UsuarioRol As List(Of usuario_rol)
         Public ReadOnly Property lst_UsuarioRol As List(Of usuario_rol)
             Get
