@@ -15,11 +15,14 @@ Namespace Global.modFunciones
         ''' <summary>
         ''' Pads valor with caracter up to cantidad characters: on the left when izq is True (a
         ''' number "123" becomes "00000123" with width 8), on the right otherwise ("CUOTA" becomes
-        ''' "CUOTA     " with width 10 and a space). A longer value is returned whole.
+        ''' "CUOTA     " with width 10 and a space). A longer value is cut to its first cantidad
+        ''' characters (a CUIT in a 10-wide field keeps its first ten digits, its check digit going
+        ''' elsewhere), so the field always has its width.
         ''' </summary>
         Public Function CerosAIzq(ByVal valor As String, ByVal cantidad As Integer, Optional ByVal caracter As String = "0", Optional ByVal izq As Boolean = True) As String
             If valor Is Nothing Then valor = ""
             Dim c As Char = If(String.IsNullOrEmpty(caracter), "0"c, caracter(0))
+            If valor.Length > cantidad Then Return valor.Substring(0, Math.Max(cantidad, 0))
             If izq Then Return valor.PadLeft(cantidad, c)
             Return valor.PadRight(cantidad, c)
         End Function
