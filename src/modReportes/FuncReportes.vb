@@ -65,16 +65,16 @@ Namespace Global.modReportes
         ''' </summary>
         Public Function FiltroMayorista(ByVal columnaEntidad As String, ByVal mayorista As Boolean, ByVal parametroCategoria As String,
                                         Optional ByVal sufijo As String = "") As String
-            Dim c = "cmy" & sufijo, cc = "ccmy" & sufijo, ca = "camy" & sufijo
-            Return " AND " & If(mayorista, "", "NOT ") & "EXISTS (SELECT 1 FROM cliente " & c & " JOIN cliente_cliente_cat " & cc & " ON " & cc & ".cliente_id = " & c & ".id " &
-                   "LEFT JOIN cliente_categoria " & ca & " ON " & ca & ".id = " & cc & ".cliente_categoria_id WHERE " & c & ".entidad_id = " & columnaEntidad &
+            Dim cc = "ccmy" & sufijo, ca = "camy" & sufijo
+            Return " AND " & If(mayorista, "", "NOT ") & "EXISTS (SELECT 1 FROM cliente_cliente_cat " & cc & " " &
+                   "LEFT JOIN cliente_categoria " & ca & " ON " & ca & ".id = " & cc & ".cliente_categoria_id WHERE " & cc & ".entidad_id = " & columnaEntidad &
                    " AND (" & cc & ".cliente_categoria_id = " & parametroCategoria & " OR " & ca & ".padre_id = " & parametroCategoria & "))"
         End Function
 
         ''' <summary>The condition that the entity in columnaEntidad is a customer of one of the categories (a list parameter).</summary>
         Public Function FiltroCategorias(ByVal columnaEntidad As String, ByVal parametroLista As String) As String
-            Return " AND EXISTS (SELECT 1 FROM cliente cct JOIN cliente_cliente_cat cccc ON cccc.cliente_id = cct.id " &
-                   "WHERE cct.entidad_id = " & columnaEntidad & " AND cccc.cliente_categoria_id IN (" & parametroLista & "))"
+            Return " AND EXISTS (SELECT 1 FROM cliente_cliente_cat cccc " &
+                   "WHERE cccc.entidad_id = " & columnaEntidad & " AND cccc.cliente_categoria_id IN (" & parametroLista & "))"
         End Function
 
         ''' <summary>The SQL of an entity's name (surname and name) from the alias of its entidad row.</summary>

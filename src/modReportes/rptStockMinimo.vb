@@ -18,7 +18,7 @@ Namespace Global.modReportes
                       " JOIN deposito d ON d.id = sa.deposito_id JOIN sector s ON s.id = d.sector_id " &
                       " WHERE ps.producto_id = p.id AND s.sucursal_id = @p1) AS Stock " &
                       "FROM producto p LEFT JOIN rubro r ON r.id = p.rubro_id " &
-                      "WHERE IFNULL(p.stockminimo, 0) > 0 AND IFNULL(p.baja, '1900-01-01') <= '1900-01-01'" &
+                      "WHERE IFNULL(p.stockminimo, 0) > 0 AND (p.baja IS NULL OR p.baja <= '1900-01-01')" &
                       If(ids Is Nothing, "", " AND p.rubro_id IN (@p0)") &
                       " HAVING Stock < Minimo ORDER BY Rubro, Producto"
             Dim t = Tabla(sql, ids, suc.id)
