@@ -54,7 +54,7 @@ Namespace Global.modReportes
         Private Shared Sub MostrarAsiento(ByVal procesoId As Integer, ByVal titulo As String, ByVal sesion As ClsVariablesSesion)
             Dim rpt As New Telerik.Reporting.Report
             rpt.Title = titulo
-            Dim tabla = EntidadBase.TablaSQL(sesion.getConn,
+            Dim tabla = FuncReportes.Tabla(sesion.getConn,
                 "SELECT ld.id AS Linea, c.id AS Cuenta, c.descripcion AS Descripcion, ld.comprobante AS Comprobante, " &
                 "ld.cuota AS Cuota, ld.vencimiento AS Vencimiento, ld.entidad_id AS Entidad, ld.debe AS Debe, ld.haber AS Haber " &
                 "FROM libro_diario ld LEFT JOIN cuenta c ON c.id = ld.cuenta_id WHERE ld.proceso_id=@p0 ORDER BY ld.id", procesoId)

@@ -20,11 +20,11 @@ Namespace Global.modReportes
             Dim conn = _sesion.getConn
             Dim usuario = "TRIM(CONCAT_WS(' ', u.apellido, u.nombre))"
 
-            Dim resumen = EntidadBase.TablaSQL(conn,
+            Dim resumen = FuncReportes.Tabla(conn,
                 "SELECT " & usuario & " AS Usuario, COUNT(*) AS Asignadas, " &
-                "SUM(t.estado = 'INICIADA') AS Iniciadas, SUM(t.estado = 'PROCESANDO') AS Procesando, " &
-                "SUM(t.estado = 'FINALIZADA') AS Finalizadas, SUM(t.estado = 'CONFLICTO') AS Conflicto, " &
-                "SUM(IFNULL(t.estado, '') <> 'FINALIZADA' AND t.fecha_hora_fin < @p2) AS Vencidas, " &
+                "CAST(SUM(t.estado = 'INICIADA') AS SIGNED) AS Iniciadas, CAST(SUM(t.estado = 'PROCESANDO') AS SIGNED) AS Procesando, " &
+                "CAST(SUM(t.estado = 'FINALIZADA') AS SIGNED) AS Finalizadas, CAST(SUM(t.estado = 'CONFLICTO') AS SIGNED) AS Conflicto, " &
+                "CAST(SUM(IFNULL(t.estado, '') <> 'FINALIZADA' AND t.fecha_hora_fin < @p2) AS SIGNED) AS Vencidas, " &
                 "ROUND(SUM(t.estado = 'FINALIZADA') * 100 / COUNT(*), 2) AS PorcentajeFinalizadas " &
                 "FROM tarea t LEFT JOIN usuario u ON u.id = t.usuario_id_responsable " &
                 "WHERE DATE(t.fecha_hora) BETWEEN DATE(@p0) AND DATE(@p1) " &
@@ -36,16 +36,16 @@ Namespace Global.modReportes
                           "    Finalizadas: " & FuncReportes.Suma(resumen, "Finalizadas").ToString("N0") &
                           "    Vencidas: " & FuncReportes.Suma(resumen, "Vencidas").ToString("N0")})
 
-            Dim porCategoria = EntidadBase.TablaSQL(conn,
+            Dim porCategoria = FuncReportes.Tabla(conn,
                 "SELECT " & usuario & " AS Usuario, IFNULL(tc.descripcion, '') AS Categoria, COUNT(*) AS Tareas, " &
-                "SUM(t.estado = 'FINALIZADA') AS Finalizadas " &
+                "CAST(SUM(t.estado = 'FINALIZADA') AS SIGNED) AS Finalizadas " &
                 "FROM tarea t LEFT JOIN usuario u ON u.id = t.usuario_id_responsable LEFT JOIN tarea_categoria tc ON tc.id = t.tarea_categoria_id " &
                 "WHERE DATE(t.fecha_hora) BETWEEN DATE(@p0) AND DATE(@p1) " &
                 "GROUP BY t.usuario_id_responsable, u.apellido, u.nombre, tc.descripcion ORDER BY Usuario, Categoria",
                 desde, hasta)
             libro.Reports.Add(New Telerik.Reporting.Report With {.Title = "Tareas por Usuario y Categoría", .Subtitle = periodo, .DataSource = porCategoria})
 
-            Dim vencidas = EntidadBase.TablaSQL(conn,
+            Dim vencidas = FuncReportes.Tabla(conn,
                 "SELECT " & usuario & " AS Usuario, IFNULL(tc.descripcion, '') AS Categoria, t.fecha_hora AS Registrada, " &
                 "t.fecha_hora_fin AS Vence, t.estado AS Estado, t.descripcion AS Descripcion " &
                 "FROM tarea t LEFT JOIN usuario u ON u.id = t.usuario_id_responsable LEFT JOIN tarea_categoria tc ON tc.id = t.tarea_categoria_id " &

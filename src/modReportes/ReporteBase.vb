@@ -33,7 +33,7 @@ Namespace Global.modReportes
 
         ''' <summary>The rows of the query (parameters @p0, @p1, … as EntidadBase takes them).</summary>
         Protected Function Tabla(ByVal sql As String, ByVal ParamArray p() As Object) As DataTable
-            Return EntidadBase.TablaSQL(Conn, sql, p)
+            Return FuncReportes.Tabla(Conn, sql, p)
         End Function
 
         ''' <summary>The entidad of a customer (its row in entidad).</summary>

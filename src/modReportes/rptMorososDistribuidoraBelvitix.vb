@@ -17,7 +17,7 @@ Namespace Global.modReportes
             Dim hoy = ClsMain.FechaHoy
             Dim sql = "SELECT " & FuncReportes.SqlNombre("e") & " AS Cliente, e.nro_documento AS Documento, " &
                       FuncReportes.SqlNombre("u") & " AS Vendedor, " &
-                      "SUM(CASE WHEN DATE(s.vencimiento) < DATE(@p1) THEN 1 ELSE 0 END) AS CuotasVencidas, " &
+                      "CAST(SUM(CASE WHEN DATE(s.vencimiento) < DATE(@p1) THEN 1 ELSE 0 END) AS SIGNED) AS CuotasVencidas, " &
                       "SUM(CASE WHEN DATE(s.vencimiento) < DATE(@p1) THEN s.saldo ELSE 0 END) AS DeudaVencida, " &
                       "SUM(s.saldo) AS DeudaTotal, " &
                       "MIN(CASE WHEN DATE(s.vencimiento) < DATE(@p1) THEN s.vencimiento END) AS PrimerVencimiento, " &

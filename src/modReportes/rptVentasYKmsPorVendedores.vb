@@ -16,7 +16,7 @@ Namespace Global.modReportes
         Public Sub CargarDatos(ByVal desde As Date, ByVal hasta As Date, ByVal conciliado As String)
             Dim signo = FuncReportes.SqlSigno("f")
             Dim t = Tabla("SELECT f.usuario_id, " & FuncReportes.SqlNombre("u") & " AS Vendedor, " &
-                          "SUM(f.tipo_factura = 'VENTA') AS Facturas, COUNT(DISTINCT f.entidad_id) AS Clientes, " &
+                          "CAST(SUM(f.tipo_factura = 'VENTA') AS SIGNED) AS Facturas, COUNT(DISTINCT f.entidad_id) AS Clientes, " &
                           "SUM(" & signo & " * (SELECT IFNULL(SUM(" & FuncReportes.SqlImporteLinea("fl") & "), 0) FROM factura_linea fl WHERE fl.factura_id = f.id)) AS Vendido " &
                           "FROM factura f LEFT JOIN usuario u ON u.id = f.usuario_id " &
                           "WHERE " & FuncReportes.SqlFacturasValidas("f") & " AND DATE(f.fecha) BETWEEN DATE(@p0) AND DATE(@p1)" &
