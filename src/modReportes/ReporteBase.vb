@@ -39,8 +39,7 @@ Namespace Global.modReportes
         ''' <summary>The entidad of a customer (its row in entidad).</summary>
         Protected Function EntidadDeCliente(ByVal cli As cliente) As Integer
             If cli Is Nothing Then Return 0
-            Dim v = EntidadBase.EscalarSQL(Conn, Nothing, "SELECT entidad_id FROM cliente WHERE id = @p0", cli.id)
-            Return If(v Is Nothing, 0, CInt(v))
+            Return cli.entidad_id
         End Function
 
         ''' <summary>"Surname name (document)" of an entity.</summary>

@@ -32,17 +32,16 @@ Namespace Global.modReportes
             t.Columns.Add("Vencimiento", GetType(Date))
             t.Columns.Add("Importe", GetType(Decimal))
             If lineas Is Nothing OrElse lineas.Count = 0 Then Return t
-            Dim filas As List(Of Object) = lineas.Cast(Of Object).ToList
             Dim entidades As New Dictionary(Of Integer, Dictionary(Of String, Object))
             For Each e In EntidadBase.LeerSQL(rpt.Conn, "SELECT e.id, " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento FROM entidad e WHERE e.id IN (@p0)",
-                                              filas.Select(Function(l) CInt(l.entidad_id)).Distinct.ToList)
+                                              lineas.Select(Function(l) l.entidad_id).Distinct.ToList)
                 entidades(CInt(e("id"))) = e
             Next
-            For Each l In filas
+            For Each l In lineas
                 Dim e As Dictionary(Of String, Object) = Nothing
-                entidades.TryGetValue(CInt(l.entidad_id), e)
+                entidades.TryGetValue(l.entidad_id, e)
                 t.Rows.Add(If(e Is Nothing, "", e("nombre")), If(e Is Nothing, "", e("nro_documento")), l.cuenta_id, l.comprobante,
-                           l.cuota & "/" & l.cuotas, If(CDate(l.vencimiento) = Date.MinValue, DBNull.Value, l.vencimiento), CDec(l.debe) - CDec(l.haber))
+                           l.cuota & "/" & l.cuotas, If(l.vencimiento = Date.MinValue, CObj(DBNull.Value), l.vencimiento), l.debe - l.haber)
             Next
             Return t
         End Function
