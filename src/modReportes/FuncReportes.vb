@@ -65,16 +65,16 @@ Namespace Global.modReportes
         ''' </summary>
         Public Function FiltroMayorista(ByVal columnaEntidad As String, ByVal mayorista As Boolean, ByVal parametroCategoria As String,
                                         Optional ByVal sufijo As String = "") As String
-            Dim c = "cmy" & sufijo, cc = "ccmy" & sufijo, ca = "camy" & sufijo
-            Return " AND " & If(mayorista, "", "NOT ") & "EXISTS (SELECT 1 FROM cliente " & c & " JOIN cliente_cliente_cat " & cc & " ON " & cc & ".cliente_id = " & c & ".id " &
-                   "LEFT JOIN cliente_categoria " & ca & " ON " & ca & ".id = " & cc & ".cliente_categoria_id WHERE " & c & ".entidad_id = " & columnaEntidad &
+            Dim cc = "ccmy" & sufijo, ca = "camy" & sufijo
+            Return " AND " & If(mayorista, "", "NOT ") & "EXISTS (SELECT 1 FROM cliente_cliente_cat " & cc & " " &
+                   "LEFT JOIN cliente_categoria " & ca & " ON " & ca & ".id = " & cc & ".cliente_categoria_id WHERE " & cc & ".entidad_id = " & columnaEntidad &
                    " AND (" & cc & ".cliente_categoria_id = " & parametroCategoria & " OR " & ca & ".padre_id = " & parametroCategoria & "))"
         End Function
 
         ''' <summary>The condition that the entity in columnaEntidad is a customer of one of the categories (a list parameter).</summary>
         Public Function FiltroCategorias(ByVal columnaEntidad As String, ByVal parametroLista As String) As String
-            Return " AND EXISTS (SELECT 1 FROM cliente cct JOIN cliente_cliente_cat cccc ON cccc.cliente_id = cct.id " &
-                   "WHERE cct.entidad_id = " & columnaEntidad & " AND cccc.cliente_categoria_id IN (" & parametroLista & "))"
+            Return " AND EXISTS (SELECT 1 FROM cliente_cliente_cat cccc " &
+                   "WHERE cccc.entidad_id = " & columnaEntidad & " AND cccc.cliente_categoria_id IN (" & parametroLista & "))"
         End Function
 
         ''' <summary>The SQL of an entity's name (surname and name) from the alias of its entidad row.</summary>
@@ -105,6 +105,38 @@ Namespace Global.modReportes
         ''' <summary>The condition that a line is not a refinancing (its service is not of that kind).</summary>
         Public Function SqlSinRefinanciacion(ByVal aliasLinea As String) As String
             Return " AND NOT EXISTS (SELECT 1 FROM servicio srf WHERE srf.id = " & aliasLinea & ".servicio_id AND srf.tipo = 'REFINANCIACION')"
+        End Function
+
+        ''' <summary>
+        ''' The rows of the query as a DataTable, with parameters as EntidadBase takes them (@p0, @p1,
+        ''' …; a list expands for IN). Unlike DataTable.Load it keeps every row: Load makes the key
+        ''' columns of the tables read a primary key and merges the rows that repeat them.
+        ''' </summary>
+        Public Function Tabla(ByVal conn As MySql.Data.MySqlClient.MySqlConnection, ByVal sql As String, ByVal ParamArray p() As Object) As DataTable
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, conn)
+                If p Is Nothing Then p = {Nothing}
+                For i = p.Length - 1 To 0 Step -1
+                    Dim v = p(i)
+                    If TypeOf v Is IEnumerable AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is Byte() Then
+                        Dim nombres As New List(Of String)
+                        For Each elemento In CType(v, IEnumerable)
+                            nombres.Add("@p" & i & "_" & nombres.Count)
+                            cmd.Parameters.AddWithValue(nombres.Last, elemento)
+                        Next
+                        If nombres.Count = 0 Then nombres.Add("NULL")
+                        cmd.CommandText = Text.RegularExpressions.Regex.Replace(cmd.CommandText, "@p" & i & "\b", String.Join(",", nombres))
+                    Else
+                        cmd.Parameters.AddWithValue("@p" & i, If(v, DBNull.Value))
+                    End If
+                Next
+                Dim trn = ClsVariablesSesion.Instancia?.getTrn
+                If trn IsNot Nothing AndAlso trn.Connection Is conn Then cmd.Transaction = trn
+                Dim t As New DataTable
+                Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(cmd)
+                    da.Fill(t)
+                End Using
+                Return t
+            End Using
         End Function
     End Module
 End Namespace
