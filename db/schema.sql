@@ -16,7 +16,6 @@ CREATE TABLE proceso (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), co
 CREATE TABLE libro_diario (id INT AUTO_INCREMENT PRIMARY KEY, proceso_id INT, cuenta_id INT, entidad_id INT, sucursal_id INT, moneda_id INT, debe DECIMAL(18,4), haber DECIMAL(18,4), vencimiento DATETIME, comprobante VARCHAR(255), cuota INT, cuotas INT, conciliado TINYINT(1), reg_real INT, factura_origen_sub_id INT, KEY (entidad_id, cuenta_id, comprobante, cuota), KEY (proceso_id), KEY (cuenta_id, vencimiento));
 CREATE TABLE recibo (id INT AUTO_INCREMENT PRIMARY KEY, nro_recibo VARCHAR(255), proceso_id INT, cliente_id INT, sucursal_id INT, usuario_id INT, pto_vta_id INT, fechahora DATETIME, tipo VARCHAR(255), tipo_recibo VARCHAR(255), conciliado TINYINT(1), observaciones TEXT, anulado TINYINT(1));
 CREATE TABLE recibo_linea (id INT AUTO_INCREMENT PRIMARY KEY, recibo_id INT, cuenta_id INT, comprobante VARCHAR(255), cuota INT, vencimiento DATETIME, importe DECIMAL(18,4));
-CREATE TABLE cheque (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, banco VARCHAR(255), nro_cheque VARCHAR(255), fecha_emision DATETIME, vencimiento DATETIME, importe DECIMAL(18,4), pertenece VARCHAR(255));
 CREATE TABLE cheque_movimiento (id INT AUTO_INCREMENT PRIMARY KEY, cheque_id INT, movimiento_estado_id INT, sucursal_id INT, pago_id INT, pago_prov_id INT, libro_diario_id INT, fechahora DATETIME);
 CREATE TABLE lote (id INT AUTO_INCREMENT PRIMARY KEY, nro_lote INT, fecha DATETIME, tarjeta_cobro_id INT, sucursal_id INT);
 CREATE TABLE cuenta_digital (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, cuenta_id INT, fecha_alta DATETIME);
@@ -31,3 +30,4 @@ CREATE TABLE orden_pago (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(25
 -- the card issuer's sheets that ClsRendiciones.CargarTablaMigracion reads with its own SQL
 CREATE TABLE tarjetaclientes (id INT AUTO_INCREMENT PRIMARY KEY, DNI VARCHAR(255), Folio VARCHAR(255));
 CREATE TABLE tarjetavisa (id INT AUTO_INCREMENT PRIMARY KEY, IDUSER VARCHAR(255), DatoOpcional INT, DatoOpcional2 INT, NroTarjeta VARCHAR(255), Importe DECIMAL(18,4), Aplicado VARCHAR(255), Observaciones VARCHAR(255));
+CREATE TABLE orden_compra (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), proveedor_id INT, sucursal_id INT, usuario_id INT, fecha DATETIME, importe DECIMAL(18,4), estado VARCHAR(255), usuario_autoriza_id INT, fecha_autorizacion DATETIME, observacion TEXT);
