@@ -1,5 +1,260 @@
 Namespace Global.modTesoreria
+    ''' <summary>
+    ''' Payment entry. It edits a payment (pago): its payment form (among those that apply to
+    ''' ComprobanteFormaPago and, when Conciliado is given, to conciliated or test operations),
+    ''' its amount and the data its kind needs: card coupon (lot, coupon, instalments, date),
+    ''' current account (instalments, first due date, interest, card number), cheque, withholding,
+    ''' or the banknotes of foreign cash. Aceptar checks the data and hands the payment back in
+    ''' Tag with DialogResult OK. Shapes: a new or prepared payment of a voucher; an existing
+    ''' payment to modify or complete; the change (vuelto) to give back.
+    ''' </summary>
     Public Class FrmPago
-        Inherits System.Windows.Forms.Form
+        ''' <summary>The kind of voucher the payment is for (FACTURA, RECIBO, …): only payment forms that apply to it are offered.</summary>
+        Public Property ComprobanteFormaPago As String = ""
+        ''' <summary>True for conciliated operations, False for test ones, Nothing for either.</summary>
+        Public Property Conciliado As Nullable(Of Boolean)
+
+        Private ReadOnly Pago As pago
+        Private ReadOnly ImporteInicial As Decimal
+        Private ReadOnly Fecha As Date
+        Private ReadOnly Cuotas As Integer
+        Private ReadOnly Cliente As cliente
+        Private ReadOnly PermitirCambiarFormaPago As Boolean = True
+        Private ReadOnly PermitirCambiarImporte As Boolean = True
+        Private ReadOnly ValidarDatos As Boolean = True
+        Private ReadOnly SoloLectura As Boolean
+        Private ReadOnly FormasPermitidas As IEnumerable
+        Private ReadOnly EsVuelto As Boolean
+        Private Cargando As Boolean
+
+        ''' <summary>A new (or prepared) payment of a voucher for the amount given.</summary>
+        Public Sub New(ByVal sesion As ClsVariablesSesion, ByVal isPreFactura As Boolean, ByVal importe As Decimal, ByVal pago As pago, ByVal fecha As Date,
+                       ByVal permitirCambiarFormaPago As Boolean, ByVal cuotas As Integer, ByVal cliente As cliente)
+            InitializeComponent()
+            Me.Pago = If(pago, New pago)
+            ImporteInicial = importe
+            Me.Fecha = If(fecha = Date.MinValue, ClsMain.FechaHoy, fecha)
+            Me.Cuotas = Math.Max(cuotas, 1)
+            Me.Cliente = cliente
+            Me.PermitirCambiarFormaPago = permitirCambiarFormaPago
+        End Sub
+
+        ''' <summary>An existing payment of the list to modify or complete.</summary>
+        Public Sub New(ByVal sesion As ClsVariablesSesion, ByVal pago As pago, ByVal isPreFactura As Boolean, ByVal importe As Decimal, ByVal lstPagos As List(Of pago),
+                       ByVal permitirCambiarFormaPago As Boolean, ByVal permitirCambiarImporte As Boolean, ByVal fecha As Date, ByVal validarDatos As Boolean,
+                       ByVal cliente As cliente, Optional ByVal soloLectura As Boolean = False, Optional ByVal formasPermitidas As IEnumerable = Nothing)
+            InitializeComponent()
+            Me.Pago = pago
+            ImporteInicial = If(importe = 0, CDec(CObj(pago).importe), importe)
+            Me.Fecha = If(fecha = Date.MinValue, ClsMain.FechaHoy, fecha)
+            Me.Cuotas = 1
+            Me.Cliente = cliente
+            Me.PermitirCambiarFormaPago = permitirCambiarFormaPago
+            Me.PermitirCambiarImporte = permitirCambiarImporte
+            Me.ValidarDatos = validarDatos
+            Me.SoloLectura = soloLectura
+            Me.FormasPermitidas = formasPermitidas
+        End Sub
+
+        ''' <summary>The change (vuelto) to give back, paid with a cash payment form.</summary>
+        Public Sub New(ByVal sesion As ClsVariablesSesion, ByVal importe As Decimal, ByVal vuelto As Boolean)
+            InitializeComponent()
+            Me.Pago = New pago
+            ImporteInicial = importe
+            Me.Fecha = ClsMain.FechaHoy
+            Me.Cuotas = 1
+            EsVuelto = vuelto
+        End Sub
+
+        Private ReadOnly Property P As Object
+            Get
+                Return Pago
+            End Get
+        End Property
+
+        Private Sub FrmPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            Cargando = True
+            If Cliente IsNot Nothing Then Text = "Pago de " & CStr(CObj(Cliente).AyN)
+            If EsVuelto Then Text = "Vuelto"
+            Dim formas As New List(Of Object)
+            For Each fp As Object In If(FormasPermitidas, CType(CObj(ClsEnumerados.Instancia).Formas_Pago, IEnumerable))
+                If EsVuelto AndAlso Not CStr(fp.tipo).ToLower.Contains("efectivo") Then Continue For
+                If ComprobanteFormaPago <> "" AndAlso Not CStr(fp.aplicable & "").ToUpper.Contains(ComprobanteFormaPago.ToUpper) Then Continue For
+                If Conciliado.HasValue Then
+                    Dim oc = CStr(fp.operacion_conciliada & "").ToUpper
+                    If oc = "SI" AndAlso Not Conciliado.Value Then Continue For
+                    If oc = "NO" AndAlso Conciliado.Value Then Continue For
+                End If
+                formas.Add(fp)
+            Next
+            If CInt(P.forma_pago_id) <> 0 AndAlso Not formas.Exists(Function(f) CInt(f.id) = CInt(P.forma_pago_id)) Then formas.Insert(0, P.Forma_pago)
+            With cbxFormaPago
+                .DisplayMember = "nombre"
+                .ValueMember = "id"
+                .DataSource = formas
+                If CInt(P.forma_pago_id) <> 0 Then .SelectedValue = CInt(P.forma_pago_id)
+                .Enabled = PermitirCambiarFormaPago AndAlso Not SoloLectura
+            End With
+            txtImporte.Text = Math.Abs(ImporteInicial).ToString("0.00")
+            txtImporte.Enabled = PermitirCambiarImporte AndAlso Not SoloLectura
+
+            ' Card
+            nudLote.Value = Math.Max(0, Math.Min(nudLote.Maximum, CInt(P.PagoTarjeta.lote)))
+            txtCupon.Text = If(CInt(P.PagoTarjeta.cupon) = 0, "", CStr(P.PagoTarjeta.cupon))
+            nudCuotasTarjeta.Value = Math.Max(1, Math.Min(nudCuotasTarjeta.Maximum, If(CInt(P.PagoTarjeta.cuotas) = 0, Cuotas, CInt(P.PagoTarjeta.cuotas))))
+            dtpFechaCupon.Value = If(CDate(P.PagoTarjeta.fecha) = Date.MinValue, Fecha, CDate(P.PagoTarjeta.fecha))
+            ' Current account
+            nudCuotasCtaCte.Value = Math.Max(1, Math.Min(nudCuotasCtaCte.Maximum, If(CInt(P.PagoCtaCte.cuotas) = 0, Cuotas, CInt(P.PagoCtaCte.cuotas))))
+            dtpVencimientoCtaCte.Value = If(CDate(P.PagoCtaCte.vencimiento) = Date.MinValue, Fecha.AddMonths(1), CDate(P.PagoCtaCte.vencimiento))
+            txtInteres.Text = CDec(P.PagoCtaCte.interes).ToString("0.00")
+            txtNroTarjeta.Text = CStr(P.PagoCtaCte.comprobante & "")
+            ' Cheque
+            Dim ch As Object = P.Cheque
+            txtBanco.Text = CStr(ch.banco & "")
+            txtNroCheque.Text = CStr(ch.nro_cheque & "")
+            txtPertenece.Text = CStr(ch.pertenece & "")
+            dtpEmision.Value = If(CDate(ch.fecha_emision) = Date.MinValue, Fecha, CDate(ch.fecha_emision))
+            dtpVencimientoCheque.Value = If(CDate(ch.vencimiento) = Date.MinValue, Fecha, CDate(ch.vencimiento))
+            ' Withholding
+            txtNroRetencion.Text = CStr(P.PagoRetencion.nro_retencion & "")
+            txtImporteNeto.Text = CDec(P.PagoRetencion.importe_neto).ToString("0.00")
+            With cbxRetencion
+                .DisplayMember = "nombre"
+                .ValueMember = "id"
+                .DataSource = EntidadBase.LeerSQL(Nothing, "SELECT id, nombre FROM retencion ORDER BY nombre").
+                    Select(Function(f) New With {.id = CInt(f("id")), .nombre = CStr(f("nombre") & "")}).ToList
+                If CInt(P.PagoRetencion.retencion_id) <> 0 Then .SelectedValue = CInt(P.PagoRetencion.retencion_id)
+            End With
+            ' Banknotes
+            dgvBilletes.Rows.Clear()
+            For Each b As Object In CType(P.v_lst_Billete, IEnumerable)
+                dgvBilletes.Rows.Add(CDec(b.denominacion), CStr(b.numero & ""))
+            Next
+            Cargando = False
+            MostrarPanel()
+            If SoloLectura Then btnAceptar.Enabled = False
+        End Sub
+
+        Private Function TipoSeleccionado() As String
+            If cbxFormaPago.SelectedItem Is Nothing Then Return ""
+            Return CStr(CObj(cbxFormaPago.SelectedItem).tipo & "").ToLower
+        End Function
+
+        Private Function EsMonedaExtranjera() As Boolean
+            If cbxFormaPago.SelectedItem Is Nothing Then Return False
+            Return CInt(CObj(cbxFormaPago.SelectedItem).moneda_id) > 1
+        End Function
+
+        ''' <summary>Shows the data panel of the selected payment form's kind.</summary>
+        Private Sub MostrarPanel()
+            Dim tipo = TipoSeleccionado()
+            gbxTarjeta.Visible = tipo.Contains("tarjeta")
+            gbxCtaCte.Visible = tipo.Contains("cta cte")
+            gbxCheque.Visible = tipo.Contains("cheque")
+            gbxRetencion.Visible = tipo.Contains("retencion")
+            gbxBilletes.Visible = tipo.Contains("efectivo") AndAlso EsMonedaExtranjera()
+        End Sub
+
+        Private Sub cbxFormaPago_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbxFormaPago.SelectedIndexChanged
+            If Not Cargando Then MostrarPanel()
+        End Sub
+
+        ''' <summary>The message for the first missing datum; "" when all is there.</summary>
+        Private Function FaltaDato(ByVal importe As Decimal) As String
+            If cbxFormaPago.SelectedItem Is Nothing Then Return "Seleccione la forma de pago."
+            If importe <= 0 Then Return "Ingrese un importe mayor a cero."
+            If Not ValidarDatos Then Return ""
+            Dim tipo = TipoSeleccionado()
+            If tipo.Contains("tarjeta") Then
+                If nudLote.Value = 0 Then Return "Ingrese el número de lote."
+                Dim cupon As Integer
+                If Not Integer.TryParse(txtCupon.Text, cupon) OrElse cupon = 0 Then Return "Ingrese el número de cupón."
+            ElseIf tipo.Contains("cheque") Then
+                If txtBanco.Text.Trim = "" OrElse txtNroCheque.Text.Trim = "" Then Return "Ingrese el banco y el número del cheque."
+            ElseIf tipo.Contains("retencion") Then
+                Dim neto As Decimal
+                If txtNroRetencion.Text.Trim = "" OrElse cbxRetencion.SelectedValue Is Nothing OrElse Not Decimal.TryParse(txtImporteNeto.Text, neto) OrElse neto = 0 Then
+                    Return "Ingrese el número, el tipo y el importe neto de la retención."
+                End If
+            ElseIf gbxBilletes.Visible Then
+                dgvBilletes.EndEdit()
+                Dim suma As Decimal = 0
+                For Each fila As DataGridViewRow In dgvBilletes.Rows
+                    If Not fila.IsNewRow Then suma += CDec(Val(fila.Cells(0).Value & ""))
+                Next
+                If suma <> importe Then Return "La suma de los billetes (" & suma & ") no coincide con el importe."
+            End If
+            Return ""
+        End Function
+
+        Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
+            Dim importe As Decimal
+            Decimal.TryParse(txtImporte.Text, importe)
+            Dim falta = FaltaDato(importe)
+            If falta <> "" Then
+                MessageBox.Show(falta, "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            Dim fp As Object = cbxFormaPago.SelectedItem
+            Dim tipo = TipoSeleccionado()
+            P.forma_pago_id = CInt(fp.id)
+            P.Forma_pago = fp
+            P.importe = If(ImporteInicial < 0 AndAlso Not EsVuelto, -importe, importe)
+            P.vuelto = EsVuelto
+            If CDate(P.fechahora) = Date.MinValue Then P.fechahora = ClsMain.FechaHora
+            If tipo.Contains("tarjeta") Then
+                With P.PagoTarjeta
+                    .lote = CInt(nudLote.Value)
+                    .cupon = CInt(Val(txtCupon.Text))
+                    .cuotas = CInt(nudCuotasTarjeta.Value)
+                    .fecha = dtpFechaCupon.Value.Date
+                    If CInt(.lote_id) = 0 Then
+                        .Lote_ = New lote With {.nro_lote = CInt(nudLote.Value), .fecha = dtpFechaCupon.Value.Date, .tarjeta_cobro_id = CInt(.tarjeta_cobro_id),
+                                                .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id}
+                    End If
+                End With
+            ElseIf tipo.Contains("cta cte") Then
+                With P.PagoCtaCte
+                    .cuotas = CInt(nudCuotasCtaCte.Value)
+                    .vencimiento = dtpVencimientoCtaCte.Value.Date
+                    .interes = CDec(Val(txtInteres.Text))
+                    .comprobante = txtNroTarjeta.Text.Trim
+                End With
+            ElseIf tipo.Contains("cheque") Then
+                Dim ch As Object = P.Cheque
+                ch.banco = txtBanco.Text.Trim
+                ch.nro_cheque = txtNroCheque.Text.Trim
+                ch.pertenece = txtPertenece.Text.Trim
+                ch.fecha_emision = dtpEmision.Value.Date
+                ch.vencimiento = dtpVencimientoCheque.Value.Date
+                ch.importe = importe
+                P.ChequeMovimiento.Cheque = ch
+            ElseIf tipo.Contains("retencion") Then
+                With P.PagoRetencion
+                    .nro_retencion = txtNroRetencion.Text.Trim
+                    .retencion_id = CInt(cbxRetencion.SelectedValue)
+                    .importe_neto = CDec(Val(txtImporteNeto.Text))
+                End With
+            ElseIf gbxBilletes.Visible Then
+                Dim lst As Object = P.v_lst_Billete
+                Dim tipoBillete = lst.GetType.GetGenericArguments(0)
+                lst.Clear()
+                For Each fila As DataGridViewRow In dgvBilletes.Rows
+                    If fila.IsNewRow Then Continue For
+                    Dim b As Object = Activator.CreateInstance(tipoBillete) 'TODO-LATE New billete
+                    b.denominacion = CDec(Val(fila.Cells(0).Value & ""))
+                    b.numero = CStr(fila.Cells(1).Value & "")
+                    lst.Add(b)
+                Next
+            End If
+            Tag = Pago
+            DialogResult = DialogResult.OK
+            Close()
+        End Sub
+
+        Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
+            DialogResult = DialogResult.Cancel
+            Close()
+        End Sub
     End Class
 End Namespace
