@@ -445,8 +445,42 @@ Public Class ClsVendedor
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Keeps the rates paid as the period's commissions: each payment form and each combo gets
+    ''' the commission of that period and rate (created when there is none).
+    ''' </summary>
     Public Sub ActualizarComisiones(periodo As String)
-
+        IniciarTrn()
+        Try
+            Dim comisiones = EntidadBase.ListaSQL(Of comision)(getConn, "SELECT * FROM comision WHERE periodo=@p0", periodo)
+            Dim ComisionDe = Function(porcentaje As Decimal) As comision
+                                 Dim c = comisiones.Find(Function(x) x.porcentaje = porcentaje)
+                                 If c Is Nothing Then
+                                     c = New comision With {.periodo = periodo, .porcentaje = porcentaje, .descripcion = periodo & " " & porcentaje & "%"}
+                                     c.Insert(getConn, gettrn)
+                                     comisiones.Add(c)
+                                 End If
+                                 Return c
+                             End Function
+            For Each fp In LstFormaPagoComision
+                Dim c = ComisionDe(fp.comisionPorcentaje)
+                Dim cfp = comision_forma_pago.FillList(getConn).Find(Function(x) x.forma_pago_id = CInt(fp.ID) And x.Comision.periodo = periodo)
+                If cfp Is Nothing Then cfp = New comision_forma_pago With {.forma_pago_id = CInt(fp.ID)}
+                cfp.comision_id = c.id
+                cfp.InsertUpdate(getConn, gettrn)
+            Next
+            For Each pr In LstComboPagoComision
+                Dim c = ComisionDe(pr.comisionPorcentaje)
+                Dim cp = comision_producto.FillList(getConn).Find(Function(x) x.producto_id = CInt(pr.ID) And x.Comision.periodo = periodo)
+                If cp Is Nothing Then cp = New comision_producto With {.producto_id = CInt(pr.ID)}
+                cp.comision_id = c.id
+                cp.InsertUpdate(getConn, gettrn)
+            Next
+            gettrn.Commit()
+        Catch ex As Exception
+            gettrn.Rollback()
+            Throw New Exception(ex.Message)
+        End Try
     End Sub
 
     ''' <summary>

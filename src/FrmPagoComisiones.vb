@@ -270,7 +270,7 @@ Public Class FrmPagoComisiones
 
     End Sub
 
-    Private Sub dgvVentasFormasPago_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dgvVentasFormasPago_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvVentasFormasPago.CellDoubleClick, dgvVentasCombo.CellDoubleClick
 
         Dim txt As String = ""
         Dim Max As Decimal = 0D

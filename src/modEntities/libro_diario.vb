@@ -102,6 +102,13 @@ Namespace Global.modEntities
             End Get
         End Property
 
+        ''' <summary>The description of the line's account.</summary>
+        Public ReadOnly Property Cuenta_Descripcion As String
+            Get
+                Return Cuenta.descripcion
+            End Get
+        End Property
+
         ''' <summary>Debit minus credit: the amount still owed on a balance row.</summary>
         Public ReadOnly Property v_Importe As Decimal
             Get
