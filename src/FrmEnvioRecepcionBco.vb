@@ -4,7 +4,7 @@ Public Class FrmEnvioRecepcionBco
     Dim bgsComparacion = New BindingSource
     Dim BsExcel As BindingSource
     Private Sub FrmEnvioRecepcionBco_Load(sender As Object, e As EventArgs) Handles Me.Load
-        ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
+        modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
         ' Only the designer columns are shown.
         dgvComparacion.AutoGenerateColumns = False
 

@@ -110,7 +110,7 @@ Public Class FrmGestionProveedor
 
     Private Sub RefrescarSaldos()
         Dim saldoCtaCte As Decimal = Cls.Proveedor.Saldo
-        Dim classAnti As New ClsAnticipos(modEntities.ClsVariablesSesion.Instancia)
+        Dim classAnti As New modTesoreria.ClsAnticipos(modEntities.ClsVariablesSesion.Instancia)
         classAnti.Proveedor = Cls.Proveedor
         Dim saldoAnticipos As Decimal = classAnti.CargarAnticiposProveedor(True)
         ' Rounded to two decimals, then formatted as currency for the current culture, e.g.

@@ -223,7 +223,7 @@ Public Class FrmPagoComisiones
         End If
 
         'calculo anticipos anteriores
-        Dim unClsAnt As New ClsAnticipos(ClsVariablesSesion.Instancia)
+        Dim unClsAnt As New modTesoreria.ClsAnticipos(ClsVariablesSesion.Instancia)
         unClsAnt.Proveedor = DirectCast(cbxVendedor.SelectedItem, usuario_sucursal).Usuario.Entidad.lst_Proveedor.First
         Dim totAnticipoAnterior As Decimal = unClsAnt.CargarAnticiposProveedor(True)
         lblAnticiposAnteriores.Text = String.Format("{0:C2}", totAnticipoAnterior)
