@@ -90,3 +90,7 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
  (1, 'SEMANAL CONTADO', 'SEMANAL', 5),
  (2, 'SEMANAL TARJETA', 'SEMANAL', 8),
  (3, 'SEMANAL CUENTA CORRIENTE', 'SEMANAL', 10);
+-- The Bco Corrientes automatic-debit file presents itself as its Prestacion field; the reply
+-- carries it back and ClsRendiciones recognises the agreement by it.
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
