@@ -31,3 +31,40 @@ CREATE TABLE orden_pago (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(25
 -- the card issuer's sheets that ClsRendiciones.CargarTablaMigracion reads with its own SQL
 CREATE TABLE tarjetaclientes (id INT AUTO_INCREMENT PRIMARY KEY, DNI VARCHAR(255), Folio VARCHAR(255));
 CREATE TABLE tarjetavisa (id INT AUTO_INCREMENT PRIMARY KEY, IDUSER VARCHAR(255), DatoOpcional INT, DatoOpcional2 INT, NroTarjeta VARCHAR(255), Importe DECIMAL(18,4), Aplicado VARCHAR(255), Observaciones VARCHAR(255));
+-- stock
+CREATE TABLE deposito (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), descripcion VARCHAR(255), sector_id INT, nro_deposito VARCHAR(255));
+CREATE TABLE sector (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tipo VARCHAR(255), sucursal_id INT);
+CREATE TABLE movimiento_estado (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), efecto VARCHAR(255));
+CREATE TABLE tipo_producto_calculo (id INT AUTO_INCREMENT PRIMARY KEY, tipo VARCHAR(255), descripcion VARCHAR(255), orden INT);
+CREATE TABLE movimiento (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, estado VARCHAR(255), producto_stk_id INT, deposito_id INT, usuario_id INT, factura_id INT, prefactura_id INT, remito_id INT, orden_linea_id INT, propio TINYINT(1), KEY (producto_stk_id, fechahora), KEY (remito_id));
+CREATE TABLE producto_stk (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, descripcion VARCHAR(255), marca_id INT, cod_bar VARCHAR(255), cod_bar_proveedor VARCHAR(255), detalles VARCHAR(255), stockminimo INT, garantia INT, rubro_id INT, proveedor_id INT, precio DECIMAL(18,4), costo DECIMAL(18,4), utilidad DECIMAL(18,4), vendido TINYINT(1), cantidad INT, fecha_hora DATETIME, KEY (producto_id));
+CREATE TABLE producto (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), marca_id INT, cod_bar VARCHAR(255), cod_bar_proveedor VARCHAR(255), detalles VARCHAR(255), stockminimo INT, garantia INT, rubro_id INT, padre_producto_id INT, proveedor_id INT, es_producto_stk TINYINT(1), es_combo TINYINT(1), baja DATETIME);
+CREATE TABLE producto_calculo (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, tipo_producto_calculo_id INT, importe DECIMAL(18,4), empresa_id INT, moneda_id INT, fechahora DATETIME, KEY (producto_id));
+CREATE TABLE producto_calculo_historico (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, tipo_producto_calculo_id INT, importe DECIMAL(18,4), empresa_id INT, moneda_id INT, fechahora DATETIME);
+CREATE TABLE producto_cantidad (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4));
+CREATE TABLE movimiento_cantidad (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4), usuario_id INT);
+CREATE TABLE movimiento_comprobante (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, pago_tarjeta_id INT, proceso_id INT, sucursal_id INT, usuario_id INT);
+CREATE TABLE error_stock (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255));
+CREATE TABLE promocion (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), desde DATETIME, hasta DATETIME, empresa_id INT, cliente_categoria_id INT);
+CREATE TABLE promocion_linea (id INT AUTO_INCREMENT PRIMARY KEY, promocion_id INT, producto_id INT, rubro_id INT, entidad_id INT, descripcion VARCHAR(255), tipo VARCHAR(255), descuento DECIMAL(18,4), tope DECIMAL(18,4), acumulativo TINYINT(1), autorizar TINYINT(1), orden INT, KEY (producto_id));
+CREATE TABLE rubro (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), rubro_padre_id INT);
+CREATE TABLE marca (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255));
+CREATE TABLE material (id INT AUTO_INCREMENT PRIMARY KEY, material VARCHAR(255), costo DECIMAL(18,4), moneda_id INT);
+CREATE TABLE material_utilidad (id INT AUTO_INCREMENT PRIMARY KEY, material_id INT, desde DECIMAL(18,4), hasta DECIMAL(18,4), utilidad DECIMAL(18,4));
+CREATE TABLE costo_material (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, material_id INT, cantidad DECIMAL(18,4), costo DECIMAL(18,4));
+CREATE TABLE propiedad (id INT AUTO_INCREMENT PRIMARY KEY, rubro_id INT, nombre VARCHAR(255), tipo VARCHAR(255), pertenece VARCHAR(255), codifica TINYINT(1), orden INT);
+CREATE TABLE propiedad_valor (id INT AUTO_INCREMENT PRIMARY KEY, propiedad_id INT, nombre VARCHAR(255), codigo VARCHAR(255));
+CREATE TABLE propiedad_producto (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, propiedad_valor_id INT, valor VARCHAR(255));
+CREATE TABLE propiedad_producto_stk (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, propiedad_id INT, valor VARCHAR(255), fecha_hora DATETIME);
+CREATE TABLE remito (id INT AUTO_INCREMENT PRIMARY KEY, num_remito VARCHAR(255), fechahora DATETIME, entregado DATETIME, anulado TINYINT(1), usuario_id INT, observaciones VARCHAR(255), sucursal_origen_id INT, sucursal_destino_id INT, entidad_origen_id INT, entidad_destino_id INT, cliente_sucursal_id INT, factura_id INT, pto_vta_id INT);
+CREATE TABLE remito_linea (id INT AUTO_INCREMENT PRIMARY KEY, remito_id INT, producto_stk_id INT, producto_id INT, deposito_origen_id INT, deposito_destino_id INT, cantidad DECIMAL(18,4), descripcion VARCHAR(255), KEY (remito_id));
+CREATE TABLE inventario (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_id INT, tipo VARCHAR(255));
+CREATE TABLE inventario_deposito (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, usuario_id INT, controlado DATETIME, registrado INT);
+CREATE TABLE inventario_deposito_producto (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, sistema INT, fisico INT);
+CREATE TABLE inventario_diferencia (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, error_stock_id INT, usuario_diferencia_id INT, usuario_correccion_id INT, fechahora DATETIME, situacion VARCHAR(255), solucion VARCHAR(255));
+CREATE TABLE hoja_ruta (id INT AUTO_INCREMENT PRIMARY KEY, nro INT, fechahora DATETIME, fecha_entrega DATETIME, despachada DATETIME, liquidada DATETIME, sucursal_id INT, usuario_id INT, vehiculo VARCHAR(255), chofer VARCHAR(255));
+CREATE TABLE hoja_ruta_comprobante (id INT AUTO_INCREMENT PRIMARY KEY, hoja_ruta_id INT, remito_id INT);
+CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_origen_id INT, sucursal_destino_id INT, usuario_id INT, estado VARCHAR(255), observaciones VARCHAR(255));
+CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
+-- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
+CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));
