@@ -57,7 +57,7 @@ CREATE TABLE propiedad_valor (id INT AUTO_INCREMENT PRIMARY KEY, propiedad_id IN
 CREATE TABLE propiedad_producto (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, propiedad_valor_id INT, valor VARCHAR(255));
 CREATE TABLE propiedad_producto_stk (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, propiedad_id INT, valor VARCHAR(255), fecha_hora DATETIME);
 CREATE TABLE remito (id INT AUTO_INCREMENT PRIMARY KEY, num_remito VARCHAR(255), fechahora DATETIME, entregado DATETIME, anulado TINYINT(1), usuario_id INT, observaciones VARCHAR(255), sucursal_origen_id INT, sucursal_destino_id INT, entidad_origen_id INT, entidad_destino_id INT, cliente_sucursal_id INT, factura_id INT, pto_vta_id INT);
-CREATE TABLE remito_linea (id INT AUTO_INCREMENT PRIMARY KEY, remito_id INT, producto_stk_id INT, producto_id INT, deposito_origen_id INT, deposito_destino_id INT, cantidad DECIMAL(18,4), descripcion VARCHAR(255), KEY (remito_id));
+CREATE TABLE remito_linea (id INT AUTO_INCREMENT PRIMARY KEY, remito_id INT, producto_stk_id INT, producto_id INT, deposito_origen_id INT, deposito_destino_id INT, cantidad DECIMAL(18,4), descripcion VARCHAR(255), factura_linea_id INT, KEY (remito_id));
 CREATE TABLE inventario (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_id INT, tipo VARCHAR(255));
 CREATE TABLE inventario_deposito (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, usuario_id INT, controlado DATETIME, registrado INT);
 CREATE TABLE inventario_deposito_producto (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, sistema INT, fisico INT);

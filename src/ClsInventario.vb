@@ -138,7 +138,20 @@ Public Class ClsInventario
 
     Public Function getDiferencias()
         Dim retorno As Object
-
+        ' Once the deposit's count is confirmed, every difference recorded for its products is
+        ' listed, and a product whose physical count differs from the system's with none recorded
+        ' gets a blank row of its own. An open count lists nothing.
+        Dim lista As New List(Of modEntities.inventario_diferencia)
+        If InventarioDeposito.id > 0 AndAlso InventarioDeposito.controlado > CDate("1900-01-01 00:00:00") Then
+            For Each p As modEntities.inventario_deposito_producto In InventarioDeposito.lst_InventarioDepositoProducto
+                If p.lst_InventarioDiferencia.Count > 0 Then
+                    lista.AddRange(p.lst_InventarioDiferencia)
+                ElseIf p.sistema <> p.fisico Then
+                    lista.Add(New modEntities.inventario_diferencia With {.InventarioDepositoProducto = p})
+                End If
+            Next
+        End If
+        retorno = New modEntities.SortList(Of modEntities.inventario_diferencia)(lista)
         Return retorno
     End Function
 

@@ -562,7 +562,7 @@ Public Class ClsProducto
                     ' Each product's property rows are attached here as a side effect, taken from
                     ' lst_PropiedadProducto, which FindPropiedadesProductos fills.
                     prod.lst_PropiedadProducto = lst_PropiedadProducto.FindAll(Function(x) x.producto_id = prod.id).ToList
-                    For Each pv In Me.lst_FiltroPropiedadValor
+                    For Each pv As propiedad_valor In Me.lst_FiltroPropiedadValor
                         If prod.lst_PropiedadProducto.Exists(Function(x) (pv.v_PropiedadNombre.Trim = "" OrElse x.vNombreProp.ToUpper.Contains(FuncUtiles.Sin_Acentos(pv.v_PropiedadNombre.ToUpper))) And (pv.nombre.Trim = "" OrElse x.valor.ToUpper.Contains(FuncUtiles.Sin_Acentos(pv.nombre.ToUpper)))) = False Then
                             lpBlack.Add(prod)
                             Exit For
@@ -1282,5 +1282,32 @@ Public Class ClsProducto
             End If
         End If
     End Sub
+    ''' <summary>
+    ''' Writes the product's price components that changed, through the caller's gettrn: a new one
+    ''' is inserted and a stored one whose importe differs is updated, its old value going to
+    ''' producto_calculo_historico first. Returns True when anything was written.
+    ''' </summary>
+    Public Function ActualizarProductosCalculos(prod As producto, fechaHora As Date) As Boolean
+        Dim guardados = EntidadBase.ListaSQL(Of producto_calculo)(getConn, "SELECT * FROM producto_calculo WHERE producto_id=@p0", prod.id)
+        Dim cambio As Boolean = False
+        For Each pc In prod.lstProductoCalculo
+            Dim anterior = guardados.Find(Function(g) g.id = pc.id)
+            If pc.id = 0 OrElse anterior Is Nothing Then
+                pc.producto_id = prod.id
+                pc.fechahora = fechaHora
+                pc.Insert(getConn, gettrn)
+                cambio = True
+            ElseIf anterior.importe <> pc.importe Then
+                Dim historico As New producto_calculo_historico With {.producto_id = anterior.producto_id, .tipo_producto_calculo_id = anterior.tipo_producto_calculo_id,
+                                                                       .importe = anterior.importe, .empresa_id = anterior.empresa_id, .moneda_id = anterior.moneda_id,
+                                                                       .fechahora = fechaHora}
+                historico.Insert(getConn, gettrn)
+                pc.fechahora = fechaHora
+                pc.Update(getConn, gettrn)
+                cambio = True
+            End If
+        Next
+        Return cambio
+    End Function
 #End Region
 End Class

@@ -6,11 +6,10 @@ Imports modEntities
 ''' property getters create an empty object or list on first read, so they never return Nothing.
 ''' </summary>
 Public Class ClsRemito
-    Inherits ClsMain
+    Inherits modStock.ClsRemito
 
 #Region "Atributos"
 
-    Private Property _Remito As remito
     Private Property _RemitoLinea As remito_linea
     Private Property _Factura As factura
     Private Property _Proveedor As proveedor
@@ -33,17 +32,6 @@ Public Class ClsRemito
 
 #Region "Propiedades"
 
-    Public Property Remito As remito
-        Get
-            If IsNothing(_Remito) Then
-                _Remito = New remito
-            End If
-            Return _Remito
-        End Get
-        Set(value As remito)
-            _Remito = value
-        End Set
-    End Property
     Public Property Proveedor As proveedor
         Get
             If IsNothing(_Proveedor) Then

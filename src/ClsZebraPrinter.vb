@@ -59,6 +59,109 @@ Public Class ClsZebraPrinter
     End Sub
 
     ''' <summary>
+    ''' One label per stock unit with its ID as the barcode, so that the unit can be scanned by
+    ''' its id. All the labels go to the label printer as one job.
+    ''' </summary>
+    Public Shared Sub ImprimirEtiquetaBelvitixIds(lstProductoStk As List(Of producto_stk))
+        If lstProductoStk Is Nothing OrElse lstProductoStk.Count = 0 Then Exit Sub
+        If VerificarImpresora() Then
+            SendStringToPrinter(My.Settings.ImpresoraEtiqueta, TextoEtiquetasIds(lstProductoStk))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The printer commands of the ID labels: for each unit its description (split after 40
+    ''' characters, quotes turned into apostrophes as in ImprimirEtiquetaBelvitix), its barcode
+    ''' text and its ID as a barcode, one copy each.
+    ''' </summary>
+    Public Shared Function TextoEtiquetasIds(lstProductoStk As List(Of producto_stk)) As String
+        Dim etiqueta As New System.Text.StringBuilder
+        For Each ps In lstProductoStk
+            Dim descripcion = If(ps.descripcion, "").Replace("""", "'")
+            etiqueta.Append("N" & vbCrLf)
+            If descripcion.Length <= 40 Then
+                etiqueta.Append("A95,30,0,1,1,1,N,""" & descripcion & """" & vbCrLf)
+            Else
+                etiqueta.Append("A95,30,0,1,1,1,N,""" & descripcion.Substring(0, 40) & """" & vbCrLf)
+                etiqueta.Append("A95,50,0,1,1,1,N,""" & descripcion.Substring(40) & """" & vbCrLf)
+            End If
+            etiqueta.Append("A95,70,0,1,1,1,N,""" & If(ps.cod_bar, "").Replace("""", "'") & """" & vbCrLf)
+            etiqueta.Append("B150,100,0,1,3,7,120,B,""" & ps.id & """" & vbCrLf)
+            etiqueta.Append("P1" & vbCrLf)
+        Next
+        Return etiqueta.ToString
+    End Function
+
+    ''' <summary>
+    ''' The lines printed on the label of a unit by a common printer: description, barcode, ID and
+    ''' price.
+    ''' </summary>
+    Public Shared Function LineasEtiqueta(ps As producto_stk) As List(Of String)
+        Return New List(Of String) From {If(ps.descripcion, ""), "Cód.: " & If(ps.cod_bar, ""), "ID: " & ps.id, "Precio: " & FormatCurrency(ps.vPrecioVta, 2)}
+    End Function
+
+    ''' <summary>
+    ''' Prints the labels of the units: with tipo COMUN through the printer driver of the label
+    ''' printer (one label after another down the page), with any other tipo as printer commands
+    ''' (the ID labels).
+    ''' </summary>
+    Public Shared Sub ImprimirEtiquetas(tipo As String, lstProductoStk As List(Of producto_stk))
+        If lstProductoStk Is Nothing OrElse lstProductoStk.Count = 0 Then Exit Sub
+        If tipo <> "COMUN" Then
+            ImprimirEtiquetaBelvitixIds(lstProductoStk)
+            Exit Sub
+        End If
+        If My.Settings.ImpresoraEtiqueta.Length = 0 AndAlso Not configurarImpresora("ImpresoraEtiqueta") Then Exit Sub
+        Dim pendientes As New Queue(Of producto_stk)(lstProductoStk)
+        Using doc As New PrintDocument
+            doc.PrinterSettings.PrinterName = My.Settings.ImpresoraEtiqueta
+            doc.DocumentName = "Etiquetas"
+            AddHandler doc.PrintPage, Sub(sender As Object, e As PrintPageEventArgs)
+                                          Using fuente As New Font("Arial", 9), fuenteId As New Font("Arial", 14, FontStyle.Bold)
+                                              Dim y As Single = e.MarginBounds.Top
+                                              While pendientes.Count > 0
+                                                  Dim lineas = LineasEtiqueta(pendientes.Peek)
+                                                  Dim alto = fuente.GetHeight(e.Graphics) * lineas.Count + fuenteId.GetHeight(e.Graphics)
+                                                  If y + alto > e.MarginBounds.Bottom AndAlso y > e.MarginBounds.Top Then Exit While
+                                                  pendientes.Dequeue()
+                                                  For Each l In lineas
+                                                      e.Graphics.DrawString(l, If(l.StartsWith("ID: "), fuenteId, fuente), Brushes.Black, e.MarginBounds.Left, y)
+                                                      y += If(l.StartsWith("ID: "), fuenteId, fuente).GetHeight(e.Graphics)
+                                                  Next
+                                                  y += fuente.GetHeight(e.Graphics)
+                                              End While
+                                          End Using
+                                          e.HasMorePages = pendientes.Count > 0
+                                      End Sub
+            doc.Print()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Lets the user choose the printer kept in the named setting (ImpresoraEtiqueta…) and saves
+    ''' it. False when the user cancels.
+    ''' </summary>
+    Public Shared Function configurarImpresora(nombreConfiguracion As String) As Boolean
+        Dim printerDlg As New PrintDialog()
+        With printerDlg
+            .AllowCurrentPage = False
+            .AllowSelection = False
+            .AllowSomePages = False
+            .AllowPrintToFile = False
+            .ShowHelp = False
+            .ShowNetwork = True
+            .UseEXDialog = True
+        End With
+        printerDlg.PrinterSettings.PrinterName = CStr(My.Settings.Item(nombreConfiguracion))
+        If printerDlg.ShowDialog() = DialogResult.OK Then
+            My.Settings.Item(nombreConfiguracion) = printerDlg.PrinterSettings.PrinterName
+            My.Settings.Save()
+            Return True
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
     ''' Without a configured printer the user is asked to choose one, and cancelling prints nothing.
     ''' Otherwise the defaults are sent once per run of the flag; the flag is set here but Save is
     ''' not called.

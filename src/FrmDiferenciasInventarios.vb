@@ -11,7 +11,7 @@ Public Class FrmDiferenciasInventarios
         dgvDiferencias.AutoGenerateColumns = False
         ' Desde is set before Hasta because setting Hasta can fire its ValueChanged handler, which
         ' loads counts using both dates.
-        dtpDesde.Value = Cls.get_FirstDay(ClsMain.FechaHoy.AddMonths(-3))
+        dtpDesde.Value = Cls.FirstDay(ClsMain.FechaHoy.AddMonths(-3))
         dtpHasta.Value = ClsMain.FechaHoy
         With cbxDepositos
             .ValueMember = "id"
@@ -78,6 +78,7 @@ Public Class FrmDiferenciasInventarios
     End Sub
     Private Sub btnExcel_Click(sender As Object, e As EventArgs) Handles btnExcel.Click
         If dgvDiferencias.RowCount = 0 Then Exit Sub
+        FuncUtiles.DataGridView2Excel(dgvDiferencias)
     End Sub
     Private Sub dgvDiferencias_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgvDiferencias.DataBindingComplete
         btnExcel.Enabled = dgvDiferencias.RowCount <> 0

@@ -107,7 +107,7 @@ Partial Public Class FrmGestionSucursal
     Private Sub btnReimprimirRepo_Click(sender As Object, e As EventArgs) Handles btnReimprimirRepo.Click
         If dgvReposiciones.CurrentRow IsNot Nothing Then
             ' A Nothing answer skips the report entirely.
-            Dim mostrarAgrupado = modStock.ClsRemito.PreguntarRemitoAgrupado()
+            Dim mostrarAgrupado = ClsRemito.PreguntarRemitoAgrupado()
             If mostrarAgrupado IsNot Nothing Then
                 With New FrmConsultaReports
                     Dim rp = New rptRemitoReposicion()
@@ -346,7 +346,7 @@ Partial Public Class FrmGestionSucursal
 
     Private Sub btnRemReimprimir_Click(sender As Object, e As EventArgs) Handles btnRemReimprimir.Click
         If dgvRemitos.CurrentRow IsNot Nothing Then
-            Dim mostrarAgrupado = modStock.ClsRemito.PreguntarRemitoAgrupado()
+            Dim mostrarAgrupado = ClsRemito.PreguntarRemitoAgrupado()
             If mostrarAgrupado IsNot Nothing Then
                 With New FrmConsultaReports
                     Dim rp = New rptRemitoReposicion()
@@ -371,7 +371,7 @@ Partial Public Class FrmGestionSucursal
     End Sub
 
     Private Sub btnAnularRemito_Click(sender As Object, e As EventArgs) Handles btnAnularRemito.Click
-        Dim cls_Stock = New modStock.ClsRemito
+        Dim cls_Stock = New ClsRemito
         ' Reached from cmsRemitos, which cancels opening when there is no current row.
         cls_Stock.Remito = dgvRemitos.CurrentRow.DataBoundItem
         If ClsPermisos.EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, "ANULAR_REMITO", True, "", "Creado dinamicamente, agregar descripcion") Then

@@ -18,7 +18,7 @@ Partial Public Class FrmGestionSucursal
     Private Sub btnEliminarRemito_Click(sender As Object, e As EventArgs) Handles btnEliminarRemito.Click
 
 
-        Dim objRemito As New modStock.ClsRemito
+        Dim objRemito As New ClsRemito
 
         objRemito.Remito = CType(dgvRemitos.CurrentRow.DataBoundItem, remito)
 

@@ -40,6 +40,13 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        ''' <summary>The brand (the name the product screens use for Marca).</summary>
+        Public ReadOnly Property MarKa As marca
+            Get
+                Return Marca
+            End Get
+        End Property
+
         Private _Rubro As rubro
         Public Property Rubro As rubro
             Get

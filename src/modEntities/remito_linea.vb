@@ -16,6 +16,8 @@ Namespace Global.modEntities
         Public Property deposito_destino_id As Integer
         Public Property cantidad As Decimal
         Public Property descripcion As String = ""
+        ''' <summary>The invoice line the goods were sold on, for the remitos of a sale.</summary>
+        Public Property factura_linea_id As Integer
 
 #Region "Relaciones"
         Private _Remito As remito
@@ -66,6 +68,13 @@ Namespace Global.modEntities
         End Property
 #End Region
 
+        ''' <summary>True when the line's remito was voided.</summary>
+        Public ReadOnly Property vEstaAnulada As Boolean
+            Get
+                Return remito_id > 0 AndAlso Remito.anulado
+            End Get
+        End Property
+
         ''' <summary>The barcode of the unit, or else of the product.</summary>
         Public ReadOnly Property cod_bar As String
             Get
@@ -96,7 +105,7 @@ Namespace Global.modEntities
         ''' </summary>
         Public Shared Function FillListByRemitoIdsAgrupado(ByVal remitoIds As List(Of Integer), Optional ByVal conn As MySqlConnection = Nothing) As List(Of remito_linea)
             Return ListaSQL(Of remito_linea)(conn, "SELECT MIN(id) AS id, remito_id, MIN(producto_stk_id) AS producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, " &
-                                             "SUM(cantidad) AS cantidad, MIN(descripcion) AS descripcion FROM remito_linea WHERE remito_id IN (@p0) " &
+                                             "SUM(cantidad) AS cantidad, MIN(descripcion) AS descripcion, MIN(factura_linea_id) AS factura_linea_id FROM remito_linea WHERE remito_id IN (@p0) " &
                                              "GROUP BY remito_id, producto_id, deposito_origen_id, deposito_destino_id ORDER BY remito_id, descripcion", remitoIds)
         End Function
     End Class
