@@ -30,5 +30,14 @@ Namespace Global.modEntities
                                         ByVal acceso As ClsEnumerados.Acceso, Optional ByVal categoria As String = "") As String
             Return GetValor(nombre, valorDefecto, descripcion, 0, acceso, categoria)
         End Function
+
+        ''' <summary>
+        ''' The initial search range of a screen's tab: from the stored number of days back to today.
+        ''' </summary>
+        Public Shared Sub GetBusquedaInicialDesdeHasta(ByRef desde As Date, ByRef hasta As Date, ByVal pestania As String)
+            Dim dias = CInt(GetValor("BUSQUEDA INICIAL DIAS " & pestania.ToUpper, "30", "Días hacia atrás que la pestaña " & pestania & " busca al abrirse", ClsEnumerados.Acceso.Usuario))
+            hasta = ClsMain.FechaHoy
+            desde = hasta.AddDays(-dias)
+        End Sub
     End Class
 End Namespace
