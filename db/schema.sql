@@ -10,6 +10,18 @@ CREATE TABLE rol (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100));
 CREATE TABLE parametro (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(150), valor TEXT, descripcion TEXT, sucursal_id INT DEFAULT 0, acceso INT, categoria VARCHAR(100), KEY (nombre));
 CREATE TABLE log (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, log TEXT, tabla VARCHAR(64), clave INT, log_categoria_id INT, usuario_id INT);
 CREATE TABLE log_categoria (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100));
+-- shared
+-- A user's password (clave: hex SHA-256) and whether it is active; a branch's locality and icon.
+ALTER TABLE usuario ADD COLUMN clave VARCHAR(64), ADD COLUMN activo TINYINT(1) DEFAULT 1;
+ALTER TABLE sucursal ADD COLUMN localidad_id INT, ADD COLUMN pic_icon LONGBLOB;
+CREATE TABLE usuario_rol (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, rol_id INT, KEY (usuario_id));
+CREATE TABLE permiso (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(150), descripcion TEXT, KEY (nombre));
+CREATE TABLE rol_permiso (id INT AUTO_INCREMENT PRIMARY KEY, rol_id INT, permiso_id INT, KEY (rol_id));
+CREATE TABLE usuario_autorizado (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, autorizado_id INT, permiso_id INT, fechahora DATETIME, observacion TEXT);
+CREATE TABLE usuario_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT);
+CREATE TABLE deposito_entidad (id INT AUTO_INCREMENT PRIMARY KEY, deposito_id INT, entidad_id INT, permiso INT, KEY (entidad_id));
+CREATE TABLE enumerado (id INT AUTO_INCREMENT PRIMARY KEY, lista VARCHAR(100), valor VARCHAR(255), orden INT, KEY (lista));
+CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_acobrar INT);
 
 -- clientes
 CREATE TABLE entidad (id INT AUTO_INCREMENT PRIMARY KEY, apellido VARCHAR(255), nombre VARCHAR(255), cuil VARCHAR(255), tipo_documento VARCHAR(255), nro_documento BIGINT, sexo VARCHAR(255), estado_civil VARCHAR(255), fecha_nacimiento DATETIME, domicilio VARCHAR(255), localidad_id INT, mail VARCHAR(255), iva VARCHAR(255), observacion TEXT, foto LONGBLOB, baja TINYINT(1), KEY (localidad_id));
@@ -59,7 +71,6 @@ CREATE TABLE proceso (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), co
 CREATE TABLE libro_diario (id INT AUTO_INCREMENT PRIMARY KEY, proceso_id INT, cuenta_id INT, entidad_id INT, sucursal_id INT, moneda_id INT, debe DECIMAL(18,4), haber DECIMAL(18,4), vencimiento DATETIME, comprobante VARCHAR(255), cuota INT, cuotas INT, conciliado TINYINT(1), reg_real INT, factura_origen_sub_id INT, KEY (entidad_id, cuenta_id, comprobante, cuota), KEY (proceso_id), KEY (cuenta_id, vencimiento));
 CREATE TABLE recibo (id INT AUTO_INCREMENT PRIMARY KEY, nro_recibo VARCHAR(255), proceso_id INT, cliente_id INT, sucursal_id INT, usuario_id INT, pto_vta_id INT, fechahora DATETIME, tipo VARCHAR(255), tipo_recibo VARCHAR(255), conciliado TINYINT(1), observaciones TEXT, anulado TINYINT(1));
 CREATE TABLE recibo_linea (id INT AUTO_INCREMENT PRIMARY KEY, recibo_id INT, cuenta_id INT, comprobante VARCHAR(255), cuota INT, vencimiento DATETIME, importe DECIMAL(18,4));
-CREATE TABLE cheque (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, banco VARCHAR(255), nro_cheque VARCHAR(255), fecha_emision DATETIME, vencimiento DATETIME, importe DECIMAL(18,4), pertenece VARCHAR(255));
 CREATE TABLE cheque_movimiento (id INT AUTO_INCREMENT PRIMARY KEY, cheque_id INT, movimiento_estado_id INT, sucursal_id INT, pago_id INT, pago_prov_id INT, libro_diario_id INT, fechahora DATETIME);
 CREATE TABLE lote (id INT AUTO_INCREMENT PRIMARY KEY, nro_lote INT, fecha DATETIME, tarjeta_cobro_id INT, sucursal_id INT);
 CREATE TABLE cuenta_digital (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, cuenta_id INT, fecha_alta DATETIME);
@@ -74,3 +85,76 @@ CREATE TABLE orden_pago (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(25
 -- the card issuer's sheets that ClsRendiciones.CargarTablaMigracion reads with its own SQL
 CREATE TABLE tarjetaclientes (id INT AUTO_INCREMENT PRIMARY KEY, DNI VARCHAR(255), Folio VARCHAR(255));
 CREATE TABLE tarjetavisa (id INT AUTO_INCREMENT PRIMARY KEY, IDUSER VARCHAR(255), DatoOpcional INT, DatoOpcional2 INT, NroTarjeta VARCHAR(255), Importe DECIMAL(18,4), Aplicado VARCHAR(255), Observaciones VARCHAR(255));
+-- ventas
+CREATE TABLE factura (id INT AUTO_INCREMENT PRIMARY KEY, tipo_factura VARCHAR(255), tipo VARCHAR(255), nro_factura VARCHAR(255), fecha DATETIME, vencimiento DATETIME, entidad_id INT, sucursal_id INT, usuario_id INT, pto_vta_id INT, proceso_id INT, prefactura_id INT, comunicacion_linea_id INT, fiscal_lote_id INT, conciliado TINYINT(1), anulado TINYINT(1), observacion TEXT, ticket_proforma VARCHAR(255), fe_request TEXT, fe_response TEXT, KEY (entidad_id), KEY (nro_factura), KEY (proceso_id), KEY (prefactura_id));
+CREATE TABLE factura_linea (id INT AUTO_INCREMENT PRIMARY KEY, factura_id INT, producto_id INT, producto_stk_id INT, servicio_id INT, orden_id INT, promocion_linea_id INT, prefactura_linea_id INT, gasto_tipo_id INT, combo_id INT, deposito_id INT, moneda_id INT, cantidad DECIMAL(18,4), precio DECIMAL(18,4), bonificacion DECIMAL(18,4), iva DECIMAL(18,4), interes DECIMAL(18,4), suntuario DECIMAL(18,4), cod_bar VARCHAR(255), descripcion VARCHAR(255), KEY (factura_id), KEY (producto_stk_id));
+CREATE TABLE factura_impuesto (id INT AUTO_INCREMENT PRIMARY KEY, factura_id INT, nombre VARCHAR(255), alicuota DECIMAL(18,4), base_imponible DECIMAL(18,4), importe DECIMAL(18,4), KEY (factura_id));
+CREATE TABLE fiscal_lote (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT, fechahora DATETIME, cerrado TINYINT(1));
+CREATE TABLE forma_pago (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tipo VARCHAR(255), aplicable VARCHAR(255), moneda_id INT, cuenta_id INT, orden INT, operacion_conciliada VARCHAR(255));
+CREATE TABLE forma_pago_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, forma_pago_id INT, sucursal_id INT, KEY (forma_pago_id));
+CREATE TABLE moneda (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), simbolo VARCHAR(255), cotizacion DECIMAL(18,4));
+CREATE TABLE pto_vta (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), nro INT, sucursal_id INT, conciliado TINYINT(1));
+CREATE TABLE pago (id INT AUTO_INCREMENT PRIMARY KEY, factura_id INT, recibo_id INT, proceso_id INT, forma_pago_id INT, importe DECIMAL(18,4), anulado TINYINT(1), vuelto TINYINT(1), fechahora DATETIME, KEY (factura_id), KEY (recibo_id));
+CREATE TABLE pago_tarjeta (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, pago_tarjeta_id INT, lote_id INT, lote INT, cupon INT, cuotas INT, fecha DATETIME, vencimiento DATETIME, conciliado TINYINT(1), controlado TINYINT(1), porcentaje_comercio DECIMAL(18,4), porcentaje_banco DECIMAL(18,4), porcentaje_tarjeta DECIMAL(18,4), tope_cliente DECIMAL(18,4), tarjeta_cobro_id INT, tarjeta_banco_id INT, tarjeta_promocion_id INT, KEY (pago_id), KEY (lote_id));
+CREATE TABLE pago_ctacte (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, cuotas INT, interes DECIMAL(18,4), vencimiento DATETIME, comprobante VARCHAR(255), KEY (pago_id));
+CREATE TABLE pago_cuenta (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, fechahora DATETIME, nro_referencia VARCHAR(255), KEY (pago_id));
+CREATE TABLE pago_retencion (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, retencion_id INT, nro_retencion VARCHAR(255), importe_neto DECIMAL(18,4), KEY (pago_id));
+CREATE TABLE retencion (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), cuenta_id INT);
+CREATE TABLE billete (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, denominacion DECIMAL(18,4), numero VARCHAR(255), KEY (pago_id));
+CREATE TABLE prepago_tarjeta (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, lote_id INT, lote INT, cupon INT, cuotas INT, fecha DATETIME, vencimiento DATETIME, conciliado TINYINT(1), controlado TINYINT(1), porcentaje_comercio DECIMAL(18,4), porcentaje_banco DECIMAL(18,4), porcentaje_tarjeta DECIMAL(18,4), tope_cliente DECIMAL(18,4), tarjeta_cobro_id INT, tarjeta_banco_id INT, tarjeta_promocion_id INT, KEY (pago_id));
+CREATE TABLE prepago_ctacte (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, cuotas INT, interes DECIMAL(18,4), vencimiento DATETIME, KEY (pago_id));
+CREATE TABLE precheque (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, pago_prov_id INT, banco VARCHAR(255), nro_cheque VARCHAR(255), pertenece VARCHAR(255), fecha_emision DATETIME, vencimiento DATETIME, importe DECIMAL(18,4), KEY (pago_id));
+CREATE TABLE prefactura (id INT AUTO_INCREMENT PRIMARY KEY, nro_prefactura VARCHAR(255), tipo_factura VARCHAR(255), fecha DATETIME, entidad_id INT, sucursal_id INT, usuario_id INT, usuario_registra_id INT, comunicacion_linea_id INT, factura_id INT, ticket_proforma VARCHAR(255), observaciones TEXT, baja TINYINT(1), anulada TINYINT(1), conciliado TINYINT(1), KEY (entidad_id));
+CREATE TABLE prefactura_linea (id INT AUTO_INCREMENT PRIMARY KEY, prefactura_id INT, producto_id INT, producto_stk_id INT, servicio_id INT, orden_id INT, promocion_linea_id INT, deposito_id INT, orden_entrega_linea_id INT, cantidad DECIMAL(18,4), precio DECIMAL(18,4), bonificacion DECIMAL(18,4), iva DECIMAL(18,4), suntuario DECIMAL(18,4), cod_bar VARCHAR(255), descripcion VARCHAR(255), KEY (prefactura_id));
+CREATE TABLE prefactura_pago (id INT AUTO_INCREMENT PRIMARY KEY, prefactura_id INT, forma_pago_id INT, importe DECIMAL(18,4), anulado TINYINT(1), KEY (prefactura_id));
+CREATE TABLE prefactura_impuesto (id INT AUTO_INCREMENT PRIMARY KEY, prefactura_id INT, nombre VARCHAR(255), alicuota DECIMAL(18,4), base_imponible DECIMAL(18,4), importe DECIMAL(18,4), KEY (prefactura_id));
+CREATE TABLE presupuesto (id INT AUTO_INCREMENT PRIMARY KEY, nro_presupuesto VARCHAR(255), fecha DATETIME, vencimiento DATETIME, entidad_id INT, sucursal_id INT, usuario_id INT, observaciones TEXT);
+CREATE TABLE presupuesto_linea (id INT AUTO_INCREMENT PRIMARY KEY, presupuesto_id INT, producto_id INT, cantidad DECIMAL(18,4), precio DECIMAL(18,4), descuento DECIMAL(18,4), descripcion VARCHAR(255), KEY (presupuesto_id));
+CREATE TABLE orden (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), fecha DATETIME, entidad_id INT, sucursal_id INT, recibo_id INT, facturada TINYINT(1), estado VARCHAR(255), observaciones TEXT);
+CREATE TABLE orden_linea (id INT AUTO_INCREMENT PRIMARY KEY, orden_id INT, producto_id INT, comunicacion_linea_id INT, descripcion VARCHAR(255), cantidad DECIMAL(18,4), precio DECIMAL(18,4), KEY (orden_id));
+CREATE TABLE orden_entrega (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), nro_factura VARCHAR(255), entidad_id INT, usuario_id INT, sucursal_id INT, fechahora DATETIME, fecha_entrega DATETIME, tipo VARCHAR(255), estado VARCHAR(255), cerrada TINYINT(1), anulada DATETIME, observaciones TEXT, KEY (entidad_id));
+CREATE TABLE orden_entrega_linea (id INT AUTO_INCREMENT PRIMARY KEY, orden_entrega_id INT, factura_linea_id INT, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4), cod_bar VARCHAR(255), descripcion VARCHAR(255), tipo_entrega VARCHAR(255), fecha_entrega DATETIME, anulada DATETIME, KEY (orden_entrega_id), KEY (factura_linea_id));
+CREATE TABLE orden_entrega_retiro_linea (id INT AUTO_INCREMENT PRIMARY KEY, orden_entrega_linea_id INT, deposito_id INT, usuario_id INT, remito_id INT, cantidad DECIMAL(18,4), fechahora DATETIME, anulada DATETIME, KEY (orden_entrega_linea_id));
+CREATE TABLE preorden_entrega_linea (id INT AUTO_INCREMENT PRIMARY KEY, prefactura_linea_id INT, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4), cod_bar VARCHAR(255), descripcion VARCHAR(255), tipo_entrega VARCHAR(255), KEY (prefactura_linea_id));
+CREATE TABLE servicio (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), detalle TEXT, tipo VARCHAR(255), importe DECIMAL(18,4), iva DECIMAL(18,4), cuenta_id INT, observacion TEXT, conciliado TINYINT(1), activo TINYINT(1));
+CREATE TABLE planes_financiacion (id INT AUTO_INCREMENT PRIMARY KEY, empresa_id INT, nombre VARCHAR(255), cuota INT, interes DECIMAL(18,4));
+CREATE TABLE contrato (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, producto_id INT, nro_contrato VARCHAR(255), descripcion VARCHAR(255), fecha_inicio DATETIME, fecha_fin DATETIME, importe_mensual DECIMAL(18,4), baja TINYINT(1), observaciones TEXT, KEY (entidad_id));
+CREATE TABLE cred_deb (id INT AUTO_INCREMENT PRIMARY KEY, factura_linea_id INT, cred_deb_linea_id INT, observaciones TEXT, KEY (factura_linea_id), KEY (cred_deb_linea_id));
+CREATE TABLE orden_compra (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), proveedor_id INT, sucursal_id INT, usuario_id INT, fecha DATETIME, importe DECIMAL(18,4), estado VARCHAR(255), usuario_autoriza_id INT, fecha_autorizacion DATETIME, observacion TEXT);
+-- stock
+CREATE TABLE deposito (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), descripcion VARCHAR(255), sector_id INT, nro_deposito VARCHAR(255));
+CREATE TABLE sector (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tipo VARCHAR(255), sucursal_id INT);
+CREATE TABLE movimiento_estado (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), efecto VARCHAR(255));
+CREATE TABLE tipo_producto_calculo (id INT AUTO_INCREMENT PRIMARY KEY, tipo VARCHAR(255), descripcion VARCHAR(255), orden INT);
+CREATE TABLE movimiento (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, estado VARCHAR(255), producto_stk_id INT, deposito_id INT, usuario_id INT, factura_id INT, prefactura_id INT, remito_id INT, orden_linea_id INT, propio TINYINT(1), KEY (producto_stk_id, fechahora), KEY (remito_id));
+CREATE TABLE producto_stk (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, descripcion VARCHAR(255), marca_id INT, cod_bar VARCHAR(255), cod_bar_proveedor VARCHAR(255), detalles VARCHAR(255), stockminimo INT, garantia INT, rubro_id INT, proveedor_id INT, precio DECIMAL(18,4), costo DECIMAL(18,4), utilidad DECIMAL(18,4), vendido TINYINT(1), cantidad INT, fecha_hora DATETIME, KEY (producto_id));
+CREATE TABLE producto (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), marca_id INT, cod_bar VARCHAR(255), cod_bar_proveedor VARCHAR(255), detalles VARCHAR(255), stockminimo INT, garantia INT, rubro_id INT, padre_producto_id INT, proveedor_id INT, es_producto_stk TINYINT(1), es_combo TINYINT(1), baja DATETIME);
+CREATE TABLE producto_calculo (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, tipo_producto_calculo_id INT, importe DECIMAL(18,4), empresa_id INT, moneda_id INT, fechahora DATETIME, KEY (producto_id));
+CREATE TABLE producto_calculo_historico (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, tipo_producto_calculo_id INT, importe DECIMAL(18,4), empresa_id INT, moneda_id INT, fechahora DATETIME);
+CREATE TABLE producto_cantidad (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4));
+CREATE TABLE movimiento_cantidad (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, producto_id INT, deposito_id INT, cantidad DECIMAL(18,4), usuario_id INT);
+CREATE TABLE movimiento_comprobante (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, movimiento_estado_id INT, pago_tarjeta_id INT, proceso_id INT, sucursal_id INT, usuario_id INT);
+CREATE TABLE error_stock (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255));
+CREATE TABLE promocion (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), desde DATETIME, hasta DATETIME, empresa_id INT, cliente_categoria_id INT);
+CREATE TABLE promocion_linea (id INT AUTO_INCREMENT PRIMARY KEY, promocion_id INT, producto_id INT, rubro_id INT, entidad_id INT, descripcion VARCHAR(255), tipo VARCHAR(255), descuento DECIMAL(18,4), tope DECIMAL(18,4), acumulativo TINYINT(1), autorizar TINYINT(1), orden INT, KEY (producto_id));
+CREATE TABLE rubro (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), rubro_padre_id INT);
+CREATE TABLE marca (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255));
+CREATE TABLE material (id INT AUTO_INCREMENT PRIMARY KEY, material VARCHAR(255), costo DECIMAL(18,4), moneda_id INT);
+CREATE TABLE material_utilidad (id INT AUTO_INCREMENT PRIMARY KEY, material_id INT, desde DECIMAL(18,4), hasta DECIMAL(18,4), utilidad DECIMAL(18,4));
+CREATE TABLE costo_material (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, material_id INT, cantidad DECIMAL(18,4), costo DECIMAL(18,4));
+CREATE TABLE propiedad (id INT AUTO_INCREMENT PRIMARY KEY, rubro_id INT, nombre VARCHAR(255), tipo VARCHAR(255), pertenece VARCHAR(255), codifica TINYINT(1), orden INT);
+CREATE TABLE propiedad_valor (id INT AUTO_INCREMENT PRIMARY KEY, propiedad_id INT, nombre VARCHAR(255), codigo VARCHAR(255));
+CREATE TABLE propiedad_producto (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, propiedad_valor_id INT, valor VARCHAR(255));
+CREATE TABLE propiedad_producto_stk (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, propiedad_id INT, valor VARCHAR(255), fecha_hora DATETIME);
+CREATE TABLE remito (id INT AUTO_INCREMENT PRIMARY KEY, num_remito VARCHAR(255), fechahora DATETIME, entregado DATETIME, anulado TINYINT(1), usuario_id INT, observaciones VARCHAR(255), sucursal_origen_id INT, sucursal_destino_id INT, entidad_origen_id INT, entidad_destino_id INT, cliente_sucursal_id INT, factura_id INT, pto_vta_id INT);
+CREATE TABLE remito_linea (id INT AUTO_INCREMENT PRIMARY KEY, remito_id INT, producto_stk_id INT, producto_id INT, deposito_origen_id INT, deposito_destino_id INT, cantidad DECIMAL(18,4), descripcion VARCHAR(255), factura_linea_id INT, KEY (remito_id));
+CREATE TABLE inventario (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_id INT, tipo VARCHAR(255));
+CREATE TABLE inventario_deposito (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, usuario_id INT, controlado DATETIME, registrado INT);
+CREATE TABLE inventario_deposito_producto (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, sistema INT, fisico INT);
+CREATE TABLE inventario_diferencia (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, error_stock_id INT, usuario_diferencia_id INT, usuario_correccion_id INT, fechahora DATETIME, situacion VARCHAR(255), solucion VARCHAR(255));
+CREATE TABLE hoja_ruta (id INT AUTO_INCREMENT PRIMARY KEY, nro INT, fechahora DATETIME, fecha_entrega DATETIME, despachada DATETIME, liquidada DATETIME, sucursal_id INT, usuario_id INT, vehiculo VARCHAR(255), chofer VARCHAR(255));
+CREATE TABLE hoja_ruta_comprobante (id INT AUTO_INCREMENT PRIMARY KEY, hoja_ruta_id INT, remito_id INT);
+CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_origen_id INT, sucursal_destino_id INT, usuario_id INT, estado VARCHAR(255), observaciones VARCHAR(255));
+CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
+-- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
+CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));

@@ -5,6 +5,93 @@ INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Di
 INSERT INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (1, 'Casa Central', 1, 1, 0);
 INSERT INTO rol (id, nombre) VALUES (1, 'ADMINISTRADOR');
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1, 'admin', 'Ana', 'Gómez', 0, 1);
+-- shared
+-- The administrator signs in to authorise as admin / admin, works in the branch and has every
+-- role: ADMINISTRADOR holds every permission the code checks; the others carry the screen
+-- groups (adicional PERMISOS) and mark the salesperson.
+UPDATE usuario SET clave = SHA2('admin', 256), activo = 1 WHERE id = 1;
+INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (1, 1);
+INSERT INTO rol (id, nombre) VALUES (2, 'FACTURACION'), (3, 'FACTURACION PRUEBA'), (4, 'NOTAS DE CREDITO'),
+  (5, 'NOTAS DE CREDITO CONCILIADAS'), (6, 'NOTAS DE DEBITO CONCILIADAS'), (7, 'NOTAS DE CREDITO CONCILIADAS PRUEBA'),
+  (8, 'NOTAS DE DEBITO CONCILIADAS PRUEBA'), (9, 'VENDEDOR');
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('rol', 2, 'PERMISOS', 'FACTURA'), ('rol', 3, 'PERMISOS', 'FACTURA PRUEBA'),
+  ('rol', 4, 'PERMISOS', 'NC'), ('rol', 5, 'PERMISOS', 'NC CONC'), ('rol', 6, 'PERMISOS', 'ND CONC'), ('rol', 7, 'PERMISOS', 'NC CONC PRUEBA'),
+  ('rol', 8, 'PERMISOS', 'ND CONC PRUEBA'), ('rol', 9, 'PERMISOS', 'VENDEDOR'), ('rol', 9, 'es_vendedor', '1');
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1, 1), (1, 2), (1, 3), (1, 4), (1, 5), (1, 6), (1, 7), (1, 8), (1, 9);
+INSERT INTO permiso (nombre, descripcion) VALUES
+  ('ALTA CLIENTE DNI REPETIDO', 'Dar de alta un cliente con un DNI ya registrado'),
+  ('ANULAR PREFACTURA', 'Anular una prefactura'),
+  ('ANULAR_RECIBO', 'Anular un recibo'),
+  ('ANULAR_REMITO', 'Anular un remito'),
+  ('BLOQUEAR CLIENTE', 'Bloquear un cliente a partir de una fecha'),
+  ('CAMBIAR ID PRODUCTO EN FACTURA', 'Cambiar las unidades de stock de una línea de factura'),
+  ('CARGAR_CUENTA_BANCARIA', 'Cargar cuentas bancarias de un cliente'),
+  ('ELIMINAR FACTURA', 'Eliminar una factura'),
+  ('ELIMINAR_RECIBO', 'Eliminar un recibo'),
+  ('ELIMINAR_REMITO', 'Eliminar un remito'),
+  ('EXPORTAR_EXCEL_FACTURA_VENTA', 'Permite exportar a Excel las facturas de ventas registradas'),
+  ('EXPORTAR_EXCEL_RECIBOS', 'Permite exportar a Excel los recibos con su forma de pagos registrados'),
+  ('GUARDAR TELEFONOS REPETIDOS', 'Guardar un teléfono que ya tiene otro cliente'),
+  ('Imprimir Facturas Preimpresas', 'Imprimir facturas en formularios preimpresos'),
+  ('MODIFICAR CATEGORIA CLIENTE', 'Cambiar la categoría de un cliente'),
+  ('MODIFICAR CUOTAS CLIENTE', 'Modificar las cuotas de un cliente'),
+  ('MODIFICAR FECHA FACTURA VENTA', 'Cambiar la fecha de una factura de venta'),
+  ('MODIFICAR NRO FACTURA VENTA', 'Cambiar el número de una factura de venta'),
+  ('MODIFICAR OBSERVACIÓN FACTURA VENTA', 'Cambiar la observación de una factura de venta'),
+  ('MODIFICAR PAGOS FACTURA VENTA', 'Permite modificar los pagos de una factura de venta'),
+  ('MODIFICAR PRECIO NC', 'Cambiar el precio de una línea de nota de crédito'),
+  ('MODIFICAR TIPO FACTURA VENTA', 'Cambiar el tipo de una factura de venta'),
+  ('MODIFICAR TITULARIDAD CLIENTE', 'Cambiar el nombre y el apellido de un cliente'),
+  ('MODIFICAR_CONVENIO', 'Cambiar el convenio de una factura'),
+  ('MODIFICAR_LEGAJO', 'Cambiar el legajo de una factura'),
+  ('MODIFICAR_NROTARJETA', 'Cambiar el número de tarjeta de un pago'),
+  ('MODIFICAR_PRECIO_FACTURA', 'Cambiar el precio de una línea de factura'),
+  ('MODIFICAR_VENDEDOR_FACTURA_VENTA', 'Permite modificar vendedor a una factura venta registrada'),
+  ('REPORTE ASIENTO CONTABLE', 'Habilita a ver el asiento contable de una operación.'),
+  ('REVERTIR CUOTA DEBITADA', 'Revertir cuotas debitadas de una factura'),
+  ('UNIFICAR CONVENIO', 'Unificar los convenios de un cliente'),
+  ('UNLOCK_SUC', 'Cambiar la sucursal de un cliente'),
+  ('UNLOCK_VENDEDOR', 'Cambiar el vendedor de un cliente'),
+  ('VER ANTICIPO GESTION PROVEEDOR', 'Ver los anticipos en la gestión de proveedores'),
+  ('VER CTA CTE GESTION PROVEEDOR', 'Ver la cuenta corriente en la gestión de proveedores'),
+  ('VER_COSTOS_PRODUCTO_STK', 'Ver los costos de los productos en stock'),
+  ('DlgEntidad', 'Abrir la ventana DlgEntidad'), ('DlgFuente', 'Abrir la ventana DlgFuente'),
+  ('DlgMovimiento', 'Abrir la ventana DlgMovimiento'), ('DlgProductoStkDeposito', 'Abrir la ventana DlgProductoStkDeposito'),
+  ('DlgProductoStkDetalle', 'Abrir la ventana DlgProductoStkDetalle'), ('DlgPromocion', 'Abrir la ventana DlgPromocion'),
+  ('DlgProveedor', 'Abrir la ventana DlgProveedor'), ('DlgVendedor', 'Abrir la ventana DlgVendedor'),
+  ('FrmAdministradorTareas', 'Abrir la ventana FrmAdministradorTareas'), ('FrmAdmOrdenesEntega', 'Abrir la ventana FrmAdmOrdenesEntega'),
+  ('FrmAdmRemitosCliente', 'Abrir la ventana FrmAdmRemitosCliente'), ('FrmAdmTareasBelvitix', 'Abrir la ventana FrmAdmTareasBelvitix'),
+  ('FrmAsociado', 'Abrir la ventana FrmAsociado'), ('FrmAutorizarOrdenesCompraNuevo', 'Abrir la ventana FrmAutorizarOrdenesCompraNuevo'),
+  ('FrmCobranzas', 'Abrir la ventana FrmCobranzas'), ('FrmContrato', 'Abrir la ventana FrmContrato'),
+  ('FrmConvenio', 'Abrir la ventana FrmConvenio'), ('FrmCuentaProveedor', 'Abrir la ventana FrmCuentaProveedor'),
+  ('FrmDevengamientos', 'Abrir la ventana FrmDevengamientos'), ('FrmDiferenciasInventarios', 'Abrir la ventana FrmDiferenciasInventarios'),
+  ('FrmEntidadRelacion', 'Abrir la ventana FrmEntidadRelacion'), ('FrmEnvioRecepcionBco', 'Abrir la ventana FrmEnvioRecepcionBco'),
+  ('FrmFacturaCliente', 'Abrir la ventana FrmFacturaCliente'), ('FrmFacturaExistencia', 'Abrir la ventana FrmFacturaExistencia'),
+  ('FrmFacturasCompra', 'Abrir la ventana FrmFacturasCompra'), ('FrmGestionCliente', 'Abrir la ventana FrmGestionCliente'),
+  ('FrmGestionProveedor', 'Abrir la ventana FrmGestionProveedor'), ('FrmGestionSucursal', 'Abrir la ventana FrmGestionSucursal'),
+  ('FrmImportarPreciosExcel', 'Abrir la ventana FrmImportarPreciosExcel'), ('FrmIngresar', 'Abrir la ventana FrmIngresar'),
+  ('FrmNotaCD', 'Abrir la ventana FrmNotaCD'), ('FrmNotaCDBelvitix', 'Abrir la ventana FrmNotaCDBelvitix'),
+  ('FrmNotificaciones', 'Abrir la ventana FrmNotificaciones'), ('FrmOrdenesDePago', 'Abrir la ventana FrmOrdenesDePago'),
+  ('FrmPagoComisiones', 'Abrir la ventana FrmPagoComisiones'), ('FrmPago', 'Abrir la ventana FrmPago'),
+  ('FrmPrefacturaCliente', 'Abrir la ventana FrmPrefacturaCliente'), ('FrmProcesoEcom', 'Abrir la ventana FrmProcesoEcom'),
+  ('FrmRemitoCantidad', 'Abrir la ventana FrmRemitoCantidad'), ('FrmRemitosProveedor', 'Abrir la ventana FrmRemitosProveedor'),
+  ('FrmRendiciones', 'Abrir la ventana FrmRendiciones'), ('FrmReportes', 'Abrir la ventana FrmReportes'),
+  ('FrmReposicion', 'Abrir la ventana FrmReposicion'), ('FrmServicios', 'Abrir la ventana FrmServicios'),
+  ('FrmVehiculosWS', 'Abrir la ventana FrmVehiculosWS');
+INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso;
+INSERT INTO enumerado (lista, valor, orden) VALUES
+  ('CONDICION_IVA', 'CONSUMIDOR FINAL', 1), ('CONDICION_IVA', 'RESPONSABLE INSCRIPTO', 2), ('CONDICION_IVA', 'MONOTRIBUTISTA', 3), ('CONDICION_IVA', 'EXENTO', 4),
+  ('RELACION', 'CONYUGE', 1), ('RELACION', 'PADRE', 2), ('RELACION', 'MADRE', 3), ('RELACION', 'HIJO/A', 4), ('RELACION', 'HERMANO/A', 5), ('RELACION', 'GARANTE', 6), ('RELACION', 'OTRO', 7),
+  ('SEXO', 'MASCULINO', 1), ('SEXO', 'FEMENINO', 2),
+  ('TIPO_DOC', 'D.N.I.', 1), ('TIPO_DOC', 'C.U.I.L.', 2), ('TIPO_DOC', 'L.E.', 3), ('TIPO_DOC', 'L.C.', 4), ('TIPO_DOC', 'Pasaporte', 5),
+  ('ESTADO_CIVIL', 'SOLTERO/A', 1), ('ESTADO_CIVIL', 'CASADO/A', 2), ('ESTADO_CIVIL', 'DIVORCIADO/A', 3), ('ESTADO_CIVIL', 'VIUDO/A', 4), ('ESTADO_CIVIL', 'CONVIVIENTE', 5),
+  ('INGESTA_ALIMENTARIA_ACTUAL', 'NORMAL', 1), ('INGESTA_ALIMENTARIA_ACTUAL', 'HIPOCALORICA', 2), ('INGESTA_ALIMENTARIA_ACTUAL', 'HIPERCALORICA', 3), ('INGESTA_ALIMENTARIA_ACTUAL', 'VEGETARIANA', 4),
+  ('ESTADO_PROPIEDAD', 'Propia', 1), ('ESTADO_PROPIEDAD', 'Alquilada', 2), ('ESTADO_PROPIEDAD', 'Familiar', 3), ('ESTADO_PROPIEDAD', 'Otros', 4),
+  ('PAGO_PROPIEDAD', 'Pagada', 1), ('PAGO_PROPIEDAD', 'Hipotecada', 2), ('PAGO_PROPIEDAD', 'En cuotas', 3),
+  ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
+  ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
+  ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);
 
 -- clientes
 INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');
@@ -51,3 +138,152 @@ INSERT INTO tarea (entidad_id, comunicacion_linea_id, tarea_categoria_id, descri
   (1001, 1, 1, 'Llamar al cliente Fernández María Laura para constatar datos de la pre venta.', 'INICIADA', NOW() - INTERVAL 3 DAY, NOW() - INTERVAL 1 DAY, NOW() - INTERVAL 3 DAY, '(362) 4551234', 1, 1),
   (1001, 1, 1, 'Confirmar domicilio de entrega con el cliente.', 'PROCESANDO', NOW() - INTERVAL 2 DAY, NOW() + INTERVAL 2 DAY, NOW() - INTERVAL 2 DAY, '(362) 4423344', 1, 1),
   (1002, 2, 1, 'Reverificar prefactura del cliente Benítez Carlos Alberto.', 'FINALIZADA', NOW() - INTERVAL 20 DAY, NOW() - INTERVAL 18 DAY, NOW() - INTERVAL 20 DAY, '(362) 4667788', 1, 1);
+-- ventas
+-- Currencies, payment forms (the adicional "comprobante" says on which voucher each is
+-- offered), points of sale (the invoice screen finds its point of sale by the name
+-- "TIPO_FACTURA=<letter>"), services, financing plans and the sales parametros.
+INSERT INTO moneda (id, nombre, simbolo, cotizacion) VALUES (1, 'PESO', '$', 1), (2, 'DOLAR', 'U$S', 1000);
+INSERT IGNORE INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES
+ (11190001, 'CONVERSION DE MONEDA', 11110000, 1, 0, 0),
+ (41100004, 'INTERESES POR FINANCIACION', 41000000, 1, 0, 0);
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (1, 'EFECTIVO', 'EFECTIVO', 'CLIENTE', 1, 11110001, 1, ''),
+ (2, 'CUENTA CORRIENTE', 'CTA CTE', 'CLIENTE', 1, 11410004, 2, ''),
+ (3, 'TARJETA', 'TARJETA', 'CLIENTE', 1, 11140001, 3, 'SI'),
+ (4, 'CHEQUE', 'CHEQUE TERCERO', 'CLIENTE', 1, 11130001, 4, ''),
+ (5, 'DOLARES', 'EFECTIVO', 'CLIENTE', 2, 11110002, 5, ''),
+ (6, 'MERCADOPAGO QR', 'MERCADOPAGO QR', 'CLIENTE', 1, 11120001, 6, 'SI'),
+ (7, 'PAGOTIC', 'PAGOTIC', 'CLIENTE', 1, 11120001, 7, 'SI'),
+ (8, 'ANTICIPO', 'ANTICIPO', 'CLIENTE', 1, 21410001, 8, ''),
+ (9, 'ANTICIPO PROVEEDOR', 'ANTICIPO', 'PROVEEDOR', 1, 11510001, 9, ''),
+ (10, 'CONVENIO NARANJA', 'CTA CTE', 'CLIENTE', 1, 11410029, 10, ''),
+ (11, 'EFECTIVO', 'EFECTIVO', 'CLIENTE', 1, 11110001, 1, ''),
+ (12, 'CUENTA CORRIENTE', 'CTA CTE', 'CLIENTE', 1, 11410004, 2, ''),
+ (13, 'CUENTA CORRIENTE', 'CTA CTE', 'CLIENTE', 1, 11410004, 2, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (1, 1), (2, 1), (3, 1), (4, 1), (5, 1), (6, 1), (7, 1), (8, 1), (9, 1), (10, 1), (11, 1), (12, 1), (13, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('forma_pago', 1, 'comprobante', 'FACTURA'), ('forma_pago', 2, 'comprobante', 'FACTURA'), ('forma_pago', 3, 'comprobante', 'FACTURA'),
+ ('forma_pago', 4, 'comprobante', 'FACTURA'), ('forma_pago', 5, 'comprobante', 'FACTURA'), ('forma_pago', 6, 'comprobante', 'FACTURA'),
+ ('forma_pago', 7, 'comprobante', 'FACTURA'), ('forma_pago', 8, 'comprobante', 'FACTURA'), ('forma_pago', 10, 'comprobante', 'FACTURA'),
+ ('forma_pago', 10, 'nro_tarjeta', 'SI'), ('forma_pago', 11, 'comprobante', 'NOTA DE CREDITO'), ('forma_pago', 12, 'comprobante', 'NOTA DE CREDITO'),
+ ('forma_pago', 13, 'comprobante', 'NOTA DE DEBITO');
+INSERT INTO pto_vta (id, nombre, nro, sucursal_id, conciliado) VALUES
+ (1, 'Casa Central', 1, 1, 1), (2, 'TIPO_FACTURA=A', 1, 1, 1), (3, 'TIPO_FACTURA=B', 1, 1, 1), (4, 'TIPO_FACTURA=C', 1, 1, 1),
+ (5, 'Casa Central Prueba', 2001, 1, 0), (6, 'Factura Electrónica', 5, 1, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('pto_vta', 1, 'TIPO_FACTURA', 'FC'), ('pto_vta', 1, 'REMITO', '1'), ('pto_vta', 5, 'TIPO_FACTURA', 'FC'), ('pto_vta', 6, 'TIPO_FACTURA', 'E');
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo) VALUES
+ (1, 'AJUSTE DE SALDO', 'Diferencia entre la financiación y los productos', 'AJUSTE', 0, 21, 41100003, '', 1, 1),
+ (2, 'REFINANCIACION', 'Refinanciación de cuotas', 'REFINANCIACION', 0, 0, 41100003, '', 1, 1),
+ (3, 'SEÑA', 'Seña a cuenta de una compra', 'SENA', 0, 0, 21410001, '', 1, 1),
+ (4, 'FLETE', 'Envío a domicilio', '', 1500, 21, 41100003, '', 1, 1),
+ (5, 'INSTALACION', 'Instalación en domicilio', '', 5000, 21, 41100003, '', 1, 1),
+ (9, 'REDONDEO', 'Ajuste por redondeo', 'AJUSTE', 0, 0, 41100003, '', 1, 1);
+INSERT INTO planes_financiacion (empresa_id, nombre, cuota, interes) VALUES (1, '1 CUOTA', 1, 0), (1, '3 CUOTAS', 3, 10), (1, '6 CUOTAS', 6, 20), (1, '12 CUOTAS', 12, 45);
+INSERT INTO contrato (entidad_id, producto_id, nro_contrato, descripcion, fecha_inicio, fecha_fin, importe_mensual, baja, observaciones) VALUES
+ (1001, 0, 'CT-0001', 'Plataforma de compras online', '2024-01-01', NULL, 2500, 0, '');
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('CUENTA VENTAS', '41100003', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
+ ('CUENTA IVA VENTAS', '21310001', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
+ ('CUENTA INTERESES VENTAS', '41100004', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
+ ('CUENTA CAMBIO MONEDA', '11190001', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
+ ('SERVICIO SENA', '3', 'Servicio de las señas (anticipos) de clientes', 0, 0, 'VENTA'),
+ ('SERVICIO_SALDO_VARIABLE_DIFERENCIA', '1', 'Servicio del ajuste cuando la financiación no coincide con el importe de los productos', 0, 0, 'VENTA'),
+ ('SERVICIO_REDONDEO', '9', 'Servicio ajuste por redondeo', 0, 0, 'VENTA'),
+ ('MESES LIMITE PARA COMPROBANTE', '1', 'Meses hacia atrás que se aceptan en la fecha de un comprobante', 0, 0, 'VENTA'),
+ ('USA RETIRO POSTERIOR', '1', 'Para habilitar la opción de Retiro Posterior en una FC', 0, 0, 'VENTA'),
+ ('ACEPTA MAS DE UNA FORMA DE PAGO', 'SI', 'Especifica si al momento de facturar el cliente se reciben mas de una forma de pago', 0, 0, 'VENTA'),
+ ('URL_API', 'http://127.0.0.1:8085/ws_siut/1.0/rest/', 'Path de la api del SIUT', 0, 1, 'SISTEMA'),
+ ('USUARIO_API', 'belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
+ ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
+-- tesoreria
+-- The chart of accounts (ids are the account numbers). The current accounts of the customers
+-- and of the bank and card agreements hang from 11410000 (MADRE_CTAS_CTES).
+INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES
+ (11000000, 'ACTIVO', 0, 1, 0, 0),
+ (11110000, 'CAJA', 11000000, 1, 0, 0),
+ (11110001, 'CAJA EFECTIVO', 11110000, 1, 0, 0),
+ (11110002, 'CAJA DOLARES', 11110000, 2, 0, 0),
+ (11120001, 'CUENTA DIGITAL', 11110000, 1, 11430301, 0),
+ (11130001, 'VALORES A DEPOSITAR', 11110000, 1, 0, 0),
+ (11140001, 'TARJETAS A COBRAR', 11110000, 1, 0, 0),
+ (11210000, 'BANCOS', 11000000, 1, 0, 0),
+ (11210001, 'BANCO NBCH', 11210000, 1, 0, 0),
+ (11210002, 'BANCO DE CORRIENTES', 11210000, 1, 0, 0),
+ (11210003, 'BANCO NACION', 11210000, 1, 0, 0),
+ (11210020, 'BANCO PATAGONIA', 11210000, 1, 0, 0),
+ (11210025, 'BANCO RIO', 11210000, 1, 0, 0),
+ (11210028, 'BANCO MACRO', 11210000, 1, 0, 0),
+ (11210029, 'TARJETA NARANJA', 11210000, 1, 0, 0),
+ (11210037, 'BANCO ENTRE RIOS', 11210000, 1, 0, 0),
+ (11410000, 'CUENTAS CORRIENTES', 11000000, 1, 0, 0),
+ (11410001, 'CONVENIO BCO CTES DEBITO AUTOMATICO', 11410000, 1, 0, 0),
+ (11410002, 'CONVENIO BCO CTES DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410003, 'CONVENIO NBCH', 11410000, 1, 0, 0),
+ (11410004, 'CUENTA CORRIENTE CLIENTES', 11410000, 1, 0, 0),
+ (11410005, 'CONVENIOS VARIOS', 11410000, 1, 0, 0),
+ (11410006, 'CONVENIO BCO CTES DEBITO AUTOMATICO SRL', 11410000, 1, 0, 0),
+ (11410014, 'CONVENIO SRL CHACO', 11410000, 1, 0, 0),
+ (11410015, 'CONVENIO BCO NACION DIRECTO', 11410000, 1, 0, 0),
+ (11410016, 'CONVENIO BCO NACION INTELIGENTE', 11410000, 1, 0, 0),
+ (11410020, 'CONVENIO BCO PATAGONIA', 11410000, 1, 0, 0),
+ (11410025, 'CONVENIO BCO RIO DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410028, 'CONVENIO MACRO', 11410000, 1, 0, 0),
+ (11410029, 'CONVENIO NARANJA', 11410000, 1, 0, 0),
+ (11410030, 'CONVENIO CABAL', 11410000, 1, 0, 0),
+ (11410031, 'CONVENIO COMPANIA FINANCIERA', 11410000, 1, 0, 0),
+ (11410033, 'CONVENIO BCO GALICIA DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410034, 'CONVENIO BCO COMAFI DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410036, 'CONVENIO BCO SUPERVIELLE', 11410000, 1, 0, 0),
+ (11410037, 'CONVENIO BCO ENTRE RIOS', 11410000, 1, 0, 0),
+ (11420000, 'DEVENGAMIENTOS A COBRAR', 11000000, 1, 0, 0),
+ (11420001, 'CUOTA SOCIAL A COBRAR', 11420000, 1, 0, 41100001),
+ (11420002, 'INTERESES PUNITORIOS A COBRAR', 11420000, 1, 0, 41100002),
+ (11420003, 'IVA A COBRAR', 11420000, 1, 0, 21310001),
+ (11430201, 'DESCUENTOS DE HABERES A COBRAR', 11000000, 1, 0, 0),
+ (11430301, 'COMISIONES PLATAFORMAS DIGITALES', 11000000, 1, 0, 0),
+ (11510001, 'ANTICIPOS A PROVEEDORES', 11000000, 1, 0, 0),
+ (21000000, 'PASIVO', 0, 1, 0, 0),
+ (21110001, 'PROVEEDORES', 21000000, 1, 0, 0),
+ (21120001, 'ORDENES DE PAGO A LIQUIDAR', 21000000, 1, 0, 0),
+ (21310001, 'IVA DEBITO FISCAL', 21000000, 1, 11420003, 0),
+ (21410001, 'ANTICIPOS DE CLIENTES', 21000000, 1, 0, 0),
+ (41000000, 'INGRESOS', 0, 1, 0, 0),
+ (41100001, 'INGRESOS CUOTA SOCIAL', 41000000, 1, 0, 0),
+ (41100002, 'INTERESES PUNITORIOS', 41000000, 1, 0, 0),
+ (41100003, 'VENTAS', 41000000, 1, 0, 0),
+ (51000000, 'EGRESOS', 0, 1, 0, 0),
+ (51110001, 'COMPRAS', 51000000, 1, 0, 0),
+ (52110001, 'GASTOS DE VENTA', 51000000, 1, 0, 0),
+ (52110002, 'COMISIONES DE VENDEDORES', 51000000, 1, 0, 0);
+-- The parametro rows these screens read that have no default in the code, and the accounts
+-- of the ones whose defaults disagree between callers.
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('MADRE_CTAS_CTES', '11410000', 'Cuenta madre de las cuentas corrientes', 0, 0, 'TESORERIA'),
+ ('ORDEN_PRIORIDAD_COBRO', '11410004,11410002,11410005,11410003,11410001', 'Se espesifica el orden al momento del cobro de la cuenta corriente', 0, 0, 'TESORERIA'),
+ ('CUENTA_DESCUENTO_ECOM', '11430201', 'Cuenta contable para el proceso descuentos de haberes', 0, 0, 'TESORERIA'),
+ ('CUOTA SOCIAL', '1500', 'Importe de la cuota social mensual', 0, 0, 'TESORERIA'),
+ ('CUENTA CUOTA SOCIAL', '11420001', 'Cuenta donde se devenga la cuota social', 0, 0, 'TESORERIA'),
+ ('INTERES PUNITORIO', '3', 'Porcentaje de interes punitorio mensual', 0, 0, 'TESORERIA'),
+ ('CUENTA INTERES PUNITORIO', '11420002', 'Cuenta donde se devengan los intereses punitorios', 0, 0, 'TESORERIA'),
+ ('CUENTAS CAPITAL CALCULO PUNITORIO', '11410001,11410002,11410003,11410004', 'Cuentas cuyo saldo vencido genera interes punitorio', 0, 0, 'TESORERIA'),
+ ('CUENTA_DEBITO_DIRECTO', '11410002', 'Identifica la cuenta que se utiliza para registrar el debito directo', 0, 0, 'TESORERIA'),
+ ('CTA_CREDITO_BCONACION', '11210003', 'CUENTA CREDITO BANCO NACION PARA LA RENDICION', 0, 0, 'TESORERIA'),
+ ('CTA_CONVENIO_BCO_PATAGONIA', '11410020', 'CUENTA CONVENIO BCO PATAGONIA PARA CTA CTE', 0, 0, 'TESORERIA'),
+ ('CUENTA_PROVEEDORES', '21110001', 'Cuenta de las deudas con proveedores (facturas de compra)', 0, 0, 'TESORERIA'),
+ ('CUENTA_ORDENES_PAGO', '21120001', 'Cuenta de las ordenes de pago a liquidar', 0, 0, 'TESORERIA'),
+ ('CUENTA_COMPRAS', '51110001', 'Cuenta de las compras y gastos que no tienen cuenta propia', 0, 0, 'TESORERIA');
+INSERT INTO gasto_tipo (id, descripcion, pertenece, cuenta_id) VALUES
+ (1, 'COMBUSTIBLE', 'GASTOS VENTA', 52110001),
+ (2, 'VIATICOS', 'GASTOS VENTA', 52110001),
+ (3, 'TELEFONIA', 'GASTOS VENTA', 52110001);
+INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
+ (1, 'SEMANAL CONTADO', 'SEMANAL', 5),
+ (2, 'SEMANAL TARJETA', 'SEMANAL', 8),
+ (3, 'SEMANAL CUENTA CORRIENTE', 'SEMANAL', 10);
+-- The Bco Corrientes automatic-debit file presents itself as its Prestacion field; the reply
+-- carries it back and ClsRendiciones recognises the agreement by it.
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');

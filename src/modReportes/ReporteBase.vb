@@ -33,14 +33,13 @@ Namespace Global.modReportes
 
         ''' <summary>The rows of the query (parameters @p0, @p1, … as EntidadBase takes them).</summary>
         Protected Function Tabla(ByVal sql As String, ByVal ParamArray p() As Object) As DataTable
-            Return EntidadBase.TablaSQL(Conn, sql, p)
+            Return FuncReportes.Tabla(Conn, sql, p)
         End Function
 
         ''' <summary>The entidad of a customer (its row in entidad).</summary>
         Protected Function EntidadDeCliente(ByVal cli As cliente) As Integer
             If cli Is Nothing Then Return 0
-            Dim v = EntidadBase.EscalarSQL(Conn, Nothing, "SELECT entidad_id FROM cliente WHERE id = @p0", cli.id)
-            Return If(v Is Nothing, 0, CInt(v))
+            Return cli.entidad_id
         End Function
 
         ''' <summary>"Surname name (document)" of an entity.</summary>
