@@ -287,3 +287,5 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
 -- carries it back and ClsRendiciones recognises the agreement by it.
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
+-- The seeded branch is in Resistencia (new customers start there).
+UPDATE sucursal SET localidad_id=1 WHERE id=1 AND IFNULL(localidad_id,0)=0;

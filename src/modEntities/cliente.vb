@@ -209,9 +209,23 @@ Namespace Global.modEntities
         ''' </summary>
         Public Function Saldo(ByVal hasta As Date, ByVal conciliado As Boolean, Optional ByVal conn As MySqlConnection = Nothing,
                               Optional ByVal desde As Date = Nothing) As Decimal
+            Return SaldoCtaCte(hasta, conciliado, conn, desde)
+        End Function
+
+        ''' <summary>
+        ''' Whether the customer has a credit balance (haber above debe) on its current account up
+        ''' to the date: of the conciliated documents or of the others, or of both when Nothing.
+        ''' </summary>
+        Public Function TieneSaldoAFavorEnCtaCte(ByVal hasta As Date, Optional ByVal conciliado As Boolean? = Nothing, Optional ByVal conn As MySqlConnection = Nothing,
+                                                 Optional ByVal desde As Date = Nothing) As Boolean
+            Return SaldoCtaCte(hasta, conciliado, conn, desde) < 0
+        End Function
+
+        Private Function SaldoCtaCte(ByVal hasta As Date, ByVal conciliado As Boolean?, ByVal conn As MySqlConnection, ByVal desde As Date) As Decimal
             Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(l.debe) - SUM(l.haber) FROM libro_diario l JOIN cuenta c ON c.id=l.cuenta_id " &
-                               "WHERE l.entidad_id=@p0 AND c.acobrar=1 AND IFNULL(l.conciliado,0)=@p1 AND DATE(l.vencimiento) BETWEEN DATE(@p2) AND DATE(@p3)",
-                               entidad_id, conciliado, If(desde = Date.MinValue, New Date(1900, 1, 1), desde), hasta)
+                               "WHERE l.entidad_id=@p0 AND c.acobrar=1 AND (@p1 IS NULL OR IFNULL(l.conciliado,0)=@p1) AND DATE(l.vencimiento) BETWEEN DATE(@p2) AND DATE(@p3)",
+                               entidad_id, If(conciliado.HasValue, CObj(conciliado.Value), Nothing), If(desde = Date.MinValue, New Date(1900, 1, 1), desde),
+                               If(hasta = Date.MinValue, Date.MaxValue, hasta))
             Return If(v Is Nothing, 0D, CDec(v))
         End Function
 
