@@ -28,8 +28,8 @@ Namespace Global.modComunicacion
         End Property
 
         ''' <summary>
-        ''' Loads lst_Tarea with the tasks in the states asked for; finished ones only when
-        ''' registered between the dates. entidad_id, usuario_id (responsible) and
+        ''' Loads lst_Tarea with the tasks in the states asked for; finished ones only when due
+        ''' between the dates. entidad_id, usuario_id (responsible) and
         ''' tarea_categoria_id filter when not 0.
         ''' </summary>
         Public Sub CargarTareas(ByVal iniciada As Boolean, ByVal procesando As Boolean, ByVal conflicto As Boolean, ByVal finalizada As Boolean,

@@ -106,12 +106,16 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>Who changed the task and when (from the log lines of the task), one per line.</summary>
+        ''' <summary>
+        ''' Who changed the pre-sale of the task's communication line and when (the MODIFICACION
+        ''' PREVENTA log lines, which keep the pre-sale's id in their key/value "id"), one per line.
+        ''' </summary>
         Public ReadOnly Property vModificacionesUsuarioFecha As String
             Get
-                If id = 0 Then Return ""
+                If comunicacion_linea_id = 0 Then Return ""
                 Dim l As New List(Of String)
-                For Each f In LeerSQL(Nothing, "SELECT fechahora, usuario_id FROM log WHERE tabla='tarea' AND clave=@p0 ORDER BY fechahora", id)
+                For Each f In LeerSQL(Nothing, "SELECT g.fechahora, g.usuario_id FROM log g JOIN adicional a ON a.tabla='log' AND a.registro_id=g.id AND a.nombre='id' " &
+                                      "JOIN prefactura p ON p.id=a.valor WHERE g.tabla='prefactura' AND p.comunicacion_linea_id=@p0 ORDER BY g.fechahora", comunicacion_linea_id)
                     Dim u As New usuario
                     If f("usuario_id") IsNot DBNull.Value Then u.FillBy(CInt(f("usuario_id")))
                     l.Add((u.ApeyNom & " " & If(f("fechahora") Is DBNull.Value, "", CDate(f("fechahora")).ToString("dd/MM/yyyy HH:mm"))).Trim)
@@ -122,13 +126,13 @@ Namespace Global.modEntities
 
         ''' <summary>
         ''' The tasks in the states listed, those of category tarea_categoria_id (0 any), of the
-        ''' entity and responsible user when given (0 any); finished tasks only when registered
-        ''' between the dates.
+        ''' entity and responsible user when given (0 any); finished tasks only when due between
+        ''' the dates.
         ''' </summary>
         Public Shared Function FillListByFiltro(ByVal estados As List(Of String), ByVal desde As Date, ByVal hasta As Date, ByVal entidad_id As Integer,
                                                 ByVal usuario_id As Integer, ByVal tarea_categoria_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of tarea)
             If estados.Count = 0 Then Return New List(Of tarea)
-            Return ListaSQL(Of tarea)(conn, "SELECT * FROM tarea WHERE estado IN (@p0) AND (estado<>'FINALIZADA' OR DATE(fecha_hora) BETWEEN DATE(@p1) AND DATE(@p2))" &
+            Return ListaSQL(Of tarea)(conn, "SELECT * FROM tarea WHERE estado IN (@p0) AND (estado<>'FINALIZADA' OR DATE(fecha_hora_fin) BETWEEN DATE(@p1) AND DATE(@p2))" &
                                       " AND (@p3=0 OR entidad_id=@p3) AND (@p4=0 OR usuario_id_responsable=@p4) AND (@p5=0 OR tarea_categoria_id=@p5) ORDER BY fecha_hora_fin, id",
                                       estados, desde, hasta, entidad_id, usuario_id, tarea_categoria_id)
         End Function
