@@ -21,6 +21,7 @@ Namespace Global.modComunicacion
         End Sub
 
         Private Sub FrmAdmTareas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             dgvTareas.AutoGenerateColumns = False
             dtpDesde.Value = ClsMain.FechaHoy.AddMonths(-1)
             dtpHasta.Value = ClsMain.FechaHoy

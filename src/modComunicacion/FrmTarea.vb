@@ -15,6 +15,7 @@ Namespace Global.modComunicacion
         End Sub
 
         Private Sub FrmTarea_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             cbxEstado.Items.AddRange(ClsTarea.Estados)
             With cbxResponsable
                 .DisplayMember = "ApeyNom"

@@ -22,6 +22,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub DlgEntidad_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             dgvEntidades.AutoGenerateColumns = False
             pnlBuscar.Visible = _permitirBuscar
             If _lista IsNot Nothing Then Mostrar(_lista)

@@ -9,6 +9,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub DlgFuente_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             clbFuentes.CheckOnClick = True
             cbxTipo.Items.AddRange({"PUBLICIDAD", "REFERIDO", "INTERNET", "OTRO"})
             cbxTipo.SelectedIndex = 0

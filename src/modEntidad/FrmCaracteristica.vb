@@ -17,6 +17,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub FrmCaracteristica_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             Text = "Características: " & _tipo
             clbCaracteristicas.CheckOnClick = True
             pnlAlta.Visible = _permitirAlta

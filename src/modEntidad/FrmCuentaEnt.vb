@@ -19,6 +19,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub FrmCuentaEnt_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             cbxTipo.Items.AddRange({"CAJA DE AHORRO", "CUENTA CORRIENTE"})
             With _cuenta
                 txtCbu.Text = .cbu

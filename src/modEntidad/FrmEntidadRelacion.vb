@@ -22,6 +22,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub FrmEntidadRelacion_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             lstRelacionados.Items.Clear()
             If _entidad IsNot Nothing Then lstRelacionados.Items.Add(New Opcion With {.Texto = "TITULAR - " & _entidad.AyN, .Entidad = _entidad})
             For Each r In _relaciones.Where(Function(x) x.EstadoFila <> "D" AndAlso x.entidad_id_Destino <> 0)

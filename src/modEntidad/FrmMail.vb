@@ -13,6 +13,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub FrmMail_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             cbxTipo.Items.AddRange({"PARTICULAR", "LABORAL", "OTRO"})
             txtMail.Text = _mail.email
             cbxTipo.Text = If(_mail.tipo = "", "PARTICULAR", _mail.tipo)

@@ -25,6 +25,7 @@ Namespace Global.modEntidad
         End Sub
 
         Private Sub FrmTelefono_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             cbxTipo.Items.AddRange({"PARTICULAR", "CELULAR", "TRABAJO", "OTRO"})
             With ObjTelefono
                 cbxTipo.Text = If(.tipo = "", "PARTICULAR", .tipo)

@@ -24,7 +24,7 @@ Namespace Global.modImagenes
             lvwFotos.Items.Clear()
             imlFotos.Images.Clear()
             For Each f In _entidad.lstFoto.Where(Function(x) x.EstadoFila <> "D")
-                Dim img = ClsFoto.BytesAImagen(f.foto)
+                Dim img = FuncUtiles.Bytes2Image(f.foto)
                 If img Is Nothing Then Continue For
                 imlFotos.Images.Add(img)
                 lvwFotos.Items.Add(New ListViewItem(If(f.observacion, ""), imlFotos.Images.Count - 1) With {.Tag = f})
@@ -37,9 +37,9 @@ Namespace Global.modImagenes
         End Function
 
         Private Sub btnAgregar_Click(sender As Object, e As EventArgs) Handles btnAgregar.Click
-            Dim img = ClsFoto.ElegirImagen
+            Dim img = FuncUtiles.NewImage()
             If img Is Nothing Then Return
-            _entidad.lstFoto.Add(New foto With {.foto = ClsFoto.ImagenABytes(img), .EstadoFila = "N", .fecha = ClsMain.FechaHora})
+            _entidad.lstFoto.Add(New foto With {.foto = FuncUtiles.Image2Bytes(img), .EstadoFila = "N", .fecha = ClsMain.FechaHora})
             Refrescar()
         End Sub
 

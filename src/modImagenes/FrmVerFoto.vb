@@ -9,7 +9,7 @@ Namespace Global.modImagenes
         End Sub
 
         Private Sub FrmVerFoto_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            pbFoto.Image = ClsFoto.BytesAImagen(_foto.foto)
+            pbFoto.Image = FuncUtiles.Bytes2Image(_foto.foto)
             If _foto.observacion <> "" Then Text = "Foto - " & _foto.observacion
         End Sub
     End Class
