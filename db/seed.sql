@@ -115,9 +115,9 @@ INSERT INTO motivo (id, descripcion, padre_id) VALUES (1, 'PREFACTURA', 0), (2, 
 INSERT INTO tarea_categoria (id, descripcion) VALUES (1, 'REVERIFICAR PREFACTURA'), (2, 'LLAMADO');
 -- Customers and a supplier (entity ids from 1001; a customer's row takes its entity's id).
 INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
-  (1001, 'Fernández', 'María Laura', '27-28456789-3', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
-  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-7', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
-  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-1', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
+  (1001, 'Fernández', 'María Laura', '27-28456789-2', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
+  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-4', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
+  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-5', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
 INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
   (1001, 1001, 501, 150000, '2005-03-19', 0, '', 'Escuela 12', 1, 2, 2, 0, 1, 1, 1),
   (1002, 1002, 502, 80000, '1900-01-01', 0, '', '', 1, 3, 4, 0, 0, 1, 1);
@@ -126,7 +126,7 @@ INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario
   (1002, 'CELULAR', '362', '4667788', '', '8 - 12', '16 - 20'), (1003, 'TRABAJO', '362', '4430000', '', '8 - 12', '16 - 20');
 INSERT INTO mail (entidad_id, email, tipo) VALUES (1001, 'mlfernandez@example.com', 'PARTICULAR'), (1003, 'ventas@litoral.example.com', 'LABORAL');
 INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1001, 2), (1002, 1);
-INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-3', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
+INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-2', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
 INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (1, 1003, 'Distribuidora Litoral S.R.L.', 'P001', '001');
 -- The agenda of the first customer, with tasks to verify its pre-invoices.
 INSERT INTO comunicacion (id, entidad_id, comunicacion_cat_id, comunicacion_estado_id, fecha_hora, sucursal_id, usuario_id) VALUES
