@@ -21,7 +21,7 @@ CREATE TABLE usuario_autorizado (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id I
 CREATE TABLE usuario_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT);
 CREATE TABLE deposito_entidad (id INT AUTO_INCREMENT PRIMARY KEY, deposito_id INT, entidad_id INT, permiso INT, KEY (entidad_id));
 CREATE TABLE enumerado (id INT AUTO_INCREMENT PRIMARY KEY, lista VARCHAR(100), valor VARCHAR(255), orden INT, KEY (lista));
-CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_acobrar INT);
+CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_id INT);
 
 -- clientes
 CREATE TABLE entidad (id INT AUTO_INCREMENT PRIMARY KEY, apellido VARCHAR(255), nombre VARCHAR(255), cuil VARCHAR(255), tipo_documento VARCHAR(255), nro_documento BIGINT, sexo VARCHAR(255), estado_civil VARCHAR(255), fecha_nacimiento DATETIME, domicilio VARCHAR(255), localidad_id INT, mail VARCHAR(255), iva VARCHAR(255), observacion TEXT, foto LONGBLOB, baja TINYINT(1), KEY (localidad_id));
@@ -158,3 +158,5 @@ CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucu
 CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
 -- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
 CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));
+-- shared
+ALTER TABLE sucursal ADD COLUMN color VARCHAR(50);

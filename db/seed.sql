@@ -91,7 +91,16 @@ INSERT INTO enumerado (lista, valor, orden) VALUES
   ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
   ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
   ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
-INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_id) VALUES ('IVA', 'DEBITO', 21, 21310001);
+-- The administrator is also a person (entidad 1, as a user's entity shares its id) and sells from
+-- the deposits of the branch; roles 10 to 13 let it sell to the customers of each category.
+INSERT INTO entidad (id, apellido, nombre, tipo_documento, iva) VALUES (1, 'Gómez', 'Ana', 'D.N.I.', 'CONSUMIDOR FINAL');
+UPDATE usuario SET entidad_id = 1 WHERE id = 1;
+INSERT INTO deposito_entidad (deposito_id, entidad_id, permiso) VALUES (1, 1, 3), (2, 1, 3);
+INSERT INTO rol (id, nombre) VALUES (10, 'VENTA CONSUMIDOR'), (11, 'VENTA ADM. PUBLICA'), (12, 'VENTA COMERCIO'), (13, 'VENTA MAYORISTA');
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('rol', 10, 'filtrar_categoria_cliente', '1'), ('rol', 11, 'filtrar_categoria_cliente', '2'),
+  ('rol', 12, 'filtrar_categoria_cliente', '3'), ('rol', 13, 'filtrar_categoria_cliente', '8');
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1, 10), (1, 11), (1, 12), (1, 13);
 
 -- clientes
 INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');

@@ -1,7 +1,7 @@
 Namespace Global.modEntities
     ''' <summary>
-    ''' A tax (IVA DEBITO, IVA CREDITO, …): its rate in percent (valor) and the account where what
-    ''' it adds is to be collected (cuenta_acobrar).
+    ''' A tax (IVA DEBITO, …): its rate in percent (valor) and its account (the account's acobrar
+    ''' is where what it adds is to be collected).
     ''' </summary>
     Public Class impuesto
         Inherits EntidadBase
@@ -10,18 +10,13 @@ Namespace Global.modEntities
         Public Property nombre As String = ""
         Public Property tipo As String = ""
         Public Property valor As Decimal
-        Public Property cuenta_acobrar As Integer
+        Public Property cuenta_id As Integer
 
-        ''' <summary>The tax's accounts.</summary>
-        Public ReadOnly Property Cuenta As CuentasImpuesto
+        Private _Cuenta As cuenta
+        Public ReadOnly Property Cuenta As cuenta
             Get
-                Return New CuentasImpuesto With {.acobrar = cuenta_acobrar}
+                Return FilaRelacionada(_Cuenta, cuenta_id)
             End Get
         End Property
-
-        Public Class CuentasImpuesto
-            ''' <summary>The id of the account where the tax is to be collected.</summary>
-            Public Property acobrar As Integer
-        End Class
     End Class
 End Namespace

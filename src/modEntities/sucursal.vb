@@ -11,6 +11,8 @@ Namespace Global.modEntities
         Public Property localidad_id As Integer
         ''' <summary>The branch's icon (an .ico file or an image), shown by some screens.</summary>
         Public Property pic_icon As Byte()
+        ''' <summary>The branch's colour (a name or #RRGGBB), marking its rows in some lists.</summary>
+        Public Property color As String = ""
 
         Private _Empresa As empresa
         Public ReadOnly Property Empresa As empresa
@@ -31,6 +33,14 @@ Namespace Global.modEntities
             Get
                 Dim e = Empresa
                 Return If(e.marca <> "", e.marca, e.razonsocial) & " - " & nombre
+            End Get
+        End Property
+
+        ''' <summary>The branch's colour; Color.Empty when it has none.</summary>
+        Public ReadOnly Property vColor As Global.System.Drawing.Color
+            Get
+                If String.IsNullOrWhiteSpace(color) Then Return Global.System.Drawing.Color.Empty
+                Return CType(System.ComponentModel.TypeDescriptor.GetConverter(GetType(Global.System.Drawing.Color)).ConvertFromInvariantString(color), Global.System.Drawing.Color)
             End Get
         End Property
 
