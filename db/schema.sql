@@ -66,3 +66,5 @@ CREATE TABLE servicio (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(25
 CREATE TABLE planes_financiacion (id INT AUTO_INCREMENT PRIMARY KEY, empresa_id INT, nombre VARCHAR(255), cuota INT, interes DECIMAL(18,4));
 CREATE TABLE contrato (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, producto_id INT, nro_contrato VARCHAR(255), descripcion VARCHAR(255), fecha_inicio DATETIME, fecha_fin DATETIME, importe_mensual DECIMAL(18,4), baja TINYINT(1), observaciones TEXT, KEY (entidad_id));
 CREATE TABLE cred_deb (id INT AUTO_INCREMENT PRIMARY KEY, factura_linea_id INT, cred_deb_linea_id INT, observaciones TEXT, KEY (factura_linea_id), KEY (cred_deb_linea_id));
+CREATE TABLE tarjeta_cobro (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tarjeta_id INT);
+CREATE TABLE tarjeta (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), cuenta_id INT);

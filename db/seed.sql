@@ -65,3 +65,5 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
+INSERT INTO tarjeta (id, nombre, cuenta_id) VALUES (1, 'VISA', 11140001), (2, 'MASTERCARD', 11140001), (3, 'NARANJA', 11210029);
+INSERT INTO tarjeta_cobro (id, nombre, tarjeta_id) VALUES (1, 'POSNET VISA', 1), (2, 'POSNET MASTERCARD', 2), (3, 'NARANJA', 3);

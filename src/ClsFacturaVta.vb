@@ -603,7 +603,7 @@ Public Class ClsFacturaVta
         Dim Msg As String = "Los siguientes productos ya no se encuentran en stock: " & vbCrLf
         ' Groups missing stock items by product and lists their ids.
         For Each PR In (From s As producto_stk In lst_ProductosStkQueNoSeCargaron Group By s.producto_id Into Group Select cantidad = Group.Count, Group.First, lstPS = Group.ToList).ToList
-            Msg &= "(" & PR.cantidad & ") " & CType(PR.First, modEntities.producto).vCodDesc & " IDs: " & String.Join(", ", (From x In PR.lstPS Select x.id)) & vbCrLf
+            Msg &= "(" & PR.cantidad & ") " & CType(PR.First, modEntities.producto_stk).Producto.vCodDesc & " IDs: " & String.Join(", ", (From x In PR.lstPS Select x.id)) & vbCrLf
         Next
         Return Msg & vbCrLf & "Pudo haber ocurrido un movimiento entre depositos o una venta mientras se realizaba el proceso actual."
     End Function
@@ -1536,7 +1536,7 @@ Public Class ClsFacturaVta
     ''' </summary>
     Public Sub ImprimirFacturas(ByVal lstFactura As List(Of factura), ByVal ptoVta As pto_vta, ByVal pathGuardar As String)
         If ptoVta.v_FEWebService Then
-            Dim CFE As New ClsFacturaElectronica
+            Dim CFE As New modFiscal.ClsFacturaElectronica
             CFE.GuardarPDF(lstFactura, ptoVta)
         Else
 

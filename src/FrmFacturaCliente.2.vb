@@ -203,7 +203,7 @@ Partial Public Class FrmFacturaCliente
             .EstadoFila = "U"
             .tipo_factura = "NOTA DE CREDITO"
             .Comunicacion_linea.observaciones = .nro_factura
-            .adicionales = ""
+            .adicionales = New Dictionary(Of String, String)
             .fe_request = ""
             .fe_response = ""
             Dim lstAuxDevolucion As New List(Of factura_linea)

@@ -300,7 +300,7 @@ Partial Public Class FrmFacturaCliente
     ''' <summary>
     ''' Interest is applied before the grid refresh so the grid and totals show the updated amounts.
     ''' </summary>
-    Private Sub ActualizarLineas(mostrarVerAgrupacion As Boolean)
+    Private Sub ActualizarLineas(Optional mostrarVerAgrupacion As Boolean = False)
 
         Cls.AplicarInteresesCtaCte()
         Cls.AplicarInteresesTarjeta()

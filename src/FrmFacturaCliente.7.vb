@@ -192,7 +192,7 @@ Partial Public Class FrmFacturaCliente
                                         ' One fiscal lot is created per session object and reused
                                         ' while its id is non-zero.
                                         If Cls.FiscalLote.id = 0 Then
-                                            Dim cfiscal As New ClsFiscal
+                                            Dim cfiscal As New modFiscal.ClsFiscal
                                             Cls.FiscalLote.usuario_id = ClsVariablesSesion.Instancia.Usuario.id
                                             cfiscal.FiscalLote = Cls.FiscalLote
                                             cfiscal.PersistirLote(Cls.getConn, Cls.gettrn)

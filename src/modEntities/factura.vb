@@ -429,6 +429,18 @@ Namespace Global.modEntities
         End Function
 #End Region
 
+        ''' <summary>
+        ''' A copy of the voucher with lists of its own: its lines and payments (when loaded) are
+        ''' copies too, so changing the copy's lines leaves this voucher's as they were.
+        ''' </summary>
+        Public Shadows Function Clone() As factura
+            Dim c = DirectCast(MyBase.Clone, factura)
+            If _lst_FacturaLinea IsNot Nothing Then c._lst_FacturaLinea = _lst_FacturaLinea.Select(Function(l) DirectCast(l.Clone, factura_linea)).ToList
+            If _lst_Pago IsNot Nothing Then c._lst_Pago = _lst_Pago.Select(Function(p) DirectCast(p.Clone, pago)).ToList
+            If _lst_FacturaImpuesto IsNot Nothing Then c._lst_FacturaImpuesto = New List(Of factura_impuesto)(_lst_FacturaImpuesto)
+            Return c
+        End Function
+
 #Region "Lecturas"
         Private Sub LimpiarRelaciones()
             _Entidad = Nothing : _Cliente = Nothing : _Sucursal = Nothing : _Usuario = Nothing : _Pto_vta = Nothing

@@ -52,6 +52,14 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        Private _Tarjeta_Cobro As tarjeta_cobro
+        ''' <summary>The processor that pays the coupon (and its card).</summary>
+        Public ReadOnly Property Tarjeta_Cobro As tarjeta_cobro
+            Get
+                Return FilaRelacionada(_Tarjeta_Cobro, tarjeta_cobro_id)
+            End Get
+        End Property
+
         Private _Pago_Tarjeta As pago_tarjeta
         ''' <summary>The coupon this one voids (empty when it voids none).</summary>
         Public Property Pago_Tarjeta As pago_tarjeta

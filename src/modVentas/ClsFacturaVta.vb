@@ -829,6 +829,47 @@ Namespace Global.modVentas
         End Sub
 #End Region
 
+#Region "Factura de existencias"
+        ''' <summary>
+        ''' Saves Factura as a sale of stock units in the open transaction: its process, the
+        ''' invoice (with the next number when the one it has is taken), its lines, each unit
+        ''' leaving the deposit it is in (VENTA movement, sold), its payments, taxes and entry.
+        ''' </summary>
+        Public Sub PersistirFacturaExistencia()
+            With Factura
+                If .nro_factura = "" OrElse .nroRepetido Then
+                    .nro_factura = modFunciones.FuncUtiles.CerosAIzq(.Pto_vta.nro, 4) & "-" & modFunciones.FuncUtiles.CerosAIzq(.ReturnLastNro(.sucursal_id, .tipo, .conciliado), 8)
+                End If
+                Dim prc As New proceso(If(.conciliado, "FACTURACION VENTA", "FACTURACION VENTA PRUEBA"), "Fc " & .tipo & " " & .nro_factura, .fecha, .observacion)
+                prc.Insert(getConn, gettrn)
+                .proceso_id = prc.id
+                .id = 0
+                .Insert(getConn, gettrn)
+                For Each fl In .lst_FacturaLinea.Where(Function(x) x.EstadoFila <> "D")
+                    fl.id = 0
+                    fl.factura_id = .id
+                    If fl.moneda_id = 0 Then fl.moneda_id = 1
+                    If fl.producto_stk_id > 0 Then
+                        Dim stk = fl.Producto_stk
+                        If stk.vendido Then Throw New Exception("El ID " & stk.id & " ya fue vendido.")
+                        fl.setAdicional("deposito_origen_id", stk.v_deposito_id)
+                        Dim mov As New movimiento With {.fechahora = FechaHora(), .producto_stk_id = stk.id, .deposito_id = stk.v_deposito_id, .factura_id = Factura.id,
+                                                        .usuario_id = ClsVariablesSesion.Instancia.Usuario.id, .movimiento_estado_id = movimiento_estado.getIdEstado("VENTA", "EGRESO")}
+                        mov.Insert(getConn, gettrn)
+                        stk.vendido = True
+                        stk.Update(getConn, gettrn)
+                    End If
+                    fl.Insert(getConn, gettrn)
+                Next
+                PersistirPagos()
+                RecalcularImpuestos(Factura, True)
+                For Each mo In MonedasDe(Factura)
+                    ClsVentaContable.VentaContable(Factura, mo, ClsVariablesSesion.Instancia)
+                Next
+            End With
+        End Sub
+#End Region
+
 #Region "Prefactura"
         ''' <summary>
         ''' Voids Prefactura in the open transaction: it is marked voided and closed, its stock

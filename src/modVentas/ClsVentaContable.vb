@@ -6,7 +6,7 @@ Namespace Global.modVentas
     ''' it was paid with and credits what was sold:
     ''' - in pesos (moneda 1): each payment in pesos is debited to its payment form's account
     '''   (a current-account payment once per instalment, with its due date; a card payment on
-    '''   the day the card pays), a payment in another currency is debited in pesos to the
+    '''   the day the card pays, on its card's account), a payment in another currency is debited in pesos to the
     '''   exchange account; each line is credited (net of VAT on reconciled vouchers) to its
     '''   service's account, to the journal account of the advance it uses up, or to the sales
     '''   account; the VAT goes to the VAT account and the financing interest to the interest
@@ -64,7 +64,9 @@ Namespace Global.modVentas
                             ld.cuotas = cuotas
                         Next
                     ElseIf p.Forma_pago.tipo.ToUpper.Contains("TARJETA") Then
-                        Dim ld = Agregar(p.Forma_pago.cuenta_id, p.v_total, True, p.PagoTarjeta.FechadeCobro)
+                        ' The coupon is collected on its card's account (the payment form's when it has none).
+                        Dim cuentaTarjeta = p.PagoTarjeta.Tarjeta_Cobro.Tarjeta.cuenta_id
+                        Dim ld = Agregar(If(cuentaTarjeta > 0, cuentaTarjeta, p.Forma_pago.cuenta_id), p.v_total, True, p.PagoTarjeta.FechadeCobro)
                         ld.cuotas = Math.Max(1, p.PagoTarjeta.cuotas)
                     Else
                         Agregar(p.Forma_pago.cuenta_id, p.v_total, True, fac.fecha)
