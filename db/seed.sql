@@ -61,7 +61,7 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('USA RETIRO POSTERIOR', '1', 'Para habilitar la opción de Retiro Posterior en una FC', 0, 0, 'VENTA'),
  ('ACEPTA MAS DE UNA FORMA DE PAGO', 'SI', 'Especifica si al momento de facturar el cliente se reciben mas de una forma de pago', 0, 0, 'VENTA'),
  ('URL_API', 'http://127.0.0.1:8085/ws_siut/1.0/rest/', 'Path de la api del SIUT', 0, 1, 'SISTEMA'),
- ('USUARIO_API', 'belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('USUARIO_API', 'api_belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
