@@ -5,6 +5,139 @@ INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Di
 INSERT INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (1, 'Casa Central', 1, 1, 0);
 INSERT INTO rol (id, nombre) VALUES (1, 'ADMINISTRADOR');
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1, 'admin', 'Ana', 'Gómez', 0, 1);
+-- shared
+-- The administrator signs in to authorise as admin / admin, works in the branch and has every
+-- role: ADMINISTRADOR holds every permission the code checks; the others carry the screen
+-- groups (adicional PERMISOS) and mark the salesperson.
+UPDATE usuario SET clave = SHA2('admin', 256), activo = 1 WHERE id = 1;
+INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (1, 1);
+INSERT INTO rol (id, nombre) VALUES (2, 'FACTURACION'), (3, 'FACTURACION PRUEBA'), (4, 'NOTAS DE CREDITO'),
+  (5, 'NOTAS DE CREDITO CONCILIADAS'), (6, 'NOTAS DE DEBITO CONCILIADAS'), (7, 'NOTAS DE CREDITO CONCILIADAS PRUEBA'),
+  (8, 'NOTAS DE DEBITO CONCILIADAS PRUEBA'), (9, 'VENDEDOR');
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('rol', 2, 'PERMISOS', 'FACTURA'), ('rol', 3, 'PERMISOS', 'FACTURA PRUEBA'),
+  ('rol', 4, 'PERMISOS', 'NC'), ('rol', 5, 'PERMISOS', 'NC CONC'), ('rol', 6, 'PERMISOS', 'ND CONC'), ('rol', 7, 'PERMISOS', 'NC CONC PRUEBA'),
+  ('rol', 8, 'PERMISOS', 'ND CONC PRUEBA'), ('rol', 9, 'PERMISOS', 'VENDEDOR'), ('rol', 9, 'es_vendedor', '1');
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1, 1), (1, 2), (1, 3), (1, 4), (1, 5), (1, 6), (1, 7), (1, 8), (1, 9);
+INSERT INTO permiso (nombre, descripcion) VALUES
+  ('ALTA CLIENTE DNI REPETIDO', 'Dar de alta un cliente con un DNI ya registrado'),
+  ('ANULAR PREFACTURA', 'Anular una prefactura'),
+  ('ANULAR_RECIBO', 'Anular un recibo'),
+  ('ANULAR_REMITO', 'Anular un remito'),
+  ('BLOQUEAR CLIENTE', 'Bloquear un cliente a partir de una fecha'),
+  ('CAMBIAR ID PRODUCTO EN FACTURA', 'Cambiar las unidades de stock de una línea de factura'),
+  ('CARGAR_CUENTA_BANCARIA', 'Cargar cuentas bancarias de un cliente'),
+  ('ELIMINAR FACTURA', 'Eliminar una factura'),
+  ('ELIMINAR_RECIBO', 'Eliminar un recibo'),
+  ('ELIMINAR_REMITO', 'Eliminar un remito'),
+  ('EXPORTAR_EXCEL_FACTURA_VENTA', 'Permite exportar a Excel las facturas de ventas registradas'),
+  ('EXPORTAR_EXCEL_RECIBOS', 'Permite exportar a Excel los recibos con su forma de pagos registrados'),
+  ('GUARDAR TELEFONOS REPETIDOS', 'Guardar un teléfono que ya tiene otro cliente'),
+  ('Imprimir Facturas Preimpresas', 'Imprimir facturas en formularios preimpresos'),
+  ('MODIFICAR CATEGORIA CLIENTE', 'Cambiar la categoría de un cliente'),
+  ('MODIFICAR CUOTAS CLIENTE', 'Modificar las cuotas de un cliente'),
+  ('MODIFICAR FECHA FACTURA VENTA', 'Cambiar la fecha de una factura de venta'),
+  ('MODIFICAR NRO FACTURA VENTA', 'Cambiar el número de una factura de venta'),
+  ('MODIFICAR OBSERVACIÓN FACTURA VENTA', 'Cambiar la observación de una factura de venta'),
+  ('MODIFICAR PAGOS FACTURA VENTA', 'Permite modificar los pagos de una factura de venta'),
+  ('MODIFICAR PRECIO NC', 'Cambiar el precio de una línea de nota de crédito'),
+  ('MODIFICAR TIPO FACTURA VENTA', 'Cambiar el tipo de una factura de venta'),
+  ('MODIFICAR TITULARIDAD CLIENTE', 'Cambiar el nombre y el apellido de un cliente'),
+  ('MODIFICAR_CONVENIO', 'Cambiar el convenio de una factura'),
+  ('MODIFICAR_LEGAJO', 'Cambiar el legajo de una factura'),
+  ('MODIFICAR_NROTARJETA', 'Cambiar el número de tarjeta de un pago'),
+  ('MODIFICAR_PRECIO_FACTURA', 'Cambiar el precio de una línea de factura'),
+  ('MODIFICAR_VENDEDOR_FACTURA_VENTA', 'Permite modificar vendedor a una factura venta registrada'),
+  ('REPORTE ASIENTO CONTABLE', 'Habilita a ver el asiento contable de una operación.'),
+  ('REVERTIR CUOTA DEBITADA', 'Revertir cuotas debitadas de una factura'),
+  ('UNIFICAR CONVENIO', 'Unificar los convenios de un cliente'),
+  ('UNLOCK_SUC', 'Cambiar la sucursal de un cliente'),
+  ('UNLOCK_VENDEDOR', 'Cambiar el vendedor de un cliente'),
+  ('VER ANTICIPO GESTION PROVEEDOR', 'Ver los anticipos en la gestión de proveedores'),
+  ('VER CTA CTE GESTION PROVEEDOR', 'Ver la cuenta corriente en la gestión de proveedores'),
+  ('VER_COSTOS_PRODUCTO_STK', 'Ver los costos de los productos en stock'),
+  ('DlgEntidad', 'Abrir la ventana DlgEntidad'), ('DlgFuente', 'Abrir la ventana DlgFuente'),
+  ('DlgMovimiento', 'Abrir la ventana DlgMovimiento'), ('DlgProductoStkDeposito', 'Abrir la ventana DlgProductoStkDeposito'),
+  ('DlgProductoStkDetalle', 'Abrir la ventana DlgProductoStkDetalle'), ('DlgPromocion', 'Abrir la ventana DlgPromocion'),
+  ('DlgProveedor', 'Abrir la ventana DlgProveedor'), ('DlgVendedor', 'Abrir la ventana DlgVendedor'),
+  ('FrmAdministradorTareas', 'Abrir la ventana FrmAdministradorTareas'), ('FrmAdmOrdenesEntega', 'Abrir la ventana FrmAdmOrdenesEntega'),
+  ('FrmAdmRemitosCliente', 'Abrir la ventana FrmAdmRemitosCliente'), ('FrmAdmTareasBelvitix', 'Abrir la ventana FrmAdmTareasBelvitix'),
+  ('FrmAsociado', 'Abrir la ventana FrmAsociado'), ('FrmAutorizarOrdenesCompraNuevo', 'Abrir la ventana FrmAutorizarOrdenesCompraNuevo'),
+  ('FrmCobranzas', 'Abrir la ventana FrmCobranzas'), ('FrmContrato', 'Abrir la ventana FrmContrato'),
+  ('FrmConvenio', 'Abrir la ventana FrmConvenio'), ('FrmCuentaProveedor', 'Abrir la ventana FrmCuentaProveedor'),
+  ('FrmDevengamientos', 'Abrir la ventana FrmDevengamientos'), ('FrmDiferenciasInventarios', 'Abrir la ventana FrmDiferenciasInventarios'),
+  ('FrmEntidadRelacion', 'Abrir la ventana FrmEntidadRelacion'), ('FrmEnvioRecepcionBco', 'Abrir la ventana FrmEnvioRecepcionBco'),
+  ('FrmFacturaCliente', 'Abrir la ventana FrmFacturaCliente'), ('FrmFacturaExistencia', 'Abrir la ventana FrmFacturaExistencia'),
+  ('FrmFacturasCompra', 'Abrir la ventana FrmFacturasCompra'), ('FrmGestionCliente', 'Abrir la ventana FrmGestionCliente'),
+  ('FrmGestionProveedor', 'Abrir la ventana FrmGestionProveedor'), ('FrmGestionSucursal', 'Abrir la ventana FrmGestionSucursal'),
+  ('FrmImportarPreciosExcel', 'Abrir la ventana FrmImportarPreciosExcel'), ('FrmIngresar', 'Abrir la ventana FrmIngresar'),
+  ('FrmNotaCD', 'Abrir la ventana FrmNotaCD'), ('FrmNotaCDBelvitix', 'Abrir la ventana FrmNotaCDBelvitix'),
+  ('FrmNotificaciones', 'Abrir la ventana FrmNotificaciones'), ('FrmOrdenesDePago', 'Abrir la ventana FrmOrdenesDePago'),
+  ('FrmPagoComisiones', 'Abrir la ventana FrmPagoComisiones'), ('FrmPago', 'Abrir la ventana FrmPago'),
+  ('FrmPrefacturaCliente', 'Abrir la ventana FrmPrefacturaCliente'), ('FrmProcesoEcom', 'Abrir la ventana FrmProcesoEcom'),
+  ('FrmRemitoCantidad', 'Abrir la ventana FrmRemitoCantidad'), ('FrmRemitosProveedor', 'Abrir la ventana FrmRemitosProveedor'),
+  ('FrmRendiciones', 'Abrir la ventana FrmRendiciones'), ('FrmReportes', 'Abrir la ventana FrmReportes'),
+  ('FrmReposicion', 'Abrir la ventana FrmReposicion'), ('FrmServicios', 'Abrir la ventana FrmServicios'),
+  ('FrmVehiculosWS', 'Abrir la ventana FrmVehiculosWS');
+INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso;
+INSERT INTO enumerado (lista, valor, orden) VALUES
+  ('CONDICION_IVA', 'CONSUMIDOR FINAL', 1), ('CONDICION_IVA', 'RESPONSABLE INSCRIPTO', 2), ('CONDICION_IVA', 'MONOTRIBUTISTA', 3), ('CONDICION_IVA', 'EXENTO', 4),
+  ('RELACION', 'CONYUGE', 1), ('RELACION', 'PADRE', 2), ('RELACION', 'MADRE', 3), ('RELACION', 'HIJO/A', 4), ('RELACION', 'HERMANO/A', 5), ('RELACION', 'GARANTE', 6), ('RELACION', 'OTRO', 7),
+  ('SEXO', 'MASCULINO', 1), ('SEXO', 'FEMENINO', 2),
+  ('TIPO_DOC', 'D.N.I.', 1), ('TIPO_DOC', 'C.U.I.L.', 2), ('TIPO_DOC', 'L.E.', 3), ('TIPO_DOC', 'L.C.', 4), ('TIPO_DOC', 'Pasaporte', 5),
+  ('ESTADO_CIVIL', 'SOLTERO/A', 1), ('ESTADO_CIVIL', 'CASADO/A', 2), ('ESTADO_CIVIL', 'DIVORCIADO/A', 3), ('ESTADO_CIVIL', 'VIUDO/A', 4), ('ESTADO_CIVIL', 'CONVIVIENTE', 5),
+  ('INGESTA_ALIMENTARIA_ACTUAL', 'NORMAL', 1), ('INGESTA_ALIMENTARIA_ACTUAL', 'HIPOCALORICA', 2), ('INGESTA_ALIMENTARIA_ACTUAL', 'HIPERCALORICA', 3), ('INGESTA_ALIMENTARIA_ACTUAL', 'VEGETARIANA', 4),
+  ('ESTADO_PROPIEDAD', 'Propia', 1), ('ESTADO_PROPIEDAD', 'Alquilada', 2), ('ESTADO_PROPIEDAD', 'Familiar', 3), ('ESTADO_PROPIEDAD', 'Otros', 4),
+  ('PAGO_PROPIEDAD', 'Pagada', 1), ('PAGO_PROPIEDAD', 'Hipotecada', 2), ('PAGO_PROPIEDAD', 'En cuotas', 3),
+  ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
+  ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
+  ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);
+
+-- clientes
+INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');
+INSERT INTO provincia (id, nombre, pais_id) VALUES (1, 'Chaco', 1), (2, 'Corrientes', 1), (3, 'Buenos Aires', 1), (4, 'Central', 2);
+INSERT INTO localidad (id, nombre, cp, provincia_id) VALUES (1, 'Resistencia', '3500', 1), (2, 'Barranqueras', '3503', 1), (3, 'Presidencia Roque Sáenz Peña', '3700', 1),
+  (4, 'Corrientes', '3400', 2), (5, 'Goya', '3450', 2), (6, 'La Plata', '1900', 3), (7, 'Mar del Plata', '7600', 3), (8, 'San Lorenzo', '2160', 4);
+INSERT INTO profesion (id, profesion) VALUES (1, 'SIN ESPECIFICAR'), (2, 'DOCENTE'), (3, 'COMERCIANTE'), (4, 'EMPLEADO'), (5, 'JUBILADO'), (6, 'PROFESIONAL');
+INSERT INTO ocupacion (id, ocupacion) VALUES (1, 'SIN ESPECIFICAR'), (2, 'EMPLEADO PUBLICO'), (3, 'EMPLEADO PRIVADO'), (4, 'INDEPENDIENTE'), (5, 'DESOCUPADO');
+INSERT INTO estado (id, nombre) VALUES (1, 'ACTIVO'), (2, 'INACTIVO');
+INSERT INTO cliente_categoria (id, categoria, descripcion, padre_id) VALUES (1, 'CONSUMIDOR', 'Consumidor final', 0), (2, 'ADM. PUBLICA', 'Empleados de la administración pública', 1),
+  (3, 'COMERCIO', 'Comercios', 0), (8, 'MAYORISTA', 'Clientes mayoristas', 3);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('cliente_categoria', 8, 'mayorista', '1');
+INSERT INTO hobbie (id, nombre, fecha_celebracion) VALUES (1, 'Fútbol', ''), (2, 'Lectura', '23/04'), (3, 'Música', '22/11'), (4, 'Pesca', '');
+INSERT INTO fuente (id, tipo, nombre) VALUES (1, 'PUBLICIDAD', 'Radio'), (2, 'PUBLICIDAD', 'Diario'), (3, 'REFERIDO', 'Otro cliente'), (4, 'INTERNET', 'Redes sociales');
+INSERT INTO caracteristica (id, tipo, descripcion, padre_id, baja) VALUES (1, 'DIAGNOSTICO', 'Diabetes', 0, 0), (2, 'DIAGNOSTICO', 'Hipertensión', 0, 0), (3, 'DIAGNOSTICO', 'Celiaquía', 0, 0),
+  (4, 'DOCUMENTO CLIENTE', 'Fotocopia de DNI', 0, 0), (5, 'DOCUMENTO CLIENTE', 'Recibo de sueldo', 0, 0), (6, 'DOCUMENTO CLIENTE', 'Servicio a su nombre', 0, 0);
+INSERT INTO zona (id, nombre, sucursal_id) VALUES (1, 'CENTRO', 1), (2, 'NORTE', 1), (3, 'SUR', 1);
+INSERT INTO comunicacion_cat (id, descripcion, origen, activa) VALUES (1, 'VENTA', 'CLIENTE', 1), (2, 'CONSULTA', 'CLIENTE', 1), (3, 'RECLAMO', 'CLIENTE', 1), (4, 'COBRANZA', 'EMPRESA', 1);
+INSERT INTO comunicacion_estado (id, nombre, baja) VALUES (1, 'INICIADA', 0), (2, 'PROCESANDO', 0), (3, 'FINALIZADA', 0);
+INSERT INTO motivo (id, descripcion, padre_id) VALUES (1, 'PREFACTURA', 0), (2, 'CONSULTA', 0), (3, 'PRECIOS', 2), (4, 'RECLAMO', 0), (5, 'ENTREGA', 4);
+INSERT INTO tarea_categoria (id, descripcion) VALUES (1, 'REVERIFICAR PREFACTURA'), (2, 'LLAMADO');
+-- Customers and a supplier (entity ids from 1001; a customer's row takes its entity's id).
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+  (1001, 'Fernández', 'María Laura', '27-28456789-3', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
+  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-7', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
+  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-1', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
+INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
+  (1001, 1001, 501, 150000, '2005-03-19', 0, '', 'Escuela 12', 1, 2, 2, 0, 1, 1, 1),
+  (1002, 1002, 502, 80000, '1900-01-01', 0, '', '', 1, 3, 4, 0, 0, 1, 1);
+INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario_manana, horario_tarde) VALUES
+  (1001, 'CELULAR', '362', '4551234', '', '8 - 12', '16 - 20'), (1001, 'PARTICULAR', '362', '4423344', '', '8 - 12', '16 - 20'),
+  (1002, 'CELULAR', '362', '4667788', '', '8 - 12', '16 - 20'), (1003, 'TRABAJO', '362', '4430000', '', '8 - 12', '16 - 20');
+INSERT INTO mail (entidad_id, email, tipo) VALUES (1001, 'mlfernandez@example.com', 'PARTICULAR'), (1003, 'ventas@litoral.example.com', 'LABORAL');
+INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1001, 2), (1002, 1);
+INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-3', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
+INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (1, 1003, 'Distribuidora Litoral S.R.L.', 'P001', '001');
+-- The agenda of the first customer, with tasks to verify its pre-invoices.
+INSERT INTO comunicacion (id, entidad_id, comunicacion_cat_id, comunicacion_estado_id, fecha_hora, sucursal_id, usuario_id) VALUES
+  (1, 1001, 1, 1, NOW() - INTERVAL 3 DAY, 1, 1), (2, 1002, 2, 3, NOW() - INTERVAL 20 DAY, 1, 1);
+INSERT INTO comunicacion_linea (id, comunicacion_id, entidad_id, usuario_id, sucursal_id, motivo_id, fechahora, observaciones, valoracion) VALUES
+  (1, 1, 1001, 1, 1, 1, NOW() - INTERVAL 3 DAY, 'Alta de pre venta. Verificar datos laborales.', 'Buena'),
+  (2, 2, 1002, 1, 1, 3, NOW() - INTERVAL 20 DAY, 'Consulta por precios de electrodomésticos.', 'Regular');
+INSERT INTO tarea (entidad_id, comunicacion_linea_id, tarea_categoria_id, descripcion, estado, fecha_hora, fecha_hora_fin, fecha_hora_tarea, telefono_contacto, usuario_id_registro, usuario_id_responsable) VALUES
+  (1001, 1, 1, 'Llamar al cliente Fernández María Laura para constatar datos de la pre venta.', 'INICIADA', NOW() - INTERVAL 3 DAY, NOW() - INTERVAL 1 DAY, NOW() - INTERVAL 3 DAY, '(362) 4551234', 1, 1),
+  (1001, 1, 1, 'Confirmar domicilio de entrega con el cliente.', 'PROCESANDO', NOW() - INTERVAL 2 DAY, NOW() + INTERVAL 2 DAY, NOW() - INTERVAL 2 DAY, '(362) 4423344', 1, 1),
+  (1002, 2, 1, 'Reverificar prefactura del cliente Benítez Carlos Alberto.', 'FINALIZADA', NOW() - INTERVAL 20 DAY, NOW() - INTERVAL 18 DAY, NOW() - INTERVAL 20 DAY, '(362) 4667788', 1, 1);
 -- ventas
 -- Currencies, payment forms (the adicional "comprobante" says on which voucher each is
 -- offered), points of sale (the invoice screen finds its point of sale by the name
@@ -67,3 +200,92 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
 INSERT INTO tarjeta (id, nombre, cuenta_id) VALUES (1, 'VISA', 11140001), (2, 'MASTERCARD', 11140001), (3, 'NARANJA', 11210029);
 INSERT INTO tarjeta_cobro (id, nombre, tarjeta_id) VALUES (1, 'POSNET VISA', 1), (2, 'POSNET MASTERCARD', 2), (3, 'NARANJA', 3);
+-- tesoreria
+-- The chart of accounts (ids are the account numbers). The current accounts of the customers
+-- and of the bank and card agreements hang from 11410000 (MADRE_CTAS_CTES).
+INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES
+ (11000000, 'ACTIVO', 0, 1, 0, 0),
+ (11110000, 'CAJA', 11000000, 1, 0, 0),
+ (11110001, 'CAJA EFECTIVO', 11110000, 1, 0, 0),
+ (11110002, 'CAJA DOLARES', 11110000, 2, 0, 0),
+ (11120001, 'CUENTA DIGITAL', 11110000, 1, 11430301, 0),
+ (11130001, 'VALORES A DEPOSITAR', 11110000, 1, 0, 0),
+ (11140001, 'TARJETAS A COBRAR', 11110000, 1, 0, 0),
+ (11210000, 'BANCOS', 11000000, 1, 0, 0),
+ (11210001, 'BANCO NBCH', 11210000, 1, 0, 0),
+ (11210002, 'BANCO DE CORRIENTES', 11210000, 1, 0, 0),
+ (11210003, 'BANCO NACION', 11210000, 1, 0, 0),
+ (11210020, 'BANCO PATAGONIA', 11210000, 1, 0, 0),
+ (11210025, 'BANCO RIO', 11210000, 1, 0, 0),
+ (11210028, 'BANCO MACRO', 11210000, 1, 0, 0),
+ (11210029, 'TARJETA NARANJA', 11210000, 1, 0, 0),
+ (11210037, 'BANCO ENTRE RIOS', 11210000, 1, 0, 0),
+ (11410000, 'CUENTAS CORRIENTES', 11000000, 1, 0, 0),
+ (11410001, 'CONVENIO BCO CTES DEBITO AUTOMATICO', 11410000, 1, 0, 0),
+ (11410002, 'CONVENIO BCO CTES DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410003, 'CONVENIO NBCH', 11410000, 1, 0, 0),
+ (11410004, 'CUENTA CORRIENTE CLIENTES', 11410000, 1, 0, 0),
+ (11410005, 'CONVENIOS VARIOS', 11410000, 1, 0, 0),
+ (11410006, 'CONVENIO BCO CTES DEBITO AUTOMATICO SRL', 11410000, 1, 0, 0),
+ (11410014, 'CONVENIO SRL CHACO', 11410000, 1, 0, 0),
+ (11410015, 'CONVENIO BCO NACION DIRECTO', 11410000, 1, 0, 0),
+ (11410016, 'CONVENIO BCO NACION INTELIGENTE', 11410000, 1, 0, 0),
+ (11410020, 'CONVENIO BCO PATAGONIA', 11410000, 1, 0, 0),
+ (11410025, 'CONVENIO BCO RIO DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410028, 'CONVENIO MACRO', 11410000, 1, 0, 0),
+ (11410029, 'CONVENIO NARANJA', 11410000, 1, 0, 0),
+ (11410030, 'CONVENIO CABAL', 11410000, 1, 0, 0),
+ (11410031, 'CONVENIO COMPANIA FINANCIERA', 11410000, 1, 0, 0),
+ (11410033, 'CONVENIO BCO GALICIA DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410034, 'CONVENIO BCO COMAFI DEBITO DIRECTO', 11410000, 1, 0, 0),
+ (11410036, 'CONVENIO BCO SUPERVIELLE', 11410000, 1, 0, 0),
+ (11410037, 'CONVENIO BCO ENTRE RIOS', 11410000, 1, 0, 0),
+ (11420000, 'DEVENGAMIENTOS A COBRAR', 11000000, 1, 0, 0),
+ (11420001, 'CUOTA SOCIAL A COBRAR', 11420000, 1, 0, 41100001),
+ (11420002, 'INTERESES PUNITORIOS A COBRAR', 11420000, 1, 0, 41100002),
+ (11420003, 'IVA A COBRAR', 11420000, 1, 0, 21310001),
+ (11430201, 'DESCUENTOS DE HABERES A COBRAR', 11000000, 1, 0, 0),
+ (11430301, 'COMISIONES PLATAFORMAS DIGITALES', 11000000, 1, 0, 0),
+ (11510001, 'ANTICIPOS A PROVEEDORES', 11000000, 1, 0, 0),
+ (21000000, 'PASIVO', 0, 1, 0, 0),
+ (21110001, 'PROVEEDORES', 21000000, 1, 0, 0),
+ (21120001, 'ORDENES DE PAGO A LIQUIDAR', 21000000, 1, 0, 0),
+ (21310001, 'IVA DEBITO FISCAL', 21000000, 1, 11420003, 0),
+ (21410001, 'ANTICIPOS DE CLIENTES', 21000000, 1, 0, 0),
+ (41000000, 'INGRESOS', 0, 1, 0, 0),
+ (41100001, 'INGRESOS CUOTA SOCIAL', 41000000, 1, 0, 0),
+ (41100002, 'INTERESES PUNITORIOS', 41000000, 1, 0, 0),
+ (41100003, 'VENTAS', 41000000, 1, 0, 0),
+ (51000000, 'EGRESOS', 0, 1, 0, 0),
+ (51110001, 'COMPRAS', 51000000, 1, 0, 0),
+ (52110001, 'GASTOS DE VENTA', 51000000, 1, 0, 0),
+ (52110002, 'COMISIONES DE VENDEDORES', 51000000, 1, 0, 0);
+-- The parametro rows these screens read that have no default in the code, and the accounts
+-- of the ones whose defaults disagree between callers.
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('MADRE_CTAS_CTES', '11410000', 'Cuenta madre de las cuentas corrientes', 0, 0, 'TESORERIA'),
+ ('ORDEN_PRIORIDAD_COBRO', '11410004,11410002,11410005,11410003,11410001', 'Se espesifica el orden al momento del cobro de la cuenta corriente', 0, 0, 'TESORERIA'),
+ ('CUENTA_DESCUENTO_ECOM', '11430201', 'Cuenta contable para el proceso descuentos de haberes', 0, 0, 'TESORERIA'),
+ ('CUOTA SOCIAL', '1500', 'Importe de la cuota social mensual', 0, 0, 'TESORERIA'),
+ ('CUENTA CUOTA SOCIAL', '11420001', 'Cuenta donde se devenga la cuota social', 0, 0, 'TESORERIA'),
+ ('INTERES PUNITORIO', '3', 'Porcentaje de interes punitorio mensual', 0, 0, 'TESORERIA'),
+ ('CUENTA INTERES PUNITORIO', '11420002', 'Cuenta donde se devengan los intereses punitorios', 0, 0, 'TESORERIA'),
+ ('CUENTAS CAPITAL CALCULO PUNITORIO', '11410001,11410002,11410003,11410004', 'Cuentas cuyo saldo vencido genera interes punitorio', 0, 0, 'TESORERIA'),
+ ('CUENTA_DEBITO_DIRECTO', '11410002', 'Identifica la cuenta que se utiliza para registrar el debito directo', 0, 0, 'TESORERIA'),
+ ('CTA_CREDITO_BCONACION', '11210003', 'CUENTA CREDITO BANCO NACION PARA LA RENDICION', 0, 0, 'TESORERIA'),
+ ('CTA_CONVENIO_BCO_PATAGONIA', '11410020', 'CUENTA CONVENIO BCO PATAGONIA PARA CTA CTE', 0, 0, 'TESORERIA'),
+ ('CUENTA_PROVEEDORES', '21110001', 'Cuenta de las deudas con proveedores (facturas de compra)', 0, 0, 'TESORERIA'),
+ ('CUENTA_ORDENES_PAGO', '21120001', 'Cuenta de las ordenes de pago a liquidar', 0, 0, 'TESORERIA'),
+ ('CUENTA_COMPRAS', '51110001', 'Cuenta de las compras y gastos que no tienen cuenta propia', 0, 0, 'TESORERIA');
+INSERT INTO gasto_tipo (id, descripcion, pertenece, cuenta_id) VALUES
+ (1, 'COMBUSTIBLE', 'GASTOS VENTA', 52110001),
+ (2, 'VIATICOS', 'GASTOS VENTA', 52110001),
+ (3, 'TELEFONIA', 'GASTOS VENTA', 52110001);
+INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
+ (1, 'SEMANAL CONTADO', 'SEMANAL', 5),
+ (2, 'SEMANAL TARJETA', 'SEMANAL', 8),
+ (3, 'SEMANAL CUENTA CORRIENTE', 'SEMANAL', 10);
+-- The Bco Corrientes automatic-debit file presents itself as its Prestacion field; the reply
+-- carries it back and ClsRendiciones recognises the agreement by it.
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
