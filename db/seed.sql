@@ -289,3 +289,5 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
 -- carries it back and ClsRendiciones recognises the agreement by it.
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('DEPOSITO RESERVADOS', '3', 'Identificador del depósito donde se colocan los productos de stock reservados por una orden de entrega', 1, 2, 'VENTA');

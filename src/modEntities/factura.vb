@@ -39,6 +39,7 @@ Namespace Global.modEntities
             End Get
             Set(value As entidad)
                 _Entidad = value
+                If value IsNot Nothing Then entidad_id = value.IdFila
             End Set
         End Property
 
@@ -70,6 +71,7 @@ Namespace Global.modEntities
             End Get
             Set(value As sucursal)
                 _Sucursal = value
+                If value IsNot Nothing Then sucursal_id = value.IdFila
             End Set
         End Property
 
@@ -80,6 +82,7 @@ Namespace Global.modEntities
             End Get
             Set(value As usuario)
                 _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.IdFila
             End Set
         End Property
 
@@ -90,6 +93,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pto_vta)
                 _Pto_vta = value
+                If value IsNot Nothing Then pto_vta_id = value.IdFila
             End Set
         End Property
 
@@ -100,6 +104,7 @@ Namespace Global.modEntities
             End Get
             Set(value As proceso)
                 _Proceso = value
+                If value IsNot Nothing Then proceso_id = value.IdFila
             End Set
         End Property
 
@@ -110,6 +115,7 @@ Namespace Global.modEntities
             End Get
             Set(value As prefactura)
                 _Prefactura = value
+                If value IsNot Nothing Then prefactura_id = value.IdFila
             End Set
         End Property
 
@@ -120,6 +126,7 @@ Namespace Global.modEntities
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value
+                If value IsNot Nothing Then comunicacion_linea_id = value.IdFila
             End Set
         End Property
 

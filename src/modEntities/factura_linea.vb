@@ -45,6 +45,7 @@ Namespace Global.modEntities
             End Get
             Set(value As factura)
                 _Factura = value
+                If value IsNot Nothing Then factura_id = value.IdFila
             End Set
         End Property
 
@@ -56,6 +57,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
@@ -66,6 +68,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto_stk)
                 _Producto_stk = value
+                If value IsNot Nothing Then producto_stk_id = value.IdFila
             End Set
         End Property
 
@@ -76,6 +79,7 @@ Namespace Global.modEntities
             End Get
             Set(value As servicio)
                 _Servicio = value
+                If value IsNot Nothing Then servicio_id = value.IdFila
             End Set
         End Property
 
@@ -86,6 +90,7 @@ Namespace Global.modEntities
             End Get
             Set(value As orden)
                 _Orden = value
+                If value IsNot Nothing Then orden_id = value.IdFila
             End Set
         End Property
 
@@ -96,6 +101,7 @@ Namespace Global.modEntities
             End Get
             Set(value As promocion_linea)
                 _Promocion_linea = value
+                If value IsNot Nothing Then promocion_linea_id = value.IdFila
             End Set
         End Property
 
@@ -106,6 +112,7 @@ Namespace Global.modEntities
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
 

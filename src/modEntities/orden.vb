@@ -77,6 +77,7 @@ Namespace Global.modEntities
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_Linea = value
+                If value IsNot Nothing Then comunicacion_linea_id = value.IdFila
             End Set
         End Property
     End Class

@@ -28,6 +28,7 @@ Namespace Global.modEntities
             End Get
             Set(value As entidad)
                 _Entidad = value
+                If value IsNot Nothing Then entidad_id = value.IdFila
             End Set
         End Property
 
@@ -38,6 +39,7 @@ Namespace Global.modEntities
             End Get
             Set(value As usuario)
                 _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.IdFila
             End Set
         End Property
 

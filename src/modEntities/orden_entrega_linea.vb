@@ -25,6 +25,7 @@ Namespace Global.modEntities
             End Get
             Set(value As orden_entrega)
                 _Orden_entrega = value
+                If value IsNot Nothing Then orden_entrega_id = value.IdFila
             End Set
         End Property
 
@@ -35,6 +36,7 @@ Namespace Global.modEntities
             End Get
             Set(value As factura_linea)
                 _Factura_linea = value
+                If value IsNot Nothing Then factura_linea_id = value.IdFila
             End Set
         End Property
 
@@ -45,6 +47,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
@@ -55,6 +58,7 @@ Namespace Global.modEntities
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
 

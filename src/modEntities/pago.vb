@@ -28,6 +28,7 @@ Namespace Global.modEntities
             End Get
             Set(value As factura)
                 _Factura = value
+                If value IsNot Nothing Then factura_id = value.IdFila
             End Set
         End Property
 
@@ -38,6 +39,7 @@ Namespace Global.modEntities
             End Get
             Set(value As forma_pago)
                 _Forma_pago = value
+                If value IsNot Nothing Then forma_pago_id = value.IdFila
             End Set
         End Property
 

@@ -16,6 +16,7 @@ Namespace Global.modEntities
             End Get
             Set(value As retencion)
                 _Retencion = value
+                If value IsNot Nothing Then retencion_id = value.IdFila
             End Set
         End Property
     End Class

@@ -34,6 +34,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pago)
                 _Pago = value
+                If value IsNot Nothing Then pago_id = value.IdFila
             End Set
         End Property
 
@@ -68,6 +69,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pago_tarjeta)
                 _Pago_Tarjeta = value
+                If value IsNot Nothing Then pago_tarjeta_id = value.IdFila
             End Set
         End Property
 

@@ -33,6 +33,7 @@ Namespace Global.modEntities
             End Get
             Set(value As entidad)
                 _Entidad = value
+                If value IsNot Nothing Then entidad_id = value.IdFila
             End Set
         End Property
 
@@ -54,6 +55,7 @@ Namespace Global.modEntities
             End Get
             Set(value As sucursal)
                 _Sucursal = value
+                If value IsNot Nothing Then sucursal_id = value.IdFila
             End Set
         End Property
 
@@ -65,6 +67,7 @@ Namespace Global.modEntities
             End Get
             Set(value As usuario)
                 _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.IdFila
             End Set
         End Property
 
@@ -76,6 +79,7 @@ Namespace Global.modEntities
             End Get
             Set(value As usuario)
                 _Usuario_registra = value
+                If value IsNot Nothing Then usuario_registra_id = value.IdFila
             End Set
         End Property
 
@@ -86,6 +90,7 @@ Namespace Global.modEntities
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value
+                If value IsNot Nothing Then comunicacion_linea_id = value.IdFila
             End Set
         End Property
 

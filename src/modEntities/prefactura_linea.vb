@@ -28,6 +28,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
@@ -38,6 +39,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto_stk)
                 _Producto_stk = value
+                If value IsNot Nothing Then producto_stk_id = value.IdFila
             End Set
         End Property
 
@@ -48,6 +50,7 @@ Namespace Global.modEntities
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
 
@@ -58,6 +61,7 @@ Namespace Global.modEntities
             End Get
             Set(value As promocion_linea)
                 _Promocion_linea = value
+                If value IsNot Nothing Then promocion_linea_id = value.IdFila
             End Set
         End Property
 

@@ -16,6 +16,7 @@ Namespace Global.modEntities
             End Get
             Set(value As forma_pago)
                 _Forma_pago = value
+                If value IsNot Nothing Then forma_pago_id = value.IdFila
             End Set
         End Property
 

@@ -19,6 +19,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
@@ -29,6 +30,7 @@ Namespace Global.modEntities
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
     End Class

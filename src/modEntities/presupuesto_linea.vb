@@ -18,6 +18,7 @@ Namespace Global.modEntities
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
