@@ -286,12 +286,13 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>The units not yet given back by credit notes (on lines linked by cred_deb).</summary>
+        ''' <summary>The units not yet given back by credit notes (their product lines linked by cred_deb).</summary>
         Public ReadOnly Property v_CantidadRemanente As Integer
             Get
                 If id = 0 Then Return CInt(cantidad)
                 Dim devuelto = EscalarSQL(Nothing, Nothing, "SELECT SUM(fl.cantidad) FROM cred_deb cd JOIN factura_linea fl ON fl.id=cd.cred_deb_linea_id " &
-                                          "JOIN factura f ON f.id=fl.factura_id WHERE cd.factura_linea_id=@p0 AND f.tipo_factura='NOTA DE CREDITO' AND f.anulado=0", id)
+                                          "JOIN factura f ON f.id=fl.factura_id WHERE cd.factura_linea_id=@p0 AND f.tipo_factura='NOTA DE CREDITO' AND f.anulado=0 " &
+                                          "AND (fl.producto_stk_id>0 OR fl.producto_id>0)", id)
                 Return CInt(cantidad - If(devuelto Is Nothing, 0D, CDec(devuelto)))
             End Get
         End Property

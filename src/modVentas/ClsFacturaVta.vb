@@ -546,7 +546,10 @@ Namespace Global.modVentas
             End Try
         End Function
 
-        ''' <summary>The rules of voiding: not voided yet and no receipt cites it; motivo tells why not.</summary>
+        ''' <summary>
+        ''' The rules of voiding: not voided yet, no receipt cites it and no note (not voided) was
+        ''' made for it; motivo tells why not.
+        ''' </summary>
         Public Function PuedeAnularse(ByVal fac As factura, ByRef motivo As String) As Boolean
             If fac.anulado Then
                 motivo = "El comprobante ya está anulado."
@@ -554,6 +557,11 @@ Namespace Global.modVentas
             End If
             If fac.vTieneReciboAsociado Then
                 motivo = "El comprobante tiene recibos asociados. Anule primero los recibos."
+                Return False
+            End If
+            If CInt(EntidadBase.EscalarSQL(Nothing, Nothing, "SELECT COUNT(*) FROM cred_deb cd JOIN factura_linea l ON l.id=cd.factura_linea_id JOIN factura_linea nl ON nl.id=cd.cred_deb_linea_id " &
+                                           "JOIN factura n ON n.id=nl.factura_id WHERE l.factura_id=@p0 AND n.anulado=0", fac.id)) > 0 Then
+                motivo = "El comprobante tiene notas de crédito o débito asociadas. Anule primero las notas."
                 Return False
             End If
             motivo = ""
