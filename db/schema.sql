@@ -160,3 +160,4 @@ CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucu
 CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
 -- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
 CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));
+ALTER TABLE servicio ADD COLUMN aplicable VARCHAR(255);

@@ -291,3 +291,6 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('DEPOSITO RESERVADOS', '3', 'Identificador del depósito donde se colocan los productos de stock reservados por una orden de entrega', 1, 2, 'VENTA');
+UPDATE servicio SET aplicable = 'CLIENTE' WHERE id IN (1, 2, 3, 4, 5, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo, aplicable) VALUES
+ (10, 'COMISION POR VENTAS', 'Comisiones de vendedores', 'FACTURA,COMISION', 0, 0, 52110002, '', 1, 1, 'PROVEEDOR');

@@ -4,7 +4,7 @@ Namespace Global.modEntities
     ''' <summary>
     ''' A service or concept sold on a voucher line (no stock): its price, VAT rate and the
     ''' account its sales are credited to. tipo marks special ones (REFINANCIACION, SENA,
-    ''' AJUSTE, …); conciliado says whether it may go on reconciled vouchers.
+    ''' AJUSTE, …) and aplicable whether it is sold (CLIENTE) or bought (PROVEEDOR); conciliado says whether it may go on reconciled vouchers.
     ''' </summary>
     Public Class servicio
         Inherits EntidadBase
@@ -17,6 +17,8 @@ Namespace Global.modEntities
         Public Property iva As Decimal
         Public Property cuenta_id As Integer
         Public Property observacion As String = ""
+        ''' <summary>Who it is for: CLIENTE (sold) or PROVEEDOR (bought); blank for customers.</summary>
+        Public Property aplicable As String = ""
         Public Property conciliado As Boolean = True
         Public Property activo As Boolean = True
 

@@ -20,7 +20,7 @@ Namespace Global.modVentas
 
         Private Sub FrmServicios_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             dgvServicios.AutoGenerateColumns = False
-            lista = EntidadBase.ListaSQL(Of servicio)(Nothing, "SELECT * FROM servicio WHERE activo=1 AND (@p0=0 OR conciliado=1) AND (@p1='' OR tipo=@p1) AND (@p2='' OR tipo<>@p2) ORDER BY descripcion",
+            lista = EntidadBase.ListaSQL(Of servicio)(Nothing, "SELECT * FROM servicio WHERE activo=1 AND (IFNULL(aplicable,'')='' OR aplicable LIKE '%CLIENTE%') AND (@p0=0 OR conciliado=1) AND (@p1='' OR tipo=@p1) AND (@p2='' OR tipo<>@p2) ORDER BY descripcion",
                                                    conciliado, tipo, excluirTipo)
             Filtrar()
         End Sub
