@@ -138,7 +138,7 @@ Partial Public Class FrmGestionCliente
         Dim Saldo As Decimal = Cls.Cliente.Saldo(Date.MaxValue, True, Nothing, Date.MinValue)
         Dim Saldo0 As Decimal = Cls.Cliente.Saldo(Date.MaxValue, False, Nothing, Date.MinValue)
 
-        Dim anticipos = New ClsAnticipos(ClsVariablesSesion.Instancia)
+        Dim anticipos = New modTesoreria.ClsAnticipos(ClsVariablesSesion.Instancia)
         anticipos.Cliente = Cls.Cliente
         ' The first sum must be taken before the second CargarAnticipos call, because both loads
         ' fill lst_FacturaLinea on the same instance.
