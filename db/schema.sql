@@ -120,6 +120,8 @@ CREATE TABLE servicio (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(25
 CREATE TABLE planes_financiacion (id INT AUTO_INCREMENT PRIMARY KEY, empresa_id INT, nombre VARCHAR(255), cuota INT, interes DECIMAL(18,4));
 CREATE TABLE contrato (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, producto_id INT, nro_contrato VARCHAR(255), descripcion VARCHAR(255), fecha_inicio DATETIME, fecha_fin DATETIME, importe_mensual DECIMAL(18,4), baja TINYINT(1), observaciones TEXT, KEY (entidad_id));
 CREATE TABLE cred_deb (id INT AUTO_INCREMENT PRIMARY KEY, factura_linea_id INT, cred_deb_linea_id INT, observaciones TEXT, KEY (factura_linea_id), KEY (cred_deb_linea_id));
+CREATE TABLE tarjeta_cobro (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tarjeta_id INT);
+CREATE TABLE tarjeta (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), cuenta_id INT);
 CREATE TABLE orden_compra (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), proveedor_id INT, sucursal_id INT, usuario_id INT, fecha DATETIME, importe DECIMAL(18,4), estado VARCHAR(255), usuario_autoriza_id INT, fecha_autorizacion DATETIME, observacion TEXT);
 -- stock
 CREATE TABLE deposito (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), descripcion VARCHAR(255), sector_id INT, nro_deposito VARCHAR(255));
@@ -160,3 +162,4 @@ CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
 CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));
 -- shared
 ALTER TABLE sucursal ADD COLUMN color VARCHAR(50);
+ALTER TABLE servicio ADD COLUMN aplicable VARCHAR(255);

@@ -203,10 +203,12 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('USA RETIRO POSTERIOR', '1', 'Para habilitar la opción de Retiro Posterior en una FC', 0, 0, 'VENTA'),
  ('ACEPTA MAS DE UNA FORMA DE PAGO', 'SI', 'Especifica si al momento de facturar el cliente se reciben mas de una forma de pago', 0, 0, 'VENTA'),
  ('URL_API', 'http://127.0.0.1:8085/ws_siut/1.0/rest/', 'Path de la api del SIUT', 0, 1, 'SISTEMA'),
- ('USUARIO_API', 'belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('USUARIO_API', 'api_belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
+INSERT INTO tarjeta (id, nombre, cuenta_id) VALUES (1, 'VISA', 11140001), (2, 'MASTERCARD', 11140001), (3, 'NARANJA', 11210029);
+INSERT INTO tarjeta_cobro (id, nombre, tarjeta_id) VALUES (1, 'POSNET VISA', 1), (2, 'POSNET MASTERCARD', 2), (3, 'NARANJA', 3);
 -- tesoreria
 -- The chart of accounts (ids are the account numbers). The current accounts of the customers
 -- and of the bank and card agreements hang from 11410000 (MADRE_CTAS_CTES).
@@ -298,3 +300,8 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
 -- The seeded branch is in Resistencia (new customers start there).
 UPDATE sucursal SET localidad_id=1 WHERE id=1 AND IFNULL(localidad_id,0)=0;
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('DEPOSITO RESERVADOS', '3', 'Identificador del depósito donde se colocan los productos de stock reservados por una orden de entrega', 1, 2, 'VENTA');
+UPDATE servicio SET aplicable = 'CLIENTE' WHERE id IN (1, 2, 3, 4, 5, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo, aplicable) VALUES
+ (10, 'COMISION POR VENTAS', 'Comisiones de vendedores', 'FACTURA,COMISION', 0, 0, 52110002, '', 1, 1, 'PROVEEDOR');

@@ -39,6 +39,7 @@ Namespace Global.modEntities
             End Get
             Set(value As entidad)
                 _Entidad = value
+                If value IsNot Nothing Then entidad_id = value.IdFila
             End Set
         End Property
 
@@ -70,6 +71,7 @@ Namespace Global.modEntities
             End Get
             Set(value As sucursal)
                 _Sucursal = value
+                If value IsNot Nothing Then sucursal_id = value.IdFila
             End Set
         End Property
 
@@ -80,6 +82,7 @@ Namespace Global.modEntities
             End Get
             Set(value As usuario)
                 _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.IdFila
             End Set
         End Property
 
@@ -90,6 +93,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pto_vta)
                 _Pto_vta = value
+                If value IsNot Nothing Then pto_vta_id = value.IdFila
             End Set
         End Property
 
@@ -100,6 +104,7 @@ Namespace Global.modEntities
             End Get
             Set(value As proceso)
                 _Proceso = value
+                If value IsNot Nothing Then proceso_id = value.IdFila
             End Set
         End Property
 
@@ -110,6 +115,7 @@ Namespace Global.modEntities
             End Get
             Set(value As prefactura)
                 _Prefactura = value
+                If value IsNot Nothing Then prefactura_id = value.IdFila
             End Set
         End Property
 
@@ -120,6 +126,7 @@ Namespace Global.modEntities
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value
+                If value IsNot Nothing Then comunicacion_linea_id = value.IdFila
             End Set
         End Property
 
@@ -428,6 +435,18 @@ Namespace Global.modEntities
             Return l
         End Function
 #End Region
+
+        ''' <summary>
+        ''' A copy of the voucher with lists of its own: its lines and payments (when loaded) are
+        ''' copies too, so changing the copy's lines leaves this voucher's as they were.
+        ''' </summary>
+        Public Shadows Function Clone() As factura
+            Dim c = DirectCast(MyBase.Clone, factura)
+            If _lst_FacturaLinea IsNot Nothing Then c._lst_FacturaLinea = _lst_FacturaLinea.Select(Function(l) DirectCast(l.Clone, factura_linea)).ToList
+            If _lst_Pago IsNot Nothing Then c._lst_Pago = _lst_Pago.Select(Function(p) DirectCast(p.Clone, pago)).ToList
+            If _lst_FacturaImpuesto IsNot Nothing Then c._lst_FacturaImpuesto = New List(Of factura_impuesto)(_lst_FacturaImpuesto)
+            Return c
+        End Function
 
 #Region "Lecturas"
         Private Sub LimpiarRelaciones()
