@@ -24,12 +24,12 @@ Namespace Global.modCompras
         End Function
 
         ''' <summary>The account a purchase line debits.</summary>
-        Private Function CuentaDeLinea(ByVal fl As Object) As Integer
-            If CInt(fl.servicio_id) > 0 Then
+        Private Function CuentaDeLinea(ByVal fl As factura_linea) As Integer
+            If fl.servicio_id > 0 Then
                 Dim c = EntidadBase.EscalarSQL(getConn, Nothing, "SELECT cuenta_id FROM servicio WHERE id=@p0", fl.servicio_id)
                 If c IsNot Nothing AndAlso CInt(c) <> 0 Then Return CInt(c)
             End If
-            If CInt(fl.gasto_tipo_id) > 0 Then
+            If fl.gasto_tipo_id > 0 Then
                 Dim c = EntidadBase.EscalarSQL(getConn, Nothing, "SELECT cuenta_id FROM gasto_tipo WHERE id=@p0", fl.gasto_tipo_id)
                 If c IsNot Nothing AndAlso CInt(c) <> 0 Then Return CInt(c)
             End If
@@ -43,32 +43,32 @@ Namespace Global.modCompras
         Public Sub PersistirFacturaCompra(ByVal transaccionPropia As Boolean)
             If transaccionPropia Then IniciarTrn()
             Try
-                Dim f As Object = Factura
-                If CDate(f.fecha) = Date.MinValue Then f.fecha = FechaHoy()
-                Dim proc As New proceso("FACTURACION COMPRA", CStr(f.nro_factura), CDate(f.fecha), CStr(f.observacion & ""))
-                proc.comprobante = "Fc Compra " & CStr(f.tipo) & " " & CStr(f.nro_factura)
+                Dim f = Factura
+                If f.fecha = Date.MinValue Then f.fecha = FechaHoy()
+                Dim proc As New proceso("FACTURACION COMPRA", f.nro_factura, f.fecha, f.observacion)
+                proc.comprobante = "Fc Compra " & f.tipo & " " & f.nro_factura
                 proc.Insert(getConn, gettrn)
                 f.proceso_id = proc.id
                 f.Insert(getConn, gettrn)
-                For Each fl As Object In f.lst_FacturaLinea
-                    If CInt(fl.id) = 0 Then
+                For Each fl In f.lst_FacturaLinea
+                    If fl.id = 0 Then
                         fl.factura_id = f.id
                         fl.Insert(getConn, gettrn)
                     End If
                 Next
 
-                Dim entidadId = CInt(f.entidad_id)
+                Dim entidadId = f.entidad_id
                 Dim asiento As New List(Of libro_diario)
-                For Each fl As Object In f.lst_FacturaLinea
-                    Dim importe = CDec(fl.cantidad) * CDec(fl.precio) - CDec(fl.bonificacion)
+                For Each fl In f.lst_FacturaLinea
+                    Dim importe = fl.cantidad * fl.precio - fl.bonificacion
                     If importe = 0 Then Continue For
-                    Dim ld As New libro_diario(CuentaDeLinea(fl), importe, 0, CBool(f.conciliado), CDate(f.fecha), proc.id, entidadId, 1, True)
-                    ld.comprobante = CStr(f.nro_factura)
+                    Dim ld As New libro_diario(CuentaDeLinea(fl), importe, 0, f.conciliado, f.fecha, proc.id, entidadId, 1, True)
+                    ld.comprobante = f.nro_factura
                     asiento.Add(ld)
                 Next
-                Dim credito As New libro_diario(modTesoreria.ClsPagosProveedores.CuentaProveedores, 0, asiento.Sum(Function(l) l.debe), CBool(f.conciliado),
-                                                CDate(f.fecha), proc.id, entidadId, 1, True)
-                credito.comprobante = CStr(f.nro_factura)
+                Dim credito As New libro_diario(modTesoreria.ClsPagosProveedores.CuentaProveedores, 0, asiento.Sum(Function(l) l.debe), f.conciliado,
+                                                f.fecha, proc.id, entidadId, 1, True)
+                credito.comprobante = f.nro_factura
                 asiento.Add(credito)
                 libro_diario.AsientoContable(asiento, getConn, gettrn)
 

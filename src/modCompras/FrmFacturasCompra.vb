@@ -40,12 +40,12 @@ Namespace Global.modCompras
         End Function
 
         Protected Overrides Function CargarDetalle(ByVal fila As Object) As Object
-            Return fila.lst_FacturaLinea
+            Return CType(fila, factura).lst_FacturaLinea
         End Function
 
         ''' <summary>Shows the invoice's date range and selects the invoice.</summary>
         Public Sub UbicarFactura(ByVal f As factura)
-            Dim fecha As Date = CDate(CObj(f).fecha)
+            Dim fecha As Date = f.fecha
             If fecha < dtpDesde.Value.Date Then dtpDesde.Value = fecha
             If fecha > dtpHasta.Value.Date Then dtpHasta.Value = fecha
             Buscar()

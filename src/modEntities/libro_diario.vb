@@ -95,13 +95,6 @@ Namespace Global.modEntities
 #End Region
 
 #Region "Calculados"
-        ''' <summary>The entity, late bound while its members are being written elsewhere.</summary>
-        Private ReadOnly Property E As Object
-            Get
-                Return Entidad
-            End Get
-        End Property
-
         ''' <summary>The description of the line's account.</summary>
         Public ReadOnly Property Cuenta_Descripcion As String
             Get
@@ -148,20 +141,20 @@ Namespace Global.modEntities
 
         Public ReadOnly Property vEntidadAyN As String
             Get
-                Return E.AyN
+                Return Entidad.AyN
             End Get
         End Property
 
         Public ReadOnly Property vClienteAyN As String
             Get
-                Return E.AyN
+                Return Entidad.AyN
             End Get
         End Property
 
         ''' <summary>The entity's document number as a number, 0 when it has none.</summary>
         Public ReadOnly Property vDocumento As Long
             Get
-                Dim doc As String = CStr(E.nro_documento & "").Replace(".", "").Trim
+                Dim doc As String = CStr(Entidad.nro_documento & "").Replace(".", "").Trim
                 Dim n As Long
                 If Long.TryParse(doc, n) Then Return n
                 Return 0
@@ -170,28 +163,28 @@ Namespace Global.modEntities
 
         Public ReadOnly Property vCuilClienteLimpio As String
             Get
-                Return CStr(E.LimpiarCuitODni(E.cuil))
+                Return CStr(Entidad.LimpiarCuitODni(Entidad.cuil))
             End Get
         End Property
 
         Public ReadOnly Property vTelefonos As String
             Get
-                Return E.v_telefonosLinea
+                Return Entidad.v_telefonosLinea
             End Get
         End Property
 
         Public ReadOnly Property vLocalidad As String
             Get
-                Return E.vLocalidad
+                Return Entidad.vLocalidad
             End Get
         End Property
 
         ''' <summary>The CBU of the entity's first bank account as a number, 0 when it has none.</summary>
         Public ReadOnly Property vCbuEntidad As Decimal
             Get
-                If E.lstEntidadCuenta.Count = 0 Then Return 0
+                If Entidad.lstEntidadCuenta.Count = 0 Then Return 0
                 Dim n As Decimal
-                If Decimal.TryParse(CStr(E.lstEntidadCuenta(0).cbu & "").Trim, n) Then Return n
+                If Decimal.TryParse(CStr(Entidad.lstEntidadCuenta.First.cbu & "").Trim, n) Then Return n
                 Return 0
             End Get
         End Property
@@ -199,8 +192,8 @@ Namespace Global.modEntities
         ''' <summary>The description of the customer's first category.</summary>
         Public ReadOnly Property v_PrimerCategoriaCliente As String
             Get
-                If E.Cliente Is Nothing OrElse E.Cliente.lst_ClienteClienteCat.Count = 0 Then Return ""
-                Return E.Cliente.lst_ClienteClienteCat(0).Cliente_categoria.descripcion
+                If Entidad.Cliente Is Nothing OrElse Entidad.Cliente.lst_ClienteClienteCat.Count = 0 Then Return ""
+                Return Entidad.Cliente.lst_ClienteClienteCat.First.Cliente_categoria.descripcion
             End Get
         End Property
 
@@ -210,9 +203,9 @@ Namespace Global.modEntities
         ''' </summary>
         Public ReadOnly Property v_PrimerPagoCtaCteComprobante As String
             Get
-                Dim f As Object = Proceso.Factura
+                Dim f = Proceso.Factura
                 If f Is Nothing OrElse f.lst_Pago.Count = 0 Then Return ""
-                Dim pcc = f.lst_Pago(0).PagoCtaCte
+                Dim pcc = f.lst_Pago.First.PagoCtaCte
                 If pcc Is Nothing OrElse pcc.comprobante Is Nothing Then Return ""
                 Return pcc.comprobante
             End Get
@@ -220,7 +213,7 @@ Namespace Global.modEntities
 
         Public ReadOnly Property vEntidadObservacion As String
             Get
-                Return E.observacion
+                Return Entidad.observacion
             End Get
         End Property
 #End Region
@@ -326,7 +319,7 @@ Namespace Global.modEntities
             Dim sql = SelectSaldo(True) & ", SUM(l.debe) AS debe, SUM(l.haber) AS haber FROM libro_diario l " &
                       "WHERE l.entidad_id = @p0 AND l.cuenta_id IN (@p1) AND DATE(l.vencimiento) <= DATE(@p2)" & GroupSaldo(True) &
                       " HAVING SUM(l.debe) - SUM(l.haber) > 0 ORDER BY " & String.Join(", ", ordenSql)
-            Return ListaSQL(Of libro_diario)(conn, sql, CObj(cliente).entidad_id, ListaCuentas(cuentas), fecha, If(prioridad.Count > 0, prioridad, New List(Of Integer) From {0}))
+            Return ListaSQL(Of libro_diario)(conn, sql, cliente.entidad_id, ListaCuentas(cuentas), fecha, If(prioridad.Count > 0, prioridad, New List(Of Integer) From {0}))
         End Function
 
         ''' <summary>

@@ -31,7 +31,7 @@ Namespace Global.modEntities
 
         Public ReadOnly Property vProveedor As String
             Get
-                Return CStr(CObj(Proveedor).v_ProveedorAyN & "")
+                Return Proveedor.v_ProveedorAyN
             End Get
         End Property
     End Class

@@ -72,7 +72,7 @@ Namespace Global.modEntities
         ''' <summary>The amount received: the sum of the receipt's payments.</summary>
         Public ReadOnly Property v_total As Decimal
             Get
-                Return lst_Pago.Sum(Function(p) CDec(CObj(p).importe))
+                Return lst_Pago.Sum(Function(p) p.importe)
             End Get
         End Property
 

@@ -29,8 +29,8 @@ Namespace Global.modTesoreria
         ''' <summary>The accounts of the ANTICIPO payment forms that apply to suppliers.</summary>
         Public Shared Function CuentasAnticipoProveedor() As List(Of Integer)
             Dim l As New List(Of Integer)
-            For Each fp As Object In CType(CObj(ClsEnumerados.Instancia).Formas_Pago, IEnumerable)
-                If CStr(fp.tipo) = "ANTICIPO" AndAlso CStr(fp.aplicable & "").ToUpper.Contains("PROVEEDOR") Then l.Add(CInt(fp.cuenta_id))
+            For Each fp In ClsEnumerados.Instancia.Formas_Pago
+                If fp.tipo = "ANTICIPO" AndAlso fp.aplicable.ToUpper.Contains("PROVEEDOR") Then l.Add(fp.cuenta_id)
             Next
             Return l
         End Function
@@ -60,8 +60,8 @@ Namespace Global.modTesoreria
             Dim entidadId = ClsCobranzas.EntidadDe(Cliente)
             Dim usados As New List(Of String)
             If excluir IsNot Nothing Then
-                For Each fl As Object In excluir
-                    If fl.v_LibroDiario IsNot Nothing AndAlso CInt(fl.v_LibroDiario.id) > 0 Then usados.Add(CStr(fl.v_LibroDiario.comprobante & ""))
+                For Each fl In excluir
+                    If fl.v_LibroDiario IsNot Nothing AndAlso fl.v_LibroDiario.id > 0 Then usados.Add(fl.v_LibroDiario.comprobante)
                 Next
             End If
 
@@ -75,12 +75,12 @@ Namespace Global.modTesoreria
                 Dim linea = EntidadBase.ListaSQL(Of factura_linea)(getConn, "SELECT * FROM factura_linea WHERE factura_id=@p0 AND servicio_id=@p1 ORDER BY id", fact.id, servicioSena).FirstOrDefault
                 If linea Is Nothing Then Continue For
                 Dim disponible = CDec(saldo("saldo"))
-                Dim fl As Object = linea
+                Dim fl = linea
                 fl.Factura = fact
                 fl.v_LibroDiario = New libro_diario With {.id = CInt(saldo("id")), .entidad_id = entidadId, .cuenta_id = CInt(cuentaSena),
                                                          .comprobante = comprobante, .haber = disponible, .conciliado = conciliado}
                 fl.cantidad = 1
-                fl.precio = Math.Round(disponible * (100 + CDec(fl.iva)) / 100, 2)
+                fl.precio = Math.Round(disponible * (100 + fl.iva) / 100, 2)
                 lst_FacturaLinea.Add(linea)
             Next
         End Sub

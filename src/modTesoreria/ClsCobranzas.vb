@@ -58,7 +58,7 @@ Namespace Global.modTesoreria
 
         ''' <summary>The entity id of a customer.</summary>
         Public Shared Function EntidadDe(ByVal cli As cliente) As Integer
-            Return CInt(CObj(cli).entidad_id)
+            Return cli.entidad_id
         End Function
 
         ''' <summary>
@@ -89,18 +89,15 @@ Namespace Global.modTesoreria
         ''' </summary>
         Public Sub AgregarCuotasAFactura(ByVal cuotas As List(Of libro_diario), ByVal facturaLinea As factura_linea)
             If cuotas Is Nothing Then Exit Sub
-            Dim f As Object = Factura
-            Dim servicio As Object = Nothing
-            If facturaLinea IsNot Nothing AndAlso CObj(facturaLinea).servicio_id > 0 AndAlso CStr(CObj(facturaLinea).Servicio.tipo) = "REFINANCIACION" Then
-                servicio = CObj(facturaLinea).Servicio
+            Dim servicio As servicio = Nothing
+            If facturaLinea IsNot Nothing AndAlso facturaLinea.servicio_id > 0 AndAlso facturaLinea.Servicio.tipo = "REFINANCIACION" Then
+                servicio = facturaLinea.Servicio
             Else
-                For Each s As Object In CType(CObj(ClsEnumerados.Instancia).lstServicio, IEnumerable)
-                    If CStr(s.tipo) = "REFINANCIACION" Then servicio = s : Exit For
-                Next
+                servicio = ClsEnumerados.Instancia.lstServicio.Find(Function(s) s.tipo = "REFINANCIACION")
             End If
             If servicio Is Nothing Then Throw New Exception("No se encontró el servicio de REFINANCIACION")
             For Each ld In cuotas
-                Dim fl As Object = New factura_linea
+                Dim fl As New factura_linea
                 fl.servicio_id = servicio.id
                 fl.Servicio = servicio
                 fl.descripcion = "Refinanciación cuota " & ld.cuota & "/" & ld.cuotas & " comprobante " & ld.comprobante
@@ -108,8 +105,8 @@ Namespace Global.modTesoreria
                 fl.precio = ld.v_Importe
                 fl.libro_diario_tmp = ld
                 fl.EstadoFila = "N"
-                f.lst_FacturaLinea.Add(fl)
-                ld.factura_origen_sub_id = CInt(f.id)
+                Factura.lst_FacturaLinea.Add(fl)
+                ld.factura_origen_sub_id = Factura.id
                 If Not lst_LibroDiarioBlack.Exists(Function(b) b.id = ld.id) Then lst_LibroDiarioBlack.Add(ld)
             Next
         End Sub
@@ -138,11 +135,11 @@ Namespace Global.modTesoreria
                 Next
             End With
 
-            For Each pg As Object In Recibo.lst_Pago
+            For Each pg In Recibo.lst_Pago
                 pg.recibo_id = Recibo.id
                 pg.proceso_id = procesoCobranza.id
                 pg.Insert(getConn, gettrn)
-                Dim tipo As String = CStr(pg.Forma_pago.tipo).ToLower
+                Dim tipo As String = pg.Forma_pago.tipo.ToLower
                 If tipo.Contains("tarjeta") Then
                     pg.PagoTarjeta.fecha = Recibo.fechahora.Date
                     pg.PagoTarjeta.pago_id = pg.id
@@ -161,36 +158,36 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub PagoContable(ByVal procesoID As Integer)
-            Dim M As Object = New moneda
+            Dim M As New moneda
             M.FillBymoneda(1, getConn)
             Dim entidadId = EntidadDe(Recibo.Cliente)
             Dim asiento As New List(Of libro_diario)
             Dim movimientosCheque As New List(Of cheque_movimiento)
 
-            For Each pg As Object In Recibo.lst_Pago
-                Dim tipo As String = CStr(pg.Forma_pago.tipo).ToLower
-                Dim ld As New libro_diario(CInt(pg.Forma_pago.cuenta_id), CDec(M.CotizarDePeso(pg.ImportePesos)), 0, Recibo.conciliado, Recibo.fechahora,
-                                           procesoID, entidadId, CInt(M.id), True)
+            For Each pg In Recibo.lst_Pago
+                Dim tipo As String = pg.Forma_pago.tipo.ToLower
+                Dim ld As New libro_diario(pg.Forma_pago.cuenta_id, M.CotizarDePeso(pg.ImportePesos), 0, Recibo.conciliado, Recibo.fechahora,
+                                           procesoID, entidadId, M.id, True)
                 ld.comprobante = Recibo.nro_recibo
                 If tipo.Contains("tarjeta") Then
-                    ld.cuenta_id = CInt(pg.PagoTarjeta.Tarjeta_Cobro.Tarjeta.cuenta_id)
-                    ld.vencimiento = CDate(pg.PagoTarjeta.FechadeCobro)
-                    ld.cuotas = CInt(pg.PagoTarjeta.cuotas)
+                    ld.cuenta_id = CInt(CObj(pg.PagoTarjeta).Tarjeta_Cobro.Tarjeta.cuenta_id)
+                    ld.vencimiento = pg.PagoTarjeta.FechadeCobro
+                    ld.cuotas = pg.PagoTarjeta.cuotas
                 End If
                 If tipo.Contains("cheque") Then
-                    ld.vencimiento = CDate(pg.Cheque.vencimiento)
-                    Dim chqm As New cheque_movimiento With {.Cheque = pg.Cheque, .cheque_id = CInt(pg.Cheque.id), .pago_id = CInt(pg.id),
+                    ld.vencimiento = pg.Cheque.vencimiento
+                    Dim chqm As New cheque_movimiento With {.Cheque = pg.Cheque, .cheque_id = pg.Cheque.id, .pago_id = pg.id,
                                                              .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id, .LibroDiario = ld}
-                    chqm.movimiento_estado_id = CInt(CObj(New movimiento_estado).getIdEstado("INGRESO", "INGRESO"))
+                    chqm.movimiento_estado_id = movimiento_estado.getIdEstado("INGRESO", "INGRESO")
                     movimientosCheque.Add(chqm)
                 End If
                 If tipo.Contains("cta cte") Then
-                    For i = 1 To CInt(pg.PagoCtaCte.cuotas)
+                    For i = 1 To pg.PagoCtaCte.cuotas
                         Dim c = CType(ld.Clone, libro_diario)
-                        c.debe = CDec(M.CotizarDePeso(If(i = 1, pg.PrimerCuota, pg.v_importe_cuota)))
+                        c.debe = M.CotizarDePeso(If(i = 1, pg.PrimerCuota, pg.v_importe_cuota))
                         c.cuota = i
-                        c.cuotas = CInt(pg.PagoCtaCte.cuotas)
-                        c.vencimiento = CDate(pg.PagoCtaCte.vencimiento).AddMonths(i - 1)
+                        c.cuotas = pg.PagoCtaCte.cuotas
+                        c.vencimiento = pg.PagoCtaCte.vencimiento.AddMonths(i - 1)
                         asiento.Add(c)
                     Next
                 Else
@@ -199,7 +196,7 @@ Namespace Global.modTesoreria
             Next
 
             For Each rl In Recibo.lst_ReciboLinea
-                Dim ld As New libro_diario(rl.cuenta_id, 0, rl.importe, Recibo.conciliado, rl.vencimiento, procesoID, entidadId, CInt(M.id), True)
+                Dim ld As New libro_diario(rl.cuenta_id, 0, rl.importe, Recibo.conciliado, rl.vencimiento, procesoID, entidadId, M.id, True)
                 ld.cuota = rl.cuota
                 ld.comprobante = If(rl.comprobante <> "", rl.comprobante, Recibo.nro_recibo)
                 asiento.Add(ld)

@@ -58,7 +58,7 @@ Namespace Global.modTesoreria
 
         ''' <summary>The entity id of a supplier.</summary>
         Public Shared Function EntidadDe(ByVal prov As proveedor) As Integer
-            Return CInt(CObj(prov).entidad_id)
+            Return prov.entidad_id
         End Function
 
         ''' <summary>Loads the supplier's unpaid documents due up to the date.</summary>

@@ -19,17 +19,17 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub DlgAnticiposCliente_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            Text = "Anticipos de " & CStr(CObj(Cliente).AyN)
+            Text = "Anticipos de " & Cliente.AyN
             Dim lineas As New List(Of factura_linea)
             Dim cls As New ClsAnticipos(ClsVariablesSesion.Instancia) With {.Cliente = Cliente}
             For Each conciliado In {True, False}
                 cls.CargarAnticipos(conciliado, Excluir)
                 lineas.AddRange(cls.lst_FacturaLinea)
             Next
-            If IvaDef.HasValue Then lineas = lineas.FindAll(Function(l) (CDec(CObj(l).iva) > 0) = IvaDef.Value)
+            If IvaDef.HasValue Then lineas = lineas.FindAll(Function(l) (l.iva > 0) = IvaDef.Value)
             dgvAnticipos.DataSource = lineas
             For Each fila As DataGridViewRow In dgvAnticipos.Rows
-                fila.Cells(colComprobante.Index).Value = CStr(CObj(fila.DataBoundItem).v_LibroDiario.comprobante)
+                fila.Cells(colComprobante.Index).Value = CType(fila.DataBoundItem, factura_linea).v_LibroDiario.comprobante
             Next
         End Sub
 

@@ -20,7 +20,7 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub DlgCuotasCliModificar_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            Text = "Modificar cuotas de " & CStr(CObj(Cls.Cliente).AyN) & If(Conciliado, "", " (prueba)")
+            Text = "Modificar cuotas de " & Cls.Cliente.AyN & If(Conciliado, "", " (prueba)")
             Cls.CargarCuotas(SoloPendientes, Nothing, Conciliado)
             For Each l In Cls.lst_LibroDiario
                 Originales(l) = l.vencimiento

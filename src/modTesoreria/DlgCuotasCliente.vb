@@ -26,7 +26,7 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub DlgCuotasCliente_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            Text = "Cuotas de " & CStr(CObj(Cls.Cliente).AyN)
+            Text = "Cuotas de " & Cls.Cliente.AyN
             colSeleccion.Visible = SeleccionMultiple
             colImporteTomar.ReadOnly = Not ModificarImporte
             colImporteTomar.Visible = ModificarImporte

@@ -29,7 +29,7 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub FrmCobranzas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            Text = "Recibo de " & CStr(CObj(Cls.Cliente).AyN) & If(Conciliado, "", " (prueba)")
+            Text = "Recibo de " & Cls.Cliente.AyN & If(Conciliado, "", " (prueba)")
             Cls.Recibo = New recibo With {.cliente_id = Cls.Cliente.id, .conciliado = Conciliado, .tipo = "X", .tipo_recibo = "COBRANZA",
                                           .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id, .usuario_id = ClsVariablesSesion.Instancia.Usuario.id}
             lblNroRecibo.Text = "Recibo Nro.: " & NroRecibo()
@@ -39,7 +39,7 @@ Namespace Global.modTesoreria
             For Each fila As DataGridViewRow In dgvCuotas.Rows
                 Dim ld = CType(fila.DataBoundItem, libro_diario)
                 fila.Cells(colACobrar.Index).Value = ld.v_Importe
-                fila.Cells(colSeleccion.Index).Value = FacturaInicial IsNot Nothing AndAlso ld.comprobante = CStr(CObj(FacturaInicial).nro_factura)
+                fila.Cells(colSeleccion.Index).Value = FacturaInicial IsNot Nothing AndAlso ld.comprobante = FacturaInicial.nro_factura
             Next
             bgsPagos.DataSource = Cls.Recibo.lst_Pago
             dgvPagos.DataSource = bgsPagos
@@ -59,7 +59,7 @@ Namespace Global.modTesoreria
         End Function
 
         Private Function TotalPagos() As Decimal
-            Return Cls.Recibo.lst_Pago.Sum(Function(p) CDec(CObj(p).ImportePesos))
+            Return Cls.Recibo.lst_Pago.Sum(Function(p) p.ImportePesos)
         End Function
 
         Private Sub ActualizarTotales()

@@ -27,15 +27,15 @@ Namespace Global.modTesoreria
         End Sub
 
         Private Sub FrmLiquidacionOrden_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-            'TODO-ESTILO
+            modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             lblOrden.Text = "Orden de Pago Nro.: " & Orden.nro_orden
-            lblProveedor.Text = "Proveedor: " & CStr(CObj(Orden.Proveedor).v_ProveedorAyN)
+            lblProveedor.Text = "Proveedor: " & Orden.Proveedor.v_ProveedorAyN
             lblTotal.Text = String.Format("Total: {0:c}", Orden.importe)
-            Dim formas As IEnumerable(Of Object) = CType(CObj(ClsEnumerados.Instancia).Formas_Pago, IEnumerable).Cast(Of Object)
+            Dim formas = ClsEnumerados.Instancia.Formas_Pago
             With cbxFormaPago
                 .DisplayMember = "nombre"
                 .ValueMember = "id"
-                .DataSource = formas.Where(Function(fp) CStr(fp.aplicable & "").ToUpper.Contains("PROVEEDOR") AndAlso CStr(fp.tipo & "") <> "ANTICIPO").ToList
+                .DataSource = formas.Where(Function(fp) fp.aplicable.ToUpper.Contains("PROVEEDOR") AndAlso fp.tipo <> "ANTICIPO").ToList
             End With
             If Orden.liquidada Then
                 MessageBox.Show("La orden ya fue liquidada.", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -65,8 +65,8 @@ Namespace Global.modTesoreria
                 MessageBox.Show("El importe supera lo pendiente de la orden.", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim fp As Object = cbxFormaPago.SelectedItem
-            Pagos.Add(New PagoLiquidacion With {.FormaPago = CStr(fp.nombre), .cuenta_id = CInt(fp.cuenta_id), .moneda_id = CInt(fp.moneda_id), .Importe = importe})
+            Dim fp = CType(cbxFormaPago.SelectedItem, forma_pago)
+            Pagos.Add(New PagoLiquidacion With {.FormaPago = fp.nombre, .cuenta_id = fp.cuenta_id, .moneda_id = fp.moneda_id, .Importe = importe})
             ActualizarTotales()
         End Sub
 

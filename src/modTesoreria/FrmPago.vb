@@ -45,7 +45,7 @@ Namespace Global.modTesoreria
                        ByVal cliente As cliente, Optional ByVal soloLectura As Boolean = False, Optional ByVal formasPermitidas As IEnumerable = Nothing)
             InitializeComponent()
             Me.Pago = pago
-            ImporteInicial = If(importe = 0, CDec(CObj(pago).importe), importe)
+            ImporteInicial = If(importe = 0, pago.importe, importe)
             Me.Fecha = If(fecha = Date.MinValue, ClsMain.FechaHoy, fecha)
             Me.Cuotas = 1
             Me.Cliente = cliente
@@ -66,69 +66,62 @@ Namespace Global.modTesoreria
             EsVuelto = vuelto
         End Sub
 
-        Private ReadOnly Property P As Object
-            Get
-                Return Pago
-            End Get
-        End Property
-
         Private Sub FrmPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             Cargando = True
-            If Cliente IsNot Nothing Then Text = "Pago de " & CStr(CObj(Cliente).AyN)
+            If Cliente IsNot Nothing Then Text = "Pago de " & Cliente.AyN
             If EsVuelto Then Text = "Vuelto"
-            Dim formas As New List(Of Object)
-            For Each fp As Object In If(FormasPermitidas, CType(CObj(ClsEnumerados.Instancia).Formas_Pago, IEnumerable))
-                If EsVuelto AndAlso Not CStr(fp.tipo).ToLower.Contains("efectivo") Then Continue For
-                If ComprobanteFormaPago <> "" AndAlso Not CStr(fp.aplicable & "").ToUpper.Contains(ComprobanteFormaPago.ToUpper) Then Continue For
+            Dim formas As New List(Of forma_pago)
+            For Each fp As forma_pago In If(FormasPermitidas, ClsEnumerados.Instancia.Formas_Pago)
+                If EsVuelto AndAlso Not fp.tipo.ToLower.Contains("efectivo") Then Continue For
+                If ComprobanteFormaPago <> "" AndAlso Not fp.aplicable.ToUpper.Contains(ComprobanteFormaPago.ToUpper) Then Continue For
                 If Conciliado.HasValue Then
-                    Dim oc = CStr(fp.operacion_conciliada & "").ToUpper
+                    Dim oc = fp.operacion_conciliada.ToUpper
                     If oc = "SI" AndAlso Not Conciliado.Value Then Continue For
                     If oc = "NO" AndAlso Conciliado.Value Then Continue For
                 End If
                 formas.Add(fp)
             Next
-            If CInt(P.forma_pago_id) <> 0 AndAlso Not formas.Exists(Function(f) CInt(f.id) = CInt(P.forma_pago_id)) Then formas.Insert(0, P.Forma_pago)
+            If Pago.forma_pago_id <> 0 AndAlso Not formas.Exists(Function(f) f.id = Pago.forma_pago_id) Then formas.Insert(0, Pago.Forma_pago)
             With cbxFormaPago
                 .DisplayMember = "nombre"
                 .ValueMember = "id"
                 .DataSource = formas
-                If CInt(P.forma_pago_id) <> 0 Then .SelectedValue = CInt(P.forma_pago_id)
+                If Pago.forma_pago_id <> 0 Then .SelectedValue = Pago.forma_pago_id
                 .Enabled = PermitirCambiarFormaPago AndAlso Not SoloLectura
             End With
             txtImporte.Text = Math.Abs(ImporteInicial).ToString("0.00")
             txtImporte.Enabled = PermitirCambiarImporte AndAlso Not SoloLectura
 
             ' Card
-            nudLote.Value = Math.Max(0, Math.Min(nudLote.Maximum, CInt(P.PagoTarjeta.lote)))
-            txtCupon.Text = If(CInt(P.PagoTarjeta.cupon) = 0, "", CStr(P.PagoTarjeta.cupon))
-            nudCuotasTarjeta.Value = Math.Max(1, Math.Min(nudCuotasTarjeta.Maximum, If(CInt(P.PagoTarjeta.cuotas) = 0, Cuotas, CInt(P.PagoTarjeta.cuotas))))
-            dtpFechaCupon.Value = If(CDate(P.PagoTarjeta.fecha) = Date.MinValue, Fecha, CDate(P.PagoTarjeta.fecha))
+            nudLote.Value = Math.Max(0, Math.Min(nudLote.Maximum, Pago.PagoTarjeta.lote))
+            txtCupon.Text = If(Pago.PagoTarjeta.cupon = 0, "", CStr(Pago.PagoTarjeta.cupon))
+            nudCuotasTarjeta.Value = Math.Max(1, Math.Min(nudCuotasTarjeta.Maximum, If(Pago.PagoTarjeta.cuotas = 0, Cuotas, Pago.PagoTarjeta.cuotas)))
+            dtpFechaCupon.Value = If(Pago.PagoTarjeta.fecha = Date.MinValue, Fecha, Pago.PagoTarjeta.fecha)
             ' Current account
-            nudCuotasCtaCte.Value = Math.Max(1, Math.Min(nudCuotasCtaCte.Maximum, If(CInt(P.PagoCtaCte.cuotas) = 0, Cuotas, CInt(P.PagoCtaCte.cuotas))))
-            dtpVencimientoCtaCte.Value = If(CDate(P.PagoCtaCte.vencimiento) = Date.MinValue, Fecha.AddMonths(1), CDate(P.PagoCtaCte.vencimiento))
-            txtInteres.Text = CDec(P.PagoCtaCte.interes).ToString("0.00")
-            txtNroTarjeta.Text = CStr(P.PagoCtaCte.comprobante & "")
+            nudCuotasCtaCte.Value = Math.Max(1, Math.Min(nudCuotasCtaCte.Maximum, If(Pago.PagoCtaCte.cuotas = 0, Cuotas, Pago.PagoCtaCte.cuotas)))
+            dtpVencimientoCtaCte.Value = If(Pago.PagoCtaCte.vencimiento = Date.MinValue, Fecha.AddMonths(1), Pago.PagoCtaCte.vencimiento)
+            txtInteres.Text = Pago.PagoCtaCte.interes.ToString("0.00")
+            txtNroTarjeta.Text = Pago.PagoCtaCte.comprobante
             ' Cheque
-            Dim ch As Object = P.Cheque
-            txtBanco.Text = CStr(ch.banco & "")
-            txtNroCheque.Text = CStr(ch.nro_cheque & "")
-            txtPertenece.Text = CStr(ch.pertenece & "")
-            dtpEmision.Value = If(CDate(ch.fecha_emision) = Date.MinValue, Fecha, CDate(ch.fecha_emision))
-            dtpVencimientoCheque.Value = If(CDate(ch.vencimiento) = Date.MinValue, Fecha, CDate(ch.vencimiento))
+            Dim ch = Pago.Cheque
+            txtBanco.Text = ch.banco
+            txtNroCheque.Text = ch.nro_cheque
+            txtPertenece.Text = ch.pertenece
+            dtpEmision.Value = If(ch.fecha_emision = Date.MinValue, Fecha, ch.fecha_emision)
+            dtpVencimientoCheque.Value = If(ch.vencimiento = Date.MinValue, Fecha, ch.vencimiento)
             ' Withholding
-            txtNroRetencion.Text = CStr(P.PagoRetencion.nro_retencion & "")
-            txtImporteNeto.Text = CDec(P.PagoRetencion.importe_neto).ToString("0.00")
+            txtNroRetencion.Text = Pago.PagoRetencion.nro_retencion
+            txtImporteNeto.Text = Pago.PagoRetencion.importe_neto.ToString("0.00")
             With cbxRetencion
                 .DisplayMember = "nombre"
                 .ValueMember = "id"
-                .DataSource = EntidadBase.LeerSQL(Nothing, "SELECT id, nombre FROM retencion ORDER BY nombre").
-                    Select(Function(f) New With {.id = CInt(f("id")), .nombre = CStr(f("nombre") & "")}).ToList
-                If CInt(P.PagoRetencion.retencion_id) <> 0 Then .SelectedValue = CInt(P.PagoRetencion.retencion_id)
+                .DataSource = EntidadBase.ListaSQL(Of retencion)(Nothing, "SELECT * FROM retencion ORDER BY nombre")
+                If Pago.PagoRetencion.retencion_id <> 0 Then .SelectedValue = Pago.PagoRetencion.retencion_id
             End With
             ' Banknotes
             dgvBilletes.Rows.Clear()
-            For Each b As Object In CType(P.v_lst_Billete, IEnumerable)
-                dgvBilletes.Rows.Add(CDec(b.denominacion), CStr(b.numero & ""))
+            For Each b In Pago.v_lst_Billete
+                dgvBilletes.Rows.Add(b.denominacion, b.numero)
             Next
             Cargando = False
             MostrarPanel()
@@ -137,12 +130,12 @@ Namespace Global.modTesoreria
 
         Private Function TipoSeleccionado() As String
             If cbxFormaPago.SelectedItem Is Nothing Then Return ""
-            Return CStr(CObj(cbxFormaPago.SelectedItem).tipo & "").ToLower
+            Return CType(cbxFormaPago.SelectedItem, forma_pago).tipo.ToLower
         End Function
 
         Private Function EsMonedaExtranjera() As Boolean
             If cbxFormaPago.SelectedItem Is Nothing Then Return False
-            Return CInt(CObj(cbxFormaPago.SelectedItem).moneda_id) > 1
+            Return CType(cbxFormaPago.SelectedItem, forma_pago).moneda_id > 1
         End Function
 
         ''' <summary>Shows the data panel of the selected payment form's kind.</summary>
@@ -195,57 +188,53 @@ Namespace Global.modTesoreria
                 MessageBox.Show(falta, "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim fp As Object = cbxFormaPago.SelectedItem
+            Dim fp = CType(cbxFormaPago.SelectedItem, forma_pago)
             Dim tipo = TipoSeleccionado()
-            P.forma_pago_id = CInt(fp.id)
-            P.Forma_pago = fp
-            P.importe = If(ImporteInicial < 0 AndAlso Not EsVuelto, -importe, importe)
-            P.vuelto = EsVuelto
-            If CDate(P.fechahora) = Date.MinValue Then P.fechahora = ClsMain.FechaHora
+            Pago.forma_pago_id = fp.id
+            Pago.Forma_pago = fp
+            Pago.importe = If(ImporteInicial < 0 AndAlso Not EsVuelto, -importe, importe)
+            Pago.vuelto = EsVuelto
+            If Pago.fechahora = Date.MinValue Then Pago.fechahora = ClsMain.FechaHora
             If tipo.Contains("tarjeta") Then
-                With P.PagoTarjeta
+                With Pago.PagoTarjeta
                     .lote = CInt(nudLote.Value)
                     .cupon = CInt(Val(txtCupon.Text))
                     .cuotas = CInt(nudCuotasTarjeta.Value)
                     .fecha = dtpFechaCupon.Value.Date
-                    If CInt(.lote_id) = 0 Then
-                        .Lote_ = New lote With {.nro_lote = CInt(nudLote.Value), .fecha = dtpFechaCupon.Value.Date, .tarjeta_cobro_id = CInt(.tarjeta_cobro_id),
+                    If .lote_id = 0 Then
+                        .Lote_ = New lote With {.nro_lote = CInt(nudLote.Value), .fecha = dtpFechaCupon.Value.Date, .tarjeta_cobro_id = .tarjeta_cobro_id,
                                                 .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id}
                     End If
                 End With
             ElseIf tipo.Contains("cta cte") Then
-                With P.PagoCtaCte
+                With Pago.PagoCtaCte
                     .cuotas = CInt(nudCuotasCtaCte.Value)
                     .vencimiento = dtpVencimientoCtaCte.Value.Date
                     .interes = CDec(Val(txtInteres.Text))
                     .comprobante = txtNroTarjeta.Text.Trim
                 End With
             ElseIf tipo.Contains("cheque") Then
-                Dim ch As Object = P.Cheque
+                Dim ch = Pago.Cheque
                 ch.banco = txtBanco.Text.Trim
                 ch.nro_cheque = txtNroCheque.Text.Trim
                 ch.pertenece = txtPertenece.Text.Trim
                 ch.fecha_emision = dtpEmision.Value.Date
                 ch.vencimiento = dtpVencimientoCheque.Value.Date
                 ch.importe = importe
-                P.ChequeMovimiento.Cheque = ch
+                Pago.ChequeMovimiento.Cheque = ch
             ElseIf tipo.Contains("retencion") Then
-                With P.PagoRetencion
+                With Pago.PagoRetencion
                     .nro_retencion = txtNroRetencion.Text.Trim
                     .retencion_id = CInt(cbxRetencion.SelectedValue)
                     .importe_neto = CDec(Val(txtImporteNeto.Text))
                 End With
             ElseIf gbxBilletes.Visible Then
-                Dim lst As Object = P.v_lst_Billete
-                Dim tipoBillete = lst.GetType.GetGenericArguments(0)
-                lst.Clear()
+                Dim lst As New List(Of billete)
                 For Each fila As DataGridViewRow In dgvBilletes.Rows
                     If fila.IsNewRow Then Continue For
-                    Dim b As Object = Activator.CreateInstance(tipoBillete) 'TODO-LATE New billete
-                    b.denominacion = CDec(Val(fila.Cells(0).Value & ""))
-                    b.numero = CStr(fila.Cells(1).Value & "")
-                    lst.Add(b)
+                    lst.Add(New billete With {.denominacion = CDec(Val(fila.Cells(0).Value & "")), .numero = CStr(fila.Cells(1).Value & "")})
                 Next
+                Pago.v_lst_Billete = lst
             End If
             Tag = Pago
             DialogResult = DialogResult.OK
