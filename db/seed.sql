@@ -287,3 +287,61 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
 -- carries it back and ClsRendiciones recognises the agreement by it.
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
+-- The bank and card agreements: a current-account payment form per agreement (on its agreement
+-- account), offered on invoices, and a conciliated point of sale per agreement whose adicional
+-- forma_pago names it (FrmConvenio lists these).
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (20, 'BCO CTES DA', 'CTA CTE', 'CLIENTE', 1, 11410001, 20, ''),
+ (21, 'DEBITO DIRECTO BCO CTES', 'CTA CTE', 'CLIENTE', 1, 11410002, 21, ''),
+ (22, 'N.B.CH.', 'CTA CTE', 'CLIENTE', 1, 11410003, 22, ''),
+ (23, 'SRL CHACO', 'CTA CTE', 'CLIENTE', 1, 11410014, 23, ''),
+ (24, 'BCO. NACION DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410015, 24, ''),
+ (25, 'BCO. NACION INTELIGENTE', 'CTA CTE', 'CLIENTE', 1, 11410016, 25, ''),
+ (26, 'BCO PATAGONIA', 'CTA CTE', 'CLIENTE', 1, 11410020, 26, ''),
+ (27, 'BCO RIO DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410025, 27, ''),
+ (28, 'MACRO', 'CTA CTE', 'CLIENTE', 1, 11410028, 28, ''),
+ (29, 'CABAL CREDITO DEBITO', 'CTA CTE', 'CLIENTE', 1, 11410030, 29, ''),
+ (30, 'COMPAÑIA FINANCIERA', 'CTA CTE', 'CLIENTE', 1, 11410031, 30, ''),
+ (31, 'BCO GALICIA DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410033, 31, ''),
+ (32, 'BCO COMAFI DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410034, 32, ''),
+ (33, 'BCO SUPERVIELLE', 'CTA CTE', 'CLIENTE', 1, 11410036, 33, ''),
+ (34, 'BCO ENTRE RIOS', 'CTA CTE', 'CLIENTE', 1, 11410037, 34, ''),
+ (35, 'BCO CTES DA SRL', 'CTA CTE', 'CLIENTE', 1, 11410006, 35, ''),
+ (36, 'EFECTIVO PROVEEDOR', 'EFECTIVO', 'PROVEEDOR', 1, 11110001, 36, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (20, 1), (21, 1), (22, 1), (23, 1), (24, 1), (25, 1), (26, 1), (27, 1), (28, 1), (29, 1),
+ (30, 1), (31, 1), (32, 1), (33, 1), (34, 1), (35, 1), (36, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('forma_pago', 20, 'comprobante', 'FACTURA'), ('forma_pago', 21, 'comprobante', 'FACTURA'), ('forma_pago', 22, 'comprobante', 'FACTURA'),
+ ('forma_pago', 23, 'comprobante', 'FACTURA'), ('forma_pago', 24, 'comprobante', 'FACTURA'), ('forma_pago', 25, 'comprobante', 'FACTURA'),
+ ('forma_pago', 26, 'comprobante', 'FACTURA'), ('forma_pago', 27, 'comprobante', 'FACTURA'), ('forma_pago', 28, 'comprobante', 'FACTURA'),
+ ('forma_pago', 29, 'comprobante', 'FACTURA'), ('forma_pago', 29, 'nro_tarjeta', 'SI'), ('forma_pago', 30, 'comprobante', 'FACTURA'),
+ ('forma_pago', 31, 'comprobante', 'FACTURA'), ('forma_pago', 32, 'comprobante', 'FACTURA'), ('forma_pago', 33, 'comprobante', 'FACTURA'),
+ ('forma_pago', 34, 'comprobante', 'FACTURA'), ('forma_pago', 35, 'comprobante', 'FACTURA');
+INSERT INTO pto_vta (id, nombre, nro, sucursal_id, conciliado) VALUES
+ (20, 'CONVENIO BCO CTES DA', 20, 1, 1), (21, 'CONVENIO DEBITO DIRECTO BCO CTES', 21, 1, 1), (22, 'CONVENIO N.B.CH.', 22, 1, 1),
+ (23, 'CONVENIO SRL CHACO', 23, 1, 1), (24, 'CONVENIO BCO. NACION DIRECTO', 24, 1, 1), (25, 'CONVENIO BCO. NACION INTELIGENTE', 25, 1, 1),
+ (26, 'CONVENIO BCO PATAGONIA', 26, 1, 1), (27, 'CONVENIO BCO RIO DEBITO DIRECTO', 27, 1, 1), (28, 'CONVENIO MACRO', 28, 1, 1),
+ (29, 'CONVENIO CABAL', 29, 1, 1), (30, 'CONVENIO COMPAÑIA FINANCIERA', 30, 1, 1), (31, 'CONVENIO BCO GALICIA', 31, 1, 1),
+ (32, 'CONVENIO BCO COMAFI', 32, 1, 1), (33, 'CONVENIO BCO SUPERVIELLE', 33, 1, 1), (34, 'CONVENIO BCO ENTRE RIOS', 34, 1, 1),
+ (35, 'CONVENIO BCO CTES DA SRL', 35, 1, 1), (36, 'CONVENIO NARANJA', 36, 1, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('pto_vta', 20, 'forma_pago', '20'), ('pto_vta', 21, 'forma_pago', '21'), ('pto_vta', 22, 'forma_pago', '22'), ('pto_vta', 23, 'forma_pago', '23'),
+ ('pto_vta', 24, 'forma_pago', '24'), ('pto_vta', 25, 'forma_pago', '25'), ('pto_vta', 26, 'forma_pago', '26'), ('pto_vta', 27, 'forma_pago', '27'),
+ ('pto_vta', 28, 'forma_pago', '28'), ('pto_vta', 29, 'forma_pago', '29'), ('pto_vta', 30, 'forma_pago', '30'), ('pto_vta', 31, 'forma_pago', '31'),
+ ('pto_vta', 32, 'forma_pago', '32'), ('pto_vta', 33, 'forma_pago', '33'), ('pto_vta', 34, 'forma_pago', '34'), ('pto_vta', 35, 'forma_pago', '35'),
+ ('pto_vta', 36, 'forma_pago', '10');
+-- A salesperson (VENDEDOR of the branch) and the commission services: one per customer payment
+-- form (observacion = the payment form's id), debited to the salespeople's commissions account.
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+ (1101, 'Paz', 'Víctor Hugo', '20-29333444-5', 'D.N.I.', 29333444, 'MASCULINO', 'CASADO/A', '1982-02-10', 'Belgrano 820', 1, '', 'MONOTRIBUTO', '', 0);
+INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (2, 'vpaz', 'Víctor Hugo', 'Paz', 1101, 0);
+UPDATE usuario SET clave = SHA2('vpaz', 256), activo = 1 WHERE id = 2;
+INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (2, 1);
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (2, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo) VALUES
+ (41, 'COMISION VENTAS EFECTIVO', 'Comisión por ventas en efectivo', 'COMISION', 0, 0, 52110002, '1', 1, 1),
+ (42, 'COMISION VENTAS CUENTA CORRIENTE', 'Comisión por ventas en cuenta corriente', 'COMISION', 0, 0, 52110002, '2', 1, 1),
+ (43, 'COMISION VENTAS TARJETA', 'Comisión por ventas con tarjeta', 'COMISION', 0, 0, 52110002, '3', 1, 1),
+ (44, 'COMISION VENTAS CHEQUE', 'Comisión por ventas con cheque', 'COMISION', 0, 0, 52110002, '4', 1, 1),
+ (45, 'COMISION VENTAS CONVENIO NARANJA', 'Comisión por ventas con convenio Naranja', 'COMISION', 0, 0, 52110002, '10', 1, 1);
+INSERT INTO comision_forma_pago (comision_id, forma_pago_id) VALUES (1, 1), (3, 2), (2, 3), (1, 4), (3, 10);
