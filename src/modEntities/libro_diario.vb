@@ -365,16 +365,18 @@ Namespace Global.modEntities
         End Function
 
         ''' <summary>
-        ''' The pending instalments (per instalment, debe and haber summed) of a customer due
-        ''' between the dates, leaving out those whose row id is on the list (instalments already
-        ''' taken elsewhere).
+        ''' The open instalments (per instalment, debe and haber summed) of a customer's current
+        ''' accounts (those under MADRE_CTAS_CTES) due between the dates, leaving out those whose
+        ''' row id is on the list (instalments already taken elsewhere).
         ''' </summary>
         Public Shared Function FillListDeudas(ByVal conn As MySqlConnection, ByVal desde As Date, ByVal hasta As Date, ByVal entidad_id As Integer,
                                               Optional ByVal excluirIds As List(Of Integer) = Nothing) As List(Of libro_diario)
-            Dim sql = SelectSaldo(True) & ", SUM(l.debe) AS debe, SUM(l.haber) AS haber FROM libro_diario l WHERE l.entidad_id = @p0" &
+            Dim sql = SelectSaldo(True) & ", SUM(l.debe) AS debe, SUM(l.haber) AS haber FROM libro_diario l " &
+                      "WHERE l.entidad_id = @p0 AND l.cuenta_id IN (SELECT id FROM cuenta WHERE madre_id = @p4)" &
                       GroupSaldo(True) & " HAVING SUM(l.debe) - SUM(l.haber) <> 0 AND DATE(vencimiento) BETWEEN DATE(@p1) AND DATE(@p2)" &
                       If(excluirIds IsNot Nothing AndAlso excluirIds.Count > 0, " AND MIN(l.id) NOT IN (@p3)", "") & " ORDER BY vencimiento, l.cuota"
-            Return ListaSQL(Of libro_diario)(conn, sql, entidad_id, desde, hasta, excluirIds)
+            Dim madre = CInt(parametro.GetValor("MADRE_CTAS_CTES", "11410000", "Cuenta madre de las cuentas corrientes"))
+            Return ListaSQL(Of libro_diario)(conn, sql, entidad_id, desde, hasta, excluirIds, madre)
         End Function
 
         ''' <summary>The balance (debe and haber summed) of one instalment of a customer's document on an account.</summary>
