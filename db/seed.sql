@@ -330,14 +330,15 @@ INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
  ('pto_vta', 28, 'forma_pago', '28'), ('pto_vta', 29, 'forma_pago', '29'), ('pto_vta', 30, 'forma_pago', '30'), ('pto_vta', 31, 'forma_pago', '31'),
  ('pto_vta', 32, 'forma_pago', '32'), ('pto_vta', 33, 'forma_pago', '33'), ('pto_vta', 34, 'forma_pago', '34'), ('pto_vta', 35, 'forma_pago', '35'),
  ('pto_vta', 36, 'forma_pago', '10');
--- A salesperson (VENDEDOR of the branch) and the commission services: one per customer payment
+-- A salesperson (VENDEDOR of the branch; like a customer, the user takes its entity's id, since
+-- the commissions find the salesperson's invoices by the entity) and the commission services: one per customer payment
 -- form (observacion = the payment form's id), debited to the salespeople's commissions account.
 INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
  (1101, 'Paz', 'Víctor Hugo', '20-29333444-5', 'D.N.I.', 29333444, 'MASCULINO', 'CASADO/A', '1982-02-10', 'Belgrano 820', 1, '', 'MONOTRIBUTO', '', 0);
-INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (2, 'vpaz', 'Víctor Hugo', 'Paz', 1101, 0);
-UPDATE usuario SET clave = SHA2('vpaz', 256), activo = 1 WHERE id = 2;
-INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (2, 1);
-INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (2, 9);
+INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1101, 'vpaz', 'Víctor Hugo', 'Paz', 1101, 0);
+UPDATE usuario SET clave = SHA2('vpaz', 256), activo = 1 WHERE id = 1101;
+INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (1101, 1);
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1101, 9);
 INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo) VALUES
  (41, 'COMISION VENTAS EFECTIVO', 'Comisión por ventas en efectivo', 'COMISION', 0, 0, 52110002, '1', 1, 1),
  (42, 'COMISION VENTAS CUENTA CORRIENTE', 'Comisión por ventas en cuenta corriente', 'COMISION', 0, 0, 52110002, '2', 1, 1),
