@@ -287,3 +287,60 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
 -- carries it back and ClsRendiciones recognises the agreement by it.
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
+-- stock
+-- A second branch to send transfers to, the sectors and deposits of both, the movement reasons
+-- and price components the code names, the count errors, and a small catalogue: three products
+-- sold by unit with their units in stock and one kept by quantity, their prices, a wholesale
+-- price list, and two pending remitos of the branch (one to a customer, one to the other branch).
+INSERT IGNORE INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (2, 'Sucursal Norte', 2, 1, 0);
+INSERT INTO sector (id, nombre, tipo, sucursal_id) VALUES (1, 'SALON', 'VENTA', 1), (2, 'DEPOSITO', 'DEPOSITO', 1), (3, 'RESERVADOS', 'RESERVADO', 1), (4, 'SALON', 'VENTA', 2);
+INSERT INTO deposito (id, nombre, descripcion, sector_id, nro_deposito) VALUES
+ (1, 'SALON CENTRAL', 'Salón de ventas', 1, '1'), (2, 'DEPOSITO CENTRAL', 'Depósito de mercadería', 2, '2'),
+ (3, 'RESERVADOS', 'Productos reservados para entregar', 3, '3'), (4, 'SALON NORTE', 'Salón de la sucursal norte', 4, '4');
+INSERT INTO movimiento_estado (id, nombre, efecto) VALUES (1, 'INGRESO DESDE PROVEEDOR', 'INGRESO'), (2, 'REPOSICION EGRESO', 'EGRESO'), (3, 'REPOSICION INGRESO', 'INGRESO'),
+ (4, 'VENTA', 'EGRESO'), (5, 'RESERVADO', 'INGRESO'), (6, 'EGRESO', 'EGRESO'), (7, 'INGRESO', 'INGRESO');
+INSERT INTO tipo_producto_calculo (id, tipo, descripcion, orden) VALUES (1, 'PRECIO VENTA', 'Precio de venta al público', 1), (2, 'MAYORISTA', 'Precio mayorista', 2),
+ (3, 'IVA', 'Alícuota de IVA (%)', 3), (4, 'COSTO BRUTO', 'Costo de compra', 4), (5, 'UTILIDAD', 'Utilidad sobre el costo (%)', 5);
+INSERT INTO error_stock (id, descripcion) VALUES (1, 'FALTANTE'), (2, 'SOBRANTE'), (3, 'ERROR DE CARGA'), (4, 'UBICACION INCORRECTA');
+INSERT INTO marca (id, descripcion) VALUES (1, 'FRIOTEC'), (2, 'LAVAMAX'), (3, 'COCINEX');
+INSERT INTO rubro (id, descripcion, rubro_padre_id) VALUES (1, 'ELECTRODOMESTICOS', 0), (2, 'HELADERAS', 1), (3, 'LAVARROPAS', 1), (4, 'BAZAR', 0);
+INSERT INTO producto (id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, padre_producto_id, proveedor_id, es_producto_stk, es_combo, baja) VALUES
+ (1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 0, 1, 1, 0, '1900-01-01'),
+ (2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 0, 1, 1, 0, '1900-01-01'),
+ (3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 0, 1, 1, 0, '1900-01-01'),
+ (4, 'VASO DE VIDRIO 300 CC', 3, '7790001000042', 'CX-V300', '', 24, 0, 4, 0, 1, 0, 0, '1900-01-01');
+INSERT INTO producto_calculo (producto_id, tipo_producto_calculo_id, importe, empresa_id, moneda_id, fechahora) VALUES
+ (1, 1, 850000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 2, 780000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (2, 1, 620000, 1, 1, NOW() - INTERVAL 30 DAY), (2, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (3, 1, 95000, 1, 1, NOW() - INTERVAL 30 DAY), (3, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (4, 1, 1800, 1, 1, NOW() - INTERVAL 30 DAY), (4, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY);
+INSERT INTO producto_stk (id, producto_id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, proveedor_id, precio, costo, utilidad, vendido, cantidad, fecha_hora) VALUES
+ (1, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (2, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (3, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (4, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (5, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (6, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (7, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (8, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (9, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (10, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY);
+INSERT INTO movimiento (fechahora, movimiento_estado_id, estado, producto_stk_id, deposito_id, usuario_id, factura_id, prefactura_id, remito_id, orden_linea_id, propio) VALUES
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 1, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 2, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 3, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 4, 1, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 5, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 6, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 7, 1, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 8, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 9, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 10, 2, 1, 0, 0, 0, 0, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 2, 120), (4, 1, 24);
+INSERT INTO promocion (id, descripcion, desde, hasta, empresa_id, cliente_categoria_id) VALUES (1, 'Mayorista', NULL, NULL, 1, 8), (2, 'Contado', NULL, NULL, 1, 0);
+INSERT INTO promocion_linea (promocion_id, producto_id, rubro_id, entidad_id, descripcion, tipo, descuento, tope, acumulativo, autorizar, orden) VALUES
+ (1, 2, 0, 0, 'LAVARROPAS AUTOMATICO 8 KG', 'IMPORTE', 40000, 0, 0, 0, 1), (2, 0, 0, 0, 'Descuento por pago contado', 'PORCENTAJE', 5, 0, 0, 0, 1),
+ (2, 0, 1, 0, 'Electrodomésticos 10 %', 'PORCENTAJE', 10, 0, 0, 1, 2);
+INSERT INTO remito (id, num_remito, fechahora, entregado, anulado, usuario_id, observaciones, sucursal_origen_id, sucursal_destino_id, entidad_origen_id, entidad_destino_id, cliente_sucursal_id, factura_id, pto_vta_id) VALUES
+ (1, '0001-00000101', NOW() - INTERVAL 2 DAY, '1900-01-01', 0, 1, 'Entrega a domicilio', 1, 0, 0, 1001, 0, 0, 0),
+ (2, '0001-00000102', NOW() - INTERVAL 1 DAY, '1900-01-01', 0, 1, 'Envío a Sucursal Norte', 1, 2, 0, 0, 0, 0, 0);
+INSERT INTO remito_linea (remito_id, producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, cantidad, descripcion, factura_linea_id) VALUES
+ (1, 0, 4, 2, 0, 6, 'VASO DE VIDRIO 300 CC (COCINEX)', 0), (2, 0, 4, 2, 4, 12, 'VASO DE VIDRIO 300 CC (COCINEX)', 0);
+INSERT INTO movimiento_cantidad (fechahora, movimiento_estado_id, producto_id, deposito_id, cantidad, usuario_id) VALUES
+ (NOW() - INTERVAL 2 DAY, 6, 4, 2, 6, 1), (NOW() - INTERVAL 1 DAY, 2, 4, 2, 12, 1), (NOW() - INTERVAL 1 DAY, 3, 4, 4, 12, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4, 12);
