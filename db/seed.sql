@@ -91,7 +91,16 @@ INSERT INTO enumerado (lista, valor, orden) VALUES
   ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
   ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
   ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
-INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_id) VALUES ('IVA', 'DEBITO', 21, 21310001);
+-- The administrator is also a person (entidad 1, as a user's entity shares its id) and sells from
+-- the deposits of the branch; roles 10 to 13 let it sell to the customers of each category.
+INSERT INTO entidad (id, apellido, nombre, tipo_documento, iva) VALUES (1, 'Gómez', 'Ana', 'D.N.I.', 'CONSUMIDOR FINAL');
+UPDATE usuario SET entidad_id = 1 WHERE id = 1;
+INSERT INTO deposito_entidad (deposito_id, entidad_id, permiso) VALUES (1, 1, 3), (2, 1, 3);
+INSERT INTO rol (id, nombre) VALUES (10, 'VENTA CONSUMIDOR'), (11, 'VENTA ADM. PUBLICA'), (12, 'VENTA COMERCIO'), (13, 'VENTA MAYORISTA');
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('rol', 10, 'filtrar_categoria_cliente', '1'), ('rol', 11, 'filtrar_categoria_cliente', '2'),
+  ('rol', 12, 'filtrar_categoria_cliente', '3'), ('rol', 13, 'filtrar_categoria_cliente', '8');
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1, 10), (1, 11), (1, 12), (1, 13);
 
 -- clientes
 INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');
@@ -194,10 +203,12 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('USA RETIRO POSTERIOR', '1', 'Para habilitar la opción de Retiro Posterior en una FC', 0, 0, 'VENTA'),
  ('ACEPTA MAS DE UNA FORMA DE PAGO', 'SI', 'Especifica si al momento de facturar el cliente se reciben mas de una forma de pago', 0, 0, 'VENTA'),
  ('URL_API', 'http://127.0.0.1:8085/ws_siut/1.0/rest/', 'Path de la api del SIUT', 0, 1, 'SISTEMA'),
- ('USUARIO_API', 'belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('USUARIO_API', 'api_belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
+INSERT INTO tarjeta (id, nombre, cuenta_id) VALUES (1, 'VISA', 11140001), (2, 'MASTERCARD', 11140001), (3, 'NARANJA', 11210029);
+INSERT INTO tarjeta_cobro (id, nombre, tarjeta_id) VALUES (1, 'POSNET VISA', 1), (2, 'POSNET MASTERCARD', 2), (3, 'NARANJA', 3);
 -- tesoreria
 -- The chart of accounts (ids are the account numbers). The current accounts of the customers
 -- and of the bank and card agreements hang from 11410000 (MADRE_CTAS_CTES).
@@ -289,3 +300,124 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
 -- The seeded branch is in Resistencia (new customers start there).
 UPDATE sucursal SET localidad_id=1 WHERE id=1 AND IFNULL(localidad_id,0)=0;
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('DEPOSITO RESERVADOS', '3', 'Identificador del depósito donde se colocan los productos de stock reservados por una orden de entrega', 1, 2, 'VENTA');
+UPDATE servicio SET aplicable = 'CLIENTE' WHERE id IN (1, 2, 3, 4, 5, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo, aplicable) VALUES
+ (10, 'COMISION POR VENTAS', 'Comisiones de vendedores', 'FACTURA,COMISION', 0, 0, 52110002, '', 1, 1, 'PROVEEDOR');
+-- The bank and card agreements: a current-account payment form per agreement (on its agreement
+-- account), offered on invoices, and a conciliated point of sale per agreement whose adicional
+-- forma_pago names it (FrmConvenio lists these).
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (20, 'BCO CTES DA', 'CTA CTE', 'CLIENTE', 1, 11410001, 20, ''),
+ (21, 'DEBITO DIRECTO BCO CTES', 'CTA CTE', 'CLIENTE', 1, 11410002, 21, ''),
+ (22, 'N.B.CH.', 'CTA CTE', 'CLIENTE', 1, 11410003, 22, ''),
+ (23, 'SRL CHACO', 'CTA CTE', 'CLIENTE', 1, 11410014, 23, ''),
+ (24, 'BCO. NACION DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410015, 24, ''),
+ (25, 'BCO. NACION INTELIGENTE', 'CTA CTE', 'CLIENTE', 1, 11410016, 25, ''),
+ (26, 'BCO PATAGONIA', 'CTA CTE', 'CLIENTE', 1, 11410020, 26, ''),
+ (27, 'BCO RIO DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410025, 27, ''),
+ (28, 'MACRO', 'CTA CTE', 'CLIENTE', 1, 11410028, 28, ''),
+ (29, 'CABAL CREDITO DEBITO', 'CTA CTE', 'CLIENTE', 1, 11410030, 29, ''),
+ (30, 'COMPAÑIA FINANCIERA', 'CTA CTE', 'CLIENTE', 1, 11410031, 30, ''),
+ (31, 'BCO GALICIA DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410033, 31, ''),
+ (32, 'BCO COMAFI DEBITO DIRECTO', 'CTA CTE', 'CLIENTE', 1, 11410034, 32, ''),
+ (33, 'BCO SUPERVIELLE', 'CTA CTE', 'CLIENTE', 1, 11410036, 33, ''),
+ (34, 'BCO ENTRE RIOS', 'CTA CTE', 'CLIENTE', 1, 11410037, 34, ''),
+ (35, 'BCO CTES DA SRL', 'CTA CTE', 'CLIENTE', 1, 11410006, 35, ''),
+ (36, 'EFECTIVO PROVEEDOR', 'EFECTIVO', 'PROVEEDOR', 1, 11110001, 36, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (20, 1), (21, 1), (22, 1), (23, 1), (24, 1), (25, 1), (26, 1), (27, 1), (28, 1), (29, 1),
+ (30, 1), (31, 1), (32, 1), (33, 1), (34, 1), (35, 1), (36, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('forma_pago', 20, 'comprobante', 'FACTURA'), ('forma_pago', 21, 'comprobante', 'FACTURA'), ('forma_pago', 22, 'comprobante', 'FACTURA'),
+ ('forma_pago', 23, 'comprobante', 'FACTURA'), ('forma_pago', 24, 'comprobante', 'FACTURA'), ('forma_pago', 25, 'comprobante', 'FACTURA'),
+ ('forma_pago', 26, 'comprobante', 'FACTURA'), ('forma_pago', 27, 'comprobante', 'FACTURA'), ('forma_pago', 28, 'comprobante', 'FACTURA'),
+ ('forma_pago', 29, 'comprobante', 'FACTURA'), ('forma_pago', 29, 'nro_tarjeta', 'SI'), ('forma_pago', 30, 'comprobante', 'FACTURA'),
+ ('forma_pago', 31, 'comprobante', 'FACTURA'), ('forma_pago', 32, 'comprobante', 'FACTURA'), ('forma_pago', 33, 'comprobante', 'FACTURA'),
+ ('forma_pago', 34, 'comprobante', 'FACTURA'), ('forma_pago', 35, 'comprobante', 'FACTURA');
+INSERT INTO pto_vta (id, nombre, nro, sucursal_id, conciliado) VALUES
+ (20, 'CONVENIO BCO CTES DA', 20, 1, 1), (21, 'CONVENIO DEBITO DIRECTO BCO CTES', 21, 1, 1), (22, 'CONVENIO N.B.CH.', 22, 1, 1),
+ (23, 'CONVENIO SRL CHACO', 23, 1, 1), (24, 'CONVENIO BCO. NACION DIRECTO', 24, 1, 1), (25, 'CONVENIO BCO. NACION INTELIGENTE', 25, 1, 1),
+ (26, 'CONVENIO BCO PATAGONIA', 26, 1, 1), (27, 'CONVENIO BCO RIO DEBITO DIRECTO', 27, 1, 1), (28, 'CONVENIO MACRO', 28, 1, 1),
+ (29, 'CONVENIO CABAL', 29, 1, 1), (30, 'CONVENIO COMPAÑIA FINANCIERA', 30, 1, 1), (31, 'CONVENIO BCO GALICIA', 31, 1, 1),
+ (32, 'CONVENIO BCO COMAFI', 32, 1, 1), (33, 'CONVENIO BCO SUPERVIELLE', 33, 1, 1), (34, 'CONVENIO BCO ENTRE RIOS', 34, 1, 1),
+ (35, 'CONVENIO BCO CTES DA SRL', 35, 1, 1), (36, 'CONVENIO NARANJA', 36, 1, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('pto_vta', 20, 'forma_pago', '20'), ('pto_vta', 21, 'forma_pago', '21'), ('pto_vta', 22, 'forma_pago', '22'), ('pto_vta', 23, 'forma_pago', '23'),
+ ('pto_vta', 24, 'forma_pago', '24'), ('pto_vta', 25, 'forma_pago', '25'), ('pto_vta', 26, 'forma_pago', '26'), ('pto_vta', 27, 'forma_pago', '27'),
+ ('pto_vta', 28, 'forma_pago', '28'), ('pto_vta', 29, 'forma_pago', '29'), ('pto_vta', 30, 'forma_pago', '30'), ('pto_vta', 31, 'forma_pago', '31'),
+ ('pto_vta', 32, 'forma_pago', '32'), ('pto_vta', 33, 'forma_pago', '33'), ('pto_vta', 34, 'forma_pago', '34'), ('pto_vta', 35, 'forma_pago', '35'),
+ ('pto_vta', 36, 'forma_pago', '10');
+-- A salesperson (VENDEDOR of the branch; like a customer, the user takes its entity's id, since
+-- the commissions find the salesperson's invoices by the entity) and the commission services: one per customer payment
+-- form (observacion = the payment form's id), debited to the salespeople's commissions account.
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+ (1101, 'Paz', 'Víctor Hugo', '20-29333444-5', 'D.N.I.', 29333444, 'MASCULINO', 'CASADO/A', '1982-02-10', 'Belgrano 820', 1, '', 'MONOTRIBUTO', '', 0);
+INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1101, 'vpaz', 'Víctor Hugo', 'Paz', 1101, 0);
+UPDATE usuario SET clave = SHA2('vpaz', 256), activo = 1 WHERE id = 1101;
+INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (1101, 1);
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1101, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo) VALUES
+ (41, 'COMISION VENTAS EFECTIVO', 'Comisión por ventas en efectivo', 'COMISION', 0, 0, 52110002, '1', 1, 1),
+ (42, 'COMISION VENTAS CUENTA CORRIENTE', 'Comisión por ventas en cuenta corriente', 'COMISION', 0, 0, 52110002, '2', 1, 1),
+ (43, 'COMISION VENTAS TARJETA', 'Comisión por ventas con tarjeta', 'COMISION', 0, 0, 52110002, '3', 1, 1),
+ (44, 'COMISION VENTAS CHEQUE', 'Comisión por ventas con cheque', 'COMISION', 0, 0, 52110002, '4', 1, 1),
+ (45, 'COMISION VENTAS CONVENIO NARANJA', 'Comisión por ventas con convenio Naranja', 'COMISION', 0, 0, 52110002, '10', 1, 1);
+INSERT INTO comision_forma_pago (comision_id, forma_pago_id) VALUES (1, 1), (3, 2), (2, 3), (1, 4), (3, 10);
+-- stock
+-- A second branch to send transfers to, the sectors and deposits of both, the movement reasons
+-- and price components the code names, the count errors, and a small catalogue: three products
+-- sold by unit with their units in stock and one kept by quantity, their prices, a wholesale
+-- price list, and two pending remitos of the branch (one to a customer, one to the other branch).
+INSERT IGNORE INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (2, 'Sucursal Norte', 2, 1, 0);
+INSERT INTO sector (id, nombre, tipo, sucursal_id) VALUES (1, 'SALON', 'VENTA', 1), (2, 'DEPOSITO', 'DEPOSITO', 1), (3, 'RESERVADOS', 'RESERVADO', 1), (4, 'SALON', 'VENTA', 2);
+INSERT INTO deposito (id, nombre, descripcion, sector_id, nro_deposito) VALUES
+ (1, 'SALON CENTRAL', 'Salón de ventas', 1, '1'), (2, 'DEPOSITO CENTRAL', 'Depósito de mercadería', 2, '2'),
+ (3, 'RESERVADOS', 'Productos reservados para entregar', 3, '3'), (4, 'SALON NORTE', 'Salón de la sucursal norte', 4, '4');
+INSERT INTO movimiento_estado (id, nombre, efecto) VALUES (1, 'INGRESO DESDE PROVEEDOR', 'INGRESO'), (2, 'REPOSICION EGRESO', 'EGRESO'), (3, 'REPOSICION INGRESO', 'INGRESO'),
+ (4, 'VENTA', 'EGRESO'), (5, 'RESERVADO', 'INGRESO'), (6, 'EGRESO', 'EGRESO'), (7, 'INGRESO', 'INGRESO');
+INSERT INTO tipo_producto_calculo (id, tipo, descripcion, orden) VALUES (1, 'PRECIO VENTA', 'Precio de venta al público', 1), (2, 'MAYORISTA', 'Precio mayorista', 2),
+ (3, 'IVA', 'Alícuota de IVA (%)', 3), (4, 'COSTO BRUTO', 'Costo de compra', 4), (5, 'UTILIDAD', 'Utilidad sobre el costo (%)', 5);
+INSERT INTO error_stock (id, descripcion) VALUES (1, 'FALTANTE'), (2, 'SOBRANTE'), (3, 'ERROR DE CARGA'), (4, 'UBICACION INCORRECTA');
+INSERT INTO marca (id, descripcion) VALUES (1, 'FRIOTEC'), (2, 'LAVAMAX'), (3, 'COCINEX');
+INSERT INTO rubro (id, descripcion, rubro_padre_id) VALUES (1, 'ELECTRODOMESTICOS', 0), (2, 'HELADERAS', 1), (3, 'LAVARROPAS', 1), (4, 'BAZAR', 0);
+INSERT INTO producto (id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, padre_producto_id, proveedor_id, es_producto_stk, es_combo, baja) VALUES
+ (1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 0, 1, 1, 0, '1900-01-01'),
+ (2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 0, 1, 1, 0, '1900-01-01'),
+ (3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 0, 1, 1, 0, '1900-01-01'),
+ (4, 'VASO DE VIDRIO 300 CC', 3, '7790001000042', 'CX-V300', '', 24, 0, 4, 0, 1, 0, 0, '1900-01-01');
+INSERT INTO producto_calculo (producto_id, tipo_producto_calculo_id, importe, empresa_id, moneda_id, fechahora) VALUES
+ (1, 1, 850000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 2, 780000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (2, 1, 620000, 1, 1, NOW() - INTERVAL 30 DAY), (2, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (3, 1, 95000, 1, 1, NOW() - INTERVAL 30 DAY), (3, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (4, 1, 1800, 1, 1, NOW() - INTERVAL 30 DAY), (4, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY);
+INSERT INTO producto_stk (id, producto_id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, proveedor_id, precio, costo, utilidad, vendido, cantidad, fecha_hora) VALUES
+ (1, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (2, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (3, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (4, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (5, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (6, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (7, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (8, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (9, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (10, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY);
+INSERT INTO movimiento (fechahora, movimiento_estado_id, estado, producto_stk_id, deposito_id, usuario_id, factura_id, prefactura_id, remito_id, orden_linea_id, propio) VALUES
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 1, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 2, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 3, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 4, 1, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 5, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 6, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 7, 1, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 8, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 9, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 10, 2, 1, 0, 0, 0, 0, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 2, 120), (4, 1, 24);
+INSERT INTO promocion (id, descripcion, desde, hasta, empresa_id, cliente_categoria_id) VALUES (1, 'Mayorista', NULL, NULL, 1, 8), (2, 'Contado', NULL, NULL, 1, 0);
+INSERT INTO promocion_linea (promocion_id, producto_id, rubro_id, entidad_id, descripcion, tipo, descuento, tope, acumulativo, autorizar, orden) VALUES
+ (1, 2, 0, 0, 'LAVARROPAS AUTOMATICO 8 KG', 'IMPORTE', 40000, 0, 0, 0, 1), (2, 0, 0, 0, 'Descuento por pago contado', 'PORCENTAJE', 5, 0, 0, 0, 1),
+ (2, 0, 1, 0, 'Electrodomésticos 10 %', 'PORCENTAJE', 10, 0, 0, 1, 2);
+INSERT INTO remito (id, num_remito, fechahora, entregado, anulado, usuario_id, observaciones, sucursal_origen_id, sucursal_destino_id, entidad_origen_id, entidad_destino_id, cliente_sucursal_id, factura_id, pto_vta_id) VALUES
+ (1, '0001-00000101', NOW() - INTERVAL 2 DAY, '1900-01-01', 0, 1, 'Entrega a domicilio', 1, 0, 0, 1001, 0, 0, 0),
+ (2, '0001-00000102', NOW() - INTERVAL 1 DAY, '1900-01-01', 0, 1, 'Envío a Sucursal Norte', 1, 2, 0, 0, 0, 0, 0);
+INSERT INTO remito_linea (remito_id, producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, cantidad, descripcion, factura_linea_id) VALUES
+ (1, 0, 4, 2, 0, 6, 'VASO DE VIDRIO 300 CC (COCINEX)', 0), (2, 0, 4, 2, 4, 12, 'VASO DE VIDRIO 300 CC (COCINEX)', 0);
+INSERT INTO movimiento_cantidad (fechahora, movimiento_estado_id, producto_id, deposito_id, cantidad, usuario_id) VALUES
+ (NOW() - INTERVAL 2 DAY, 6, 4, 2, 6, 1), (NOW() - INTERVAL 1 DAY, 2, 4, 2, 12, 1), (NOW() - INTERVAL 1 DAY, 3, 4, 4, 12, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4, 12);

@@ -34,6 +34,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pago)
                 _Pago = value
+                If value IsNot Nothing Then pago_id = value.IdFila
             End Set
         End Property
 
@@ -52,6 +53,14 @@ Namespace Global.modEntities
             End Set
         End Property
 
+        Private _Tarjeta_Cobro As tarjeta_cobro
+        ''' <summary>The processor that pays the coupon (and its card).</summary>
+        Public ReadOnly Property Tarjeta_Cobro As tarjeta_cobro
+            Get
+                Return FilaRelacionada(_Tarjeta_Cobro, tarjeta_cobro_id)
+            End Get
+        End Property
+
         Private _Pago_Tarjeta As pago_tarjeta
         ''' <summary>The coupon this one voids (empty when it voids none).</summary>
         Public Property Pago_Tarjeta As pago_tarjeta
@@ -60,6 +69,7 @@ Namespace Global.modEntities
             End Get
             Set(value As pago_tarjeta)
                 _Pago_Tarjeta = value
+                If value IsNot Nothing Then pago_tarjeta_id = value.IdFila
             End Set
         End Property
 

@@ -546,7 +546,10 @@ Namespace Global.modVentas
             End Try
         End Function
 
-        ''' <summary>The rules of voiding: not voided yet and no receipt cites it; motivo tells why not.</summary>
+        ''' <summary>
+        ''' The rules of voiding: not voided yet, no receipt cites it and no note (not voided) was
+        ''' made for it; motivo tells why not.
+        ''' </summary>
         Public Function PuedeAnularse(ByVal fac As factura, ByRef motivo As String) As Boolean
             If fac.anulado Then
                 motivo = "El comprobante ya está anulado."
@@ -554,6 +557,11 @@ Namespace Global.modVentas
             End If
             If fac.vTieneReciboAsociado Then
                 motivo = "El comprobante tiene recibos asociados. Anule primero los recibos."
+                Return False
+            End If
+            If CInt(EntidadBase.EscalarSQL(Nothing, Nothing, "SELECT COUNT(*) FROM cred_deb cd JOIN factura_linea l ON l.id=cd.factura_linea_id JOIN factura_linea nl ON nl.id=cd.cred_deb_linea_id " &
+                                           "JOIN factura n ON n.id=nl.factura_id WHERE l.factura_id=@p0 AND n.anulado=0", fac.id)) > 0 Then
+                motivo = "El comprobante tiene notas de crédito o débito asociadas. Anule primero las notas."
                 Return False
             End If
             motivo = ""
@@ -825,6 +833,47 @@ Namespace Global.modVentas
                 Dim lg As New log(.tipo_factura, "factura", .id, ClsVariablesSesion.Instancia.Usuario.ApeyNom & " emite " & .v_PrefijoTipoNro & " por " & String.Format("{0:c}", .v_TotalFactura) &
                                   If(FacturaDeNota.id > 0, " sobre " & FacturaDeNota.v_PrefijoTipoNro, ""))
                 lg.Insert(getConn, gettrn)
+            End With
+        End Sub
+#End Region
+
+#Region "Factura de existencias"
+        ''' <summary>
+        ''' Saves Factura as a sale of stock units in the open transaction: its process, the
+        ''' invoice (with the next number when the one it has is taken), its lines, each unit
+        ''' leaving the deposit it is in (VENTA movement, sold), its payments, taxes and entry.
+        ''' </summary>
+        Public Sub PersistirFacturaExistencia()
+            With Factura
+                If .nro_factura = "" OrElse .nroRepetido Then
+                    .nro_factura = modFunciones.FuncUtiles.CerosAIzq(.Pto_vta.nro, 4) & "-" & modFunciones.FuncUtiles.CerosAIzq(.ReturnLastNro(.sucursal_id, .tipo, .conciliado), 8)
+                End If
+                Dim prc As New proceso(If(.conciliado, "FACTURACION VENTA", "FACTURACION VENTA PRUEBA"), "Fc " & .tipo & " " & .nro_factura, .fecha, .observacion)
+                prc.Insert(getConn, gettrn)
+                .proceso_id = prc.id
+                .id = 0
+                .Insert(getConn, gettrn)
+                For Each fl In .lst_FacturaLinea.Where(Function(x) x.EstadoFila <> "D")
+                    fl.id = 0
+                    fl.factura_id = .id
+                    If fl.moneda_id = 0 Then fl.moneda_id = 1
+                    If fl.producto_stk_id > 0 Then
+                        Dim stk = fl.Producto_stk
+                        If stk.vendido Then Throw New Exception("El ID " & stk.id & " ya fue vendido.")
+                        fl.setAdicional("deposito_origen_id", stk.v_deposito_id)
+                        Dim mov As New movimiento With {.fechahora = FechaHora(), .producto_stk_id = stk.id, .deposito_id = stk.v_deposito_id, .factura_id = Factura.id,
+                                                        .usuario_id = ClsVariablesSesion.Instancia.Usuario.id, .movimiento_estado_id = movimiento_estado.getIdEstado("VENTA", "EGRESO")}
+                        mov.Insert(getConn, gettrn)
+                        stk.vendido = True
+                        stk.Update(getConn, gettrn)
+                    End If
+                    fl.Insert(getConn, gettrn)
+                Next
+                PersistirPagos()
+                RecalcularImpuestos(Factura, True)
+                For Each mo In MonedasDe(Factura)
+                    ClsVentaContable.VentaContable(Factura, mo, ClsVariablesSesion.Instancia)
+                Next
             End With
         End Sub
 #End Region
