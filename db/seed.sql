@@ -137,6 +137,8 @@ INSERT INTO mail (entidad_id, email, tipo) VALUES (1001, 'mlfernandez@example.co
 INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1001, 2), (1002, 1);
 INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-2', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
 INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (1, 1003, 'Distribuidora Litoral S.R.L.', 'P001', '001');
+-- The salesperson of the tesoreria rows (entity and user 1101) is also a supplier (salespeople are paid as suppliers).
+INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (2, 1101, 'Paz Víctor Hugo', '29333444', '002');
 -- The agenda of the first customer, with tasks to verify its pre-invoices.
 INSERT INTO comunicacion (id, entidad_id, comunicacion_cat_id, comunicacion_estado_id, fecha_hora, sucursal_id, usuario_id) VALUES
   (1, 1001, 1, 1, NOW() - INTERVAL 3 DAY, 1, 1), (2, 1002, 2, 3, NOW() - INTERVAL 20 DAY, 1, 1);
