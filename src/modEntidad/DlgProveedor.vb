@@ -1,8 +1,8 @@
 Namespace Global.modEntidad
     ''' <summary>
     ''' Searches suppliers by text (txtFiltro) and file number (txtLegajo) into dgvProveedores;
-    ''' Cls.Proveedor follows the current row. As a modal dialog, a double-click or Enter on a
-    ''' row hands the supplier back in Tag with OK. Subclasses add items to cmsProveedor and may
+    ''' Cls.Proveedor follows the current row. As a modal dialog, a double-click on a row hands
+    ''' the supplier back in Tag with OK. Subclasses add items to cmsProveedor and may
     ''' override tsbBuscar_Click (joining it with their own Handles).
     ''' </summary>
     Public Class DlgProveedor
@@ -56,13 +56,6 @@ Namespace Global.modEntidad
 
         Private Sub dgvProveedores_CellDoubleClick_Base(sender As Object, e As DataGridViewCellEventArgs) Handles dgvProveedores.CellDoubleClick
             If e.RowIndex >= 0 Then Devolver()
-        End Sub
-
-        Private Sub dgvProveedores_KeyDown_Base(sender As Object, e As KeyEventArgs) Handles dgvProveedores.KeyDown
-            If e.KeyCode = Keys.Enter AndAlso Modal Then
-                e.SuppressKeyPress = True
-                Devolver()
-            End If
         End Sub
     End Class
 End Namespace
