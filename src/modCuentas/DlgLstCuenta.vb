@@ -34,8 +34,7 @@ Namespace Global.modCuentas
         End Sub
 
         Private Shared Function Texto(ByVal c As cuenta) As String
-            Dim o As Object = c
-            Return c.id & " - " & CStr(o.descripcion)
+            Return c.id & " - " & c.descripcion
         End Function
 
         Private Sub txtBuscar_TextChanged(sender As Object, e As EventArgs) Handles txtBuscar.TextChanged

@@ -155,11 +155,7 @@ Namespace Global.modReportes
             Else
                 lista = EntidadBase.ListaSQL(Of deposito)(Nothing, "SELECT * FROM deposito ORDER BY nombre")
             End If
-            If Not obligatorio Then
-                Dim ninguno As Object = New deposito
-                ninguno.nombre = "(ninguno)"
-                lista.Insert(0, ninguno)
-            End If
+            If Not obligatorio Then lista.Insert(0, New deposito With {.nombre = "(ninguno)"})
             cbxDepositos = New System.Windows.Forms.ComboBox
             cbxDepositos.Name = "cbxDepositos"
             cbxDepositos.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList

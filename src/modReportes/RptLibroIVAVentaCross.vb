@@ -73,7 +73,7 @@ Namespace Global.modReportes
                 fila("Total") = CDec(fila("Total")) + importe
             Next
 
-            Dim nombres = If(ptosVenta Is Nothing, "", String.Join(", ", ptosVenta.Select(Function(p) CStr(CType(p, Object).nombre & ""))))
+            Dim nombres = If(ptosVenta Is Nothing, "", String.Join(", ", ptosVenta.Select(Function(p) p.nombre)))
             Subtitle = FuncReportes.TextoPeriodo(desde, hasta) & If(nombres = "", "", vbCrLf & "Puntos de venta: " & nombres) &
                        If(emp Is Nothing, "", vbCrLf & "Empresa: " & emp.razonsocial)
             DataSource = t

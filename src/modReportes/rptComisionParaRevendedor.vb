@@ -37,7 +37,7 @@ Namespace Global.modReportes
                 f("AComisionar") = base
                 f("Comision") = Math.Round(base * CDec(f("Porcentaje")) / 100, 2)
             Next
-            Subtitle = FuncReportes.TextoPeriodo(desde, hasta) & If(vendedor Is Nothing, "", "    Vendedor: " & CStr(CType(vendedor, Object).usuario & ""))
+            Subtitle = FuncReportes.TextoPeriodo(desde, hasta) & If(vendedor Is Nothing, "", "    Vendedor: " & vendedor.usuario)
             DataSource = t
             Dim porVendedor = t.Rows.Cast(Of DataRow).GroupBy(Function(f) CStr(f("Vendedor") & "")).
                               Select(Function(g) g.Key & ": " & g.Sum(Function(f) CDec(f("Comision"))).ToString("N2"))

@@ -14,47 +14,64 @@ Namespace Global.modReportes
 
         ''' <summary>The sale fac, or the pre-sale pre when fac is Nothing; without prices when sinValores.</summary>
         Public Sub CargarDatos(ByVal fac As factura, ByVal sinValores As Boolean, ByVal pre As prefactura)
-            Dim doc As Object = If(fac IsNot Nothing, CObj(fac), CObj(pre))
-            If doc Is Nothing Then
-                DataSource = New DataTable
-                Return
+            Dim t As DataTable
+            If fac IsNot Nothing Then
+                Title = If(sinValores, "Remito", fac.tipo_factura)
+                Subtitle = Encabezado(Me, fac.tipo_factura & " " & fac.tipo & "    Nro: " & fac.nro_factura, fac.fecha,
+                                      fac.entidad_id, fac.usuario_id, fac.observacion)
+                t = Lineas(fac, Not sinValores)
+            ElseIf pre IsNot Nothing Then
+                Title = If(sinValores, "Remito", "Pre Venta")
+                Subtitle = Encabezado(Me, "Pre Venta Nro: " & pre.nro_prefactura, pre.fecha, pre.entidad_id, pre.usuario_id, pre.observaciones)
+                t = Lineas(pre, Not sinValores)
+            Else
+                t = New DataTable
             End If
-            Dim esFactura = fac IsNot Nothing
-            Title = If(sinValores, "Remito", If(esFactura, CStr(doc.tipo_factura & ""), "Pre Venta"))
-            Subtitle = Encabezado(Me, doc, esFactura)
-            Dim t = Lineas(doc, esFactura, Not sinValores)
             DataSource = t
             Footer = If(sinValores, "Unidades: " & FuncReportes.Suma(t, "Cantidad").ToString("N2"), TextoTotales(t))
         End Sub
 
-        ''' <summary>The company, the document's type, number and date, the customer and the seller.</summary>
-        Friend Shared Function Encabezado(ByVal rpt As ReporteBase, ByVal doc As Object, ByVal esFactura As Boolean) As String
+        ''' <summary>The company, the document's kind, number and date, the customer and the seller.</summary>
+        Private Shared Function Encabezado(ByVal rpt As ReporteBase, ByVal documento As String, ByVal fecha As Date,
+                                           ByVal entidadId As Integer, ByVal usuarioId As Integer, ByVal observaciones As String) As String
             Dim emp = rpt.SesionReporte.Empresa
             Dim l As New List(Of String)
             l.Add(emp.razonsocial & "    CUIT: " & emp.cuit & "    " & emp.condicion_iva)
-            If esFactura Then
-                l.Add(CStr(doc.tipo_factura & "") & " " & CStr(doc.tipo & "") & "    Nro: " & CStr(doc.nro_factura & "") &
-                      "    Fecha: " & CDate(doc.fecha).ToString("dd/MM/yyyy"))
-            Else
-                l.Add("Pre Venta Nro: " & CStr(doc.nro_prefactura & "") & "    Fecha: " & CDate(doc.fecha).ToString("dd/MM/yyyy"))
-            End If
-            Dim ent = EntidadBase.LeerSQL(rpt.Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento, e.domicilio, e.iva FROM entidad e WHERE e.id = @p0", CInt(doc.entidad_id))
+            l.Add(documento & "    Fecha: " & fecha.ToString("dd/MM/yyyy"))
+            Dim ent = EntidadBase.LeerSQL(rpt.Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento, e.domicilio, e.iva FROM entidad e WHERE e.id = @p0", entidadId)
             If ent.Count > 0 Then
                 l.Add("Cliente: " & CStr(ent(0)("nombre") & "") & "    Documento: " & CStr(ent(0)("nro_documento") & "") & "    IVA: " & CStr(ent(0)("iva") & ""))
                 l.Add("Domicilio: " & CStr(ent(0)("domicilio") & ""))
             End If
-            Dim vendedor = EntidadBase.EscalarSQL(rpt.Conn, Nothing, "SELECT TRIM(CONCAT_WS(' ', apellido, nombre)) FROM usuario WHERE id = @p0", CInt(doc.usuario_id))
+            Dim vendedor = EntidadBase.EscalarSQL(rpt.Conn, Nothing, "SELECT TRIM(CONCAT_WS(' ', apellido, nombre)) FROM usuario WHERE id = @p0", usuarioId)
             If vendedor IsNot Nothing Then l.Add("Vendedor: " & CStr(vendedor))
-            Dim obs = CStr(If(esFactura, doc.observacion, doc.observaciones) & "")
-            If obs <> "" Then l.Add("Observaciones: " & obs)
+            If Not String.IsNullOrEmpty(observaciones) Then l.Add("Observaciones: " & observaciones)
             Return String.Join(vbCrLf, l)
         End Function
 
+        ''' <summary>The lines of a sale (those not marked for deletion).</summary>
+        Friend Shared Function Lineas(ByVal fac As factura, ByVal importes As Boolean) As DataTable
+            Dim t = TablaLineas(importes)
+            For Each ln In fac.lst_FacturaLinea.Where(Function(l) l.EstadoFila <> "D")
+                AgregarLinea(t, importes, ln.cantidad, ln.cod_bar, ln.descripcion, ln.precio, ln.iva, ln.bonificacion)
+            Next
+            Return t
+        End Function
+
+        ''' <summary>The lines of a pre-sale (those not marked for deletion).</summary>
+        Friend Shared Function Lineas(ByVal pre As prefactura, ByVal importes As Boolean) As DataTable
+            Dim t = TablaLineas(importes)
+            For Each ln In pre.lst_PrefacturaLinea.Where(Function(l) l.EstadoFila <> "D")
+                AgregarLinea(t, importes, ln.cantidad, ln.cod_bar, ln.descripcion, ln.precio, ln.iva, ln.bonificacion)
+            Next
+            Return t
+        End Function
+
         ''' <summary>
-        ''' The lines of the document (those not marked for deletion): quantity, code and
-        ''' description, and with importes the unit price (VAT included), VAT rate, discount, net and total.
+        ''' Quantity, code and description, and with importes the unit price (VAT included), VAT
+        ''' rate, discount, net and total.
         ''' </summary>
-        Friend Shared Function Lineas(ByVal doc As Object, ByVal esFactura As Boolean, ByVal importes As Boolean) As DataTable
+        Private Shared Function TablaLineas(ByVal importes As Boolean) As DataTable
             Dim t As New DataTable
             t.Columns.Add("Cantidad", GetType(Decimal))
             t.Columns.Add("Codigo", GetType(String))
@@ -66,25 +83,25 @@ Namespace Global.modReportes
                 t.Columns.Add("Neto", GetType(Decimal))
                 t.Columns.Add("Total", GetType(Decimal))
             End If
-            Dim lista As IEnumerable = If(esFactura, doc.lst_FacturaLinea, doc.lst_PrefacturaLinea)
-            For Each ln As Object In lista
-                If CStr(ln.EstadoFila & "") = "D" Then Continue For
-                Dim f = t.NewRow
-                f("Cantidad") = CDec(ln.cantidad)
-                f("Codigo") = CStr(ln.cod_bar & "")
-                f("Descripcion") = CStr(ln.descripcion & "")
-                If importes Then
-                    Dim importe = CDec(ln.cantidad) * CDec(ln.precio) - CDec(ln.bonificacion)
-                    f("Precio") = CDec(ln.precio)
-                    f("IVA") = CDec(ln.iva)
-                    f("Bonificacion") = CDec(ln.bonificacion)
-                    f("Neto") = Math.Round(importe * 100 / (100 + CDec(ln.iva)), 2)
-                    f("Total") = Math.Round(importe, 2)
-                End If
-                t.Rows.Add(f)
-            Next
             Return t
         End Function
+
+        Private Shared Sub AgregarLinea(ByVal t As DataTable, ByVal importes As Boolean, ByVal cantidad As Decimal, ByVal codigo As String,
+                                        ByVal descripcion As String, ByVal precio As Decimal, ByVal iva As Decimal, ByVal bonificacion As Decimal)
+            Dim f = t.NewRow
+            f("Cantidad") = cantidad
+            f("Codigo") = codigo
+            f("Descripcion") = descripcion
+            If importes Then
+                Dim importe = cantidad * precio - bonificacion
+                f("Precio") = precio
+                f("IVA") = iva
+                f("Bonificacion") = bonificacion
+                f("Neto") = Math.Round(importe * 100 / (100 + iva), 2)
+                f("Total") = Math.Round(importe, 2)
+            End If
+            t.Rows.Add(f)
+        End Sub
 
         Friend Shared Function TextoTotales(ByVal t As DataTable) As String
             Dim neto = FuncReportes.Suma(t, "Neto")

@@ -18,19 +18,19 @@ Namespace Global.modReportes
             t.Columns.Add("Fecha", GetType(Date))
             t.Columns.Add("Cliente", GetType(String))
             Dim totales As New List(Of String)
-            For Each fac As Object In facturas
-                Dim lineas = rptComprobanteVenta.Lineas(fac, True, True)
+            For Each fac In facturas
+                Dim lineas = rptComprobanteVenta.Lineas(fac, True)
                 If t.Columns.Count = 3 Then
                     For Each c As DataColumn In lineas.Columns
                         t.Columns.Add(c.ColumnName, c.DataType)
                     Next
                 End If
-                Dim nro = CStr(fac.tipo & "") & " " & CStr(fac.nro_factura & "")
-                Dim cliente = DescripcionEntidad(CInt(fac.entidad_id))
+                Dim nro = fac.tipo & " " & fac.nro_factura
+                Dim cliente = DescripcionEntidad(fac.entidad_id)
                 For Each l As DataRow In lineas.Rows
                     Dim f = t.NewRow
                     f("Factura") = nro
-                    f("Fecha") = CDate(fac.fecha)
+                    f("Fecha") = fac.fecha
                     f("Cliente") = cliente
                     For Each c As DataColumn In lineas.Columns
                         f(c.ColumnName) = l(c)
@@ -45,16 +45,16 @@ Namespace Global.modReportes
         End Sub
 
         ''' <summary>The invoice's observations when it may print them (adicional imprimir_observaciones = 1).</summary>
-        Friend Shared Function ObservacionesImprimibles(ByVal fac As Object) As String
-            If CStr(fac.getAdicional("imprimir_observaciones")) <> "1" OrElse CStr(fac.observacion & "") = "" Then Return ""
-            Return "    Obs.: " & CStr(fac.observacion)
+        Friend Shared Function ObservacionesImprimibles(ByVal fac As factura) As String
+            If fac.getAdicional("imprimir_observaciones") <> "1" OrElse fac.observacion = "" Then Return ""
+            Return "    Obs.: " & fac.observacion
         End Function
 
         ''' <summary>What the pre-printed form's header takes: number, date, customer, address and VAT condition.</summary>
-        Friend Shared Function EncabezadoPreImpreso(ByVal rpt As ReporteBase, ByVal fac As Object) As String
+        Friend Shared Function EncabezadoPreImpreso(ByVal rpt As ReporteBase, ByVal fac As factura) As String
             Dim l As New List(Of String)
-            l.Add("Nro: " & CStr(fac.nro_factura & "") & "    Fecha: " & CDate(fac.fecha).ToString("dd/MM/yyyy"))
-            Dim ent = EntidadBase.LeerSQL(rpt.Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento, e.domicilio, e.iva FROM entidad e WHERE e.id = @p0", CInt(fac.entidad_id))
+            l.Add("Nro: " & fac.nro_factura & "    Fecha: " & fac.fecha.ToString("dd/MM/yyyy"))
+            Dim ent = EntidadBase.LeerSQL(rpt.Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento, e.domicilio, e.iva FROM entidad e WHERE e.id = @p0", fac.entidad_id)
             If ent.Count > 0 Then
                 l.Add("Señor/es: " & CStr(ent(0)("nombre") & "") & "    CUIT/DNI: " & CStr(ent(0)("nro_documento") & ""))
                 l.Add("Domicilio: " & CStr(ent(0)("domicilio") & "") & "    IVA: " & CStr(ent(0)("iva") & ""))

@@ -12,10 +12,9 @@ Namespace Global.modReportes
         End Sub
 
         Public Sub CargarDatos(ByVal fac As factura)
-            Dim doc As Object = fac
-            Title = CStr(doc.tipo_factura & "") & " " & CStr(doc.tipo & "")
-            Subtitle = rptFacturaPreImpresoBradeBex.EncabezadoPreImpreso(Me, doc)
-            Dim t = rptComprobanteVenta.Lineas(doc, True, True)
+            Title = fac.tipo_factura & " " & fac.tipo
+            Subtitle = rptFacturaPreImpresoBradeBex.EncabezadoPreImpreso(Me, fac)
+            Dim t = rptComprobanteVenta.Lineas(fac, True)
             DataSource = t
             Footer = rptComprobanteVenta.TextoTotales(t)
         End Sub

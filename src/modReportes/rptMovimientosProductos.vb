@@ -13,7 +13,7 @@ Namespace Global.modReportes
 
         ''' <summary>The movements between desde and hasta of the product (any when Nothing) in the deposit (any when Nothing or id 0).</summary>
         Public Sub CargarDatos(ByVal desde As Date, ByVal hasta As Date, ByVal prod As producto, ByVal dep As deposito)
-            Dim t = Tabla("SELECT m.fechahora AS Fecha, me.nombre AS Motivo, m.estado AS Efecto, d.nombre AS Deposito, " &
+            Dim t = Tabla("SELECT m.fechahora AS Fecha, me.nombre AS Motivo, COALESCE(NULLIF(me.efecto, ''), m.estado) AS Efecto, d.nombre AS Deposito, " &
                           "ps.id AS Unidad, IFNULL(ps.descripcion, p.descripcion) AS Producto, r.num_remito AS Remito, f.nro_factura AS Factura, " &
                           "u.usuario AS Usuario " & SqlDesde(prod, dep) & " ORDER BY m.fechahora, m.id",
                           desde, hasta, If(prod Is Nothing, 0, prod.id), If(dep Is Nothing, 0, dep.id))
@@ -34,8 +34,8 @@ Namespace Global.modReportes
 
         Friend Shared Function Filtros(ByVal desde As Date, ByVal hasta As Date, ByVal prod As producto, ByVal dep As deposito) As String
             Return FuncReportes.TextoPeriodo(desde, hasta) &
-                   If(prod Is Nothing, "", vbCrLf & "Producto: " & prod.id & " - " & CStr(CType(prod, Object).descripcion & "")) &
-                   If(dep Is Nothing OrElse dep.id = 0, "", vbCrLf & "Depósito: " & CStr(CType(dep, Object).nombre & ""))
+                   If(prod Is Nothing, "", vbCrLf & "Producto: " & prod.id & " - " & prod.descripcion) &
+                   If(dep Is Nothing OrElse dep.id = 0, "", vbCrLf & "Depósito: " & dep.nombre)
         End Function
     End Class
 End Namespace

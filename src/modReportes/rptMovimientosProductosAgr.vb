@@ -14,10 +14,10 @@ Namespace Global.modReportes
 
         ''' <summary>The movements between desde and hasta of the product (any when Nothing) in the deposit (any when Nothing or id 0).</summary>
         Public Sub CargarDatos(ByVal desde As Date, ByVal hasta As Date, ByVal prod As producto, ByVal dep As deposito)
-            Dim t = Tabla("SELECT DATE_FORMAT(m.fechahora, '%Y-%m-%d %H:%i') AS Fecha, p.descripcion AS Producto, me.nombre AS Motivo, m.estado AS Efecto, " &
+            Dim t = Tabla("SELECT DATE_FORMAT(m.fechahora, '%Y-%m-%d %H:%i') AS Fecha, p.descripcion AS Producto, me.nombre AS Motivo, COALESCE(NULLIF(me.efecto, ''), m.estado) AS Efecto, " &
                           "d.nombre AS Deposito, r.num_remito AS Remito, f.nro_factura AS Factura, COUNT(*) AS Unidades " &
                           rptMovimientosProductos.SqlDesde(prod, dep) &
-                          " GROUP BY DATE_FORMAT(m.fechahora, '%Y-%m-%d %H:%i'), p.id, p.descripcion, me.nombre, m.estado, d.nombre, r.num_remito, f.nro_factura" &
+                          " GROUP BY DATE_FORMAT(m.fechahora, '%Y-%m-%d %H:%i'), p.id, p.descripcion, me.nombre, COALESCE(NULLIF(me.efecto, ''), m.estado), d.nombre, r.num_remito, f.nro_factura" &
                           " ORDER BY Fecha, Producto, Efecto DESC",
                           desde, hasta, If(prod Is Nothing, 0, prod.id), If(dep Is Nothing, 0, dep.id))
             Subtitle = rptMovimientosProductos.Filtros(desde, hasta, prod, dep)

@@ -13,18 +13,17 @@ Namespace Global.modReportes
         End Sub
 
         ''' <summary>
-        ''' The pre-sales between desde and hasta of the branch (all when 0); conciliado ("SI",
-        ''' "NO", "AMBAS") is that of the sale each pre-sale became, a pre-sale not yet invoiced
-        ''' counting as not reconciled; the amounts only when importes.
+        ''' The pre-sales between desde and hasta of the branch (all when 0), reconciled as
+        ''' conciliado says ("SI", "NO", "AMBAS"); the amounts only when importes.
         ''' </summary>
         Public Sub CargarDatos(ByVal desde As Date, ByVal hasta As Date, ByVal conciliado As String, ByVal sucursalId As Integer, ByVal importes As Boolean)
             Dim t = Tabla("SELECT pf.usuario_id, " & FuncReportes.SqlNombre("u") & " AS Vendedor, " &
                           "COUNT(*) AS PreVentas, COUNT(DISTINCT pf.entidad_id) AS Clientes, " &
                           "SUM((SELECT IFNULL(SUM(" & FuncReportes.SqlImporteLinea("pl") & "), 0) FROM prefactura_linea pl WHERE pl.prefactura_id = pf.id)) AS Importe " &
-                          "FROM prefactura pf LEFT JOIN usuario u ON u.id = pf.usuario_id LEFT JOIN factura f ON f.id = pf.factura_id " &
-                          "WHERE IFNULL(pf.baja, 0) = 0 AND DATE(pf.fecha) BETWEEN DATE(@p0) AND DATE(@p1)" &
+                          "FROM prefactura pf LEFT JOIN usuario u ON u.id = pf.usuario_id " &
+                          "WHERE IFNULL(pf.anulada, 0) = 0 AND DATE(pf.fecha) BETWEEN DATE(@p0) AND DATE(@p1)" &
                           If(sucursalId = 0, "", " AND pf.sucursal_id = @p2") &
-                          FuncReportes.FiltroConciliado("f.conciliado", conciliado) &
+                          FuncReportes.FiltroConciliado("pf.conciliado", conciliado) &
                           " GROUP BY pf.usuario_id, u.apellido, u.nombre ORDER BY PreVentas DESC", desde, hasta, sucursalId)
             If Not importes Then t.Columns.Remove("Importe")
             rptVentasYKmsPorVendedores.CompletarKms(Me, t, desde, hasta, "Importe")

@@ -21,7 +21,7 @@ Namespace Global.modReportes
 
         ''' <summary>
         ''' The lines of the sales (esFactura) or pre-sales between @p0 and @p1: of the branch @p2
-        ''' when sucursalId, reconciled as conciliado says (sales only), without refinancing lines
+        ''' when sucursalId, reconciled as conciliado says, without refinancing lines
         ''' when sinRefinanciacion, of wholesale customers (category @p3) or of the others as
         ''' mayorista says when it is given, of the categories @p4 when given.
         ''' </summary>
@@ -38,7 +38,7 @@ Namespace Global.modReportes
                    "LEFT JOIN producto p ON p.id = IF(IFNULL(l.producto_id, 0) <> 0, l.producto_id, ps.producto_id) " &
                    "LEFT JOIN entidad e ON e.id = " & cab & ".entidad_id LEFT JOIN usuario u ON u.id = " & cab & ".usuario_id " &
                    "WHERE DATE(" & cab & ".fecha) BETWEEN DATE(@p0) AND DATE(@p1) AND " &
-                   If(esFactura, FuncReportes.SqlFacturasValidas("f") & FuncReportes.FiltroConciliado("f.conciliado", conciliado), "IFNULL(pf.baja, 0) = 0") &
+                   If(esFactura, FuncReportes.SqlFacturasValidas("f") & FuncReportes.FiltroConciliado("f.conciliado", conciliado), "IFNULL(pf.anulada, 0) = 0" & FuncReportes.FiltroConciliado("pf.conciliado", conciliado)) &
                    If(sucursalId = 0, "", " AND " & cab & ".sucursal_id = @p2") &
                    If(sinRefinanciacion, FuncReportes.SqlSinRefinanciacion("l"), "") &
                    If(mayorista.HasValue, FuncReportes.FiltroMayorista(cab & ".entidad_id", mayorista.Value, "@p3"), "") &

@@ -32,7 +32,7 @@ Namespace Global.modReportes
 
         Friend Shared Function TextoCategorias(ByVal categorias As List(Of cliente_categoria)) As String
             If categorias Is Nothing OrElse categorias.Count = 0 Then Return ""
-            Return vbCrLf & "Categorías: " & String.Join(", ", categorias.Select(Function(c) CStr(CType(c, Object).categoria & "")))
+            Return vbCrLf & "Categorías: " & String.Join(", ", categorias.Select(Function(c) c.categoria))
         End Function
     End Class
 End Namespace

@@ -20,14 +20,12 @@ Namespace Global.modReportes
             t.Columns.Add("Producto", GetType(String))
             t.Columns.Add("Cantidad", GetType(Decimal))
             Dim totales As New List(Of String)
-            For Each r As Object In remitos
-                Dim cliente = DescripcionEntidad(CInt(r.entidad_destino_id))
-                Dim unidades As Decimal = 0
-                For Each l As Object In CType(r.lst_RemitoLinea, IEnumerable)
-                    t.Rows.Add(CStr(r.num_remito & ""), CDate(r.fechahora), cliente, CStr(l.descripcion & ""), CDec(l.cantidad))
-                    unidades += CDec(l.cantidad)
+            For Each r In remitos
+                Dim cliente = DescripcionEntidad(r.entidad_destino_id)
+                For Each l In r.lst_RemitoLinea
+                    t.Rows.Add(r.num_remito, r.fechahora, cliente, l.descripcion, l.cantidad)
                 Next
-                totales.Add(CStr(r.num_remito & "") & ": " & unidades.ToString("N0") & " unidades")
+                totales.Add(r.num_remito & ": " & r.lst_RemitoLinea.Sum(Function(l) l.cantidad).ToString("N0") & " unidades")
             Next
             Subtitle = Sesion.Empresa.razonsocial & vbCrLf & "Remitos: " & remitos.Count
             DataSource = t

@@ -13,14 +13,12 @@ Namespace Global.modReportes
 
         Public Sub CargarDatos(ByVal fac As factura, ByVal observacion As String, ByVal descripcion As String, ByVal cantidad As Integer,
                                ByVal valorDeclarado As Decimal, ByVal transporte As String)
-            Dim doc As Object = fac
-            Cargar(CInt(doc.entidad_id), "Comprobante: " & CStr(doc.tipo & "") & " " & CStr(doc.nro_factura & ""), observacion, descripcion, cantidad, valorDeclarado, transporte)
+            Cargar(fac.entidad_id, "Comprobante: " & fac.tipo & " " & fac.nro_factura, observacion, descripcion, cantidad, valorDeclarado, transporte)
         End Sub
 
         Public Sub CargarDatos(ByVal pre As prefactura, ByVal observacion As String, ByVal descripcion As String, ByVal cantidad As Integer,
                                ByVal valorDeclarado As Decimal, ByVal transporte As String)
-            Dim doc As Object = pre
-            Cargar(CInt(doc.entidad_id), "Pre Venta: " & CStr(doc.nro_prefactura & ""), observacion, descripcion, cantidad, valorDeclarado, transporte)
+            Cargar(pre.entidad_id, "Pre Venta: " & pre.nro_prefactura, observacion, descripcion, cantidad, valorDeclarado, transporte)
         End Sub
 
         Private Sub Cargar(ByVal entidadId As Integer, ByVal comprobante As String, ByVal observacion As String, ByVal descripcion As String,

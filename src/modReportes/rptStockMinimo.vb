@@ -26,7 +26,7 @@ Namespace Global.modReportes
             For Each f As DataRow In t.Rows
                 f("Faltante") = CInt(f("Minimo")) - CInt(f("Stock"))
             Next
-            Subtitle = "Sucursal: " & CStr(CType(suc, Object).nombre & "") & "    Al " & ClsMain.FechaHora.ToString("dd/MM/yyyy HH:mm") &
+            Subtitle = "Sucursal: " & suc.nombre & "    Al " & ClsMain.FechaHora.ToString("dd/MM/yyyy HH:mm") &
                        rptStockValorizadoGarsania.TextoRubros(rubros)
             DataSource = t
             Footer = "Productos: " & t.Rows.Count & "    " & FuncReportes.Totales(t, "Faltante")

@@ -30,7 +30,7 @@ Namespace Global.modReportes
 
         Friend Shared Function TextoRubros(ByVal rubros As List(Of rubro)) As String
             If rubros Is Nothing OrElse rubros.Count = 0 Then Return "    Todos los rubros"
-            Return vbCrLf & "Rubros: " & String.Join(", ", rubros.Select(Function(r) CStr(CType(r, Object).descripcion & "")))
+            Return vbCrLf & "Rubros: " & String.Join(", ", rubros.Select(Function(r) r.descripcion))
         End Function
     End Class
 End Namespace

@@ -50,8 +50,8 @@ Namespace Global.modReportes
 
         Friend Shared Function TextoFiltros(ByVal desde As Date, ByVal hasta As Date, ByVal rubros As List(Of rubro), ByVal suc As sucursal, ByVal conciliado As String) As String
             Return FuncReportes.TextoPeriodo(desde, hasta) & "    " & FuncReportes.TextoConciliado(conciliado) &
-                   If(suc Is Nothing, "", "    Sucursal: " & CStr(CType(suc, Object).nombre & "")) &
-                   If(rubros Is Nothing OrElse rubros.Count = 0, "", vbCrLf & "Rubros: " & String.Join(", ", rubros.Select(Function(r) CStr(CType(r, Object).descripcion & ""))))
+                   If(suc Is Nothing, "", "    Sucursal: " & suc.nombre) &
+                   If(rubros Is Nothing OrElse rubros.Count = 0, "", vbCrLf & "Rubros: " & String.Join(", ", rubros.Select(Function(r) r.descripcion)))
         End Function
     End Class
 End Namespace
