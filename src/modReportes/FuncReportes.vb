@@ -138,5 +138,14 @@ Namespace Global.modReportes
                 Return t
             End Using
         End Function
+
+        ''' <summary>
+        ''' The importe of a product's price component of that tipo (PRECIO VENTA, COSTO BRUTO, IVA…)
+        ''' for the company in the parameter, 0 when it has none.
+        ''' </summary>
+        Public Function SqlComponente(ByVal columnaProducto As String, ByVal tipo As String, ByVal parametroEmpresa As String) As String
+            Return "IFNULL((SELECT pc.importe FROM producto_calculo pc JOIN tipo_producto_calculo tpc ON tpc.id = pc.tipo_producto_calculo_id " &
+                   "WHERE pc.producto_id = " & columnaProducto & " AND tpc.tipo = '" & tipo & "' AND pc.empresa_id = " & parametroEmpresa & " LIMIT 1), 0)"
+        End Function
     End Module
 End Namespace

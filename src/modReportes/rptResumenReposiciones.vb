@@ -1,7 +1,7 @@
 Namespace Global.modReportes
     ''' <summary>
-    ''' The stock transfers (remitos whose units went out as REPOSICION EGRESO) of a period: per
-    ''' remito, origin and destination deposits and product, the units moved.
+    ''' The stock transfers of a period (the lines of remitos not voided that go from one deposit
+    ''' to another): per remito, origin and destination deposits and product, the units moved.
     ''' </summary>
     Public Class rptResumenReposiciones
         Inherits ReporteBase
@@ -17,8 +17,7 @@ Namespace Global.modReportes
                           "FROM remito r JOIN remito_linea rl ON rl.remito_id = r.id LEFT JOIN producto p ON p.id = rl.producto_id " &
                           "LEFT JOIN deposito dorig ON dorig.id = rl.deposito_origen_id LEFT JOIN deposito ddest ON ddest.id = rl.deposito_destino_id " &
                           "WHERE r.fechahora BETWEEN @p0 AND @p1 AND IFNULL(r.anulado, 0) = 0 " &
-                          "AND EXISTS (SELECT 1 FROM movimiento m JOIN movimiento_estado me ON me.id = m.movimiento_estado_id " &
-                          "WHERE m.remito_id = r.id AND me.nombre = 'REPOSICION EGRESO') " &
+                          "AND IFNULL(rl.deposito_origen_id, 0) <> 0 AND IFNULL(rl.deposito_destino_id, 0) <> 0 " &
                           "GROUP BY DATE(r.fechahora), r.id, r.num_remito, dorig.nombre, ddest.nombre, IFNULL(p.descripcion, rl.descripcion) " &
                           "ORDER BY Fecha, Remito, Producto", desde, hasta)
             Subtitle = FuncReportes.TextoPeriodo(desde, hasta)
