@@ -47,7 +47,7 @@ Namespace Global.modReportes
             Dim f = EntidadBase.LeerSQL(Conn, "SELECT " & FuncReportes.SqlNombre("e") & " AS nombre, e.nro_documento FROM entidad e WHERE e.id = @p0", entidadId)
             If f.Count = 0 Then Return ""
             Dim doc = If(IsDBNull(f(0)("nro_documento")), "", CStr(f(0)("nro_documento")))
-            Return CStr(f(0)("nombre") & "") & If(doc = "", "", " (" & doc & ")")
+            Return CStr(f(0)("nombre") & "") & If(doc = "" OrElse doc = "0", "", " (" & doc & ")")
         End Function
 
         ''' <summary>"    Sucursal: name", or "    Todas las sucursales" for 0.</summary>
