@@ -142,7 +142,7 @@ Public Class FrmReportes
                     Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
                 .Location = New System.Drawing.Point(X, Y + 25)
                 .Name = "tvRubros"
-                .Size = New System.Drawing.Size(spcIzq.Panel1.Width, 250)
+                .Size = New System.Drawing.Size(spcIzq.Panel1.ClientSize.Width, 250)
                 .Nodes.Clear()
                 ' Rubros are handed over sorted by descripcion.
                 ClsRubro.ArmarArbolRubros(tvRubros, ClsEnumerados.Instancia.lst_Rubro.OrderBy(Function(r) r.descripcion).ToList)

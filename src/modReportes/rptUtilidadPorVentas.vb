@@ -1,8 +1,8 @@
 Namespace Global.modReportes
     ''' <summary>
-    ''' Profit on sales: per product (or per rubro when porRubro) the quantity sold, the net sale,
-    ''' the cost of the stock units sold, the profit and its share of the sale; credit notes
-    ''' subtract.
+    ''' Profit on sales: per product (or per rubro when porRubro) the quantity sold, the net sale
+    ''' (without VAT), the cost (the stock unit's cost, or the product's COSTO BRUTO for the
+    ''' products sold by quantity), the profit and its share of the sale; credit notes subtract.
     ''' </summary>
     Public Class rptUtilidadPorVentas
         Inherits ReporteBase
@@ -24,11 +24,11 @@ Namespace Global.modReportes
                       If(porRubro, "", "IFNULL(p.descripcion, fl.descripcion) AS Producto, ") &
                       "SUM(" & signo & " * IFNULL(fl.cantidad, 0)) AS Cantidad, " &
                       "SUM(" & signo & " * " & FuncReportes.SqlNetoLinea("fl") & ") AS Venta, " &
-                      "SUM(" & signo & " * IFNULL(fl.cantidad, 0) * IFNULL(ps.costo, 0)) AS Costo " &
+                      "SUM(" & signo & " * IFNULL(fl.cantidad, 0) * IF(ps.id IS NULL, " & FuncReportes.SqlComponente("p.id", "COSTO BRUTO", "@p4") & ", IFNULL(ps.costo, 0))) AS Costo " &
                       rptVentasPorRubros.SqlDesdeVentas(ids, suc, conciliado) &
                       " GROUP BY r.id, r.descripcion" & If(porRubro, "", ", IFNULL(p.descripcion, fl.descripcion)") &
                       " ORDER BY Rubro" & If(porRubro, "", ", Producto")
-            Dim t = Tabla(sql, desde, hasta, ids, If(suc Is Nothing, 0, suc.id))
+            Dim t = Tabla(sql, desde, hasta, ids, If(suc Is Nothing, 0, suc.id), Sesion.Empresa.id)
             t.Columns.Add("Utilidad", GetType(Decimal))
             t.Columns.Add("Porcentaje", GetType(Decimal))
             For Each f As DataRow In t.Rows
