@@ -18,7 +18,8 @@ Namespace Global.modReportes
             If fac IsNot Nothing Then
                 Title = If(sinValores, "Remito", fac.tipo_factura)
                 Subtitle = Encabezado(Me, fac.tipo_factura & " " & fac.tipo & "    Nro: " & fac.nro_factura, fac.fecha,
-                                      fac.entidad_id, fac.usuario_id, fac.observacion)
+                                      fac.entidad_id, fac.usuario_id, fac.observacion) &
+                           If(fac.v_CAE = "", "", vbCrLf & "CAE: " & fac.v_CAE)
                 t = Lineas(fac, Not sinValores)
             ElseIf pre IsNot Nothing Then
                 Title = If(sinValores, "Remito", "Pre Venta")
