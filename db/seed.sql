@@ -421,3 +421,7 @@ INSERT INTO remito_linea (remito_id, producto_stk_id, producto_id, deposito_orig
 INSERT INTO movimiento_cantidad (fechahora, movimiento_estado_id, producto_id, deposito_id, cantidad, usuario_id) VALUES
  (NOW() - INTERVAL 2 DAY, 6, 4, 2, 6, 1), (NOW() - INTERVAL 1 DAY, 2, 4, 2, 12, 1), (NOW() - INTERVAL 1 DAY, 3, 4, 4, 12, 1);
 INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4, 12);
+-- reportes
+-- The bank charges report (rptGastosBancarios) lists the ledger lines on the accounts of the expense kinds of GASTOS BANCARIOS.
+INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES (52110003, 'GASTOS BANCARIOS', 51000000, 1, 0, 0);
+INSERT INTO gasto_tipo (descripcion, pertenece, cuenta_id) VALUES ('COMISIONES BANCARIAS', 'GASTOS BANCARIOS', 52110003), ('IMPUESTO A LOS DEBITOS Y CREDITOS', 'GASTOS BANCARIOS', 52110003);
