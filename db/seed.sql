@@ -424,4 +424,4 @@ INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4,
 -- reportes
 -- The bank charges report (rptGastosBancarios) lists the ledger lines on the accounts of the expense kinds of GASTOS BANCARIOS.
 INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES (52110003, 'GASTOS BANCARIOS', 51000000, 1, 0, 0);
-INSERT INTO gasto_tipo (descripcion, pertenece, cuenta_id) VALUES ('COMISIONES BANCARIAS', 'GASTOS BANCARIOS', 52110003), ('IMPUESTO A LOS DEBITOS Y CREDITOS', 'GASTOS BANCARIOS', 52110003);
+INSERT INTO gasto_tipo (descripcion, pertenece, cuenta_id) VALUES ('COMISIONES Y GASTOS BANCARIOS', 'GASTOS BANCARIOS', 52110003);
