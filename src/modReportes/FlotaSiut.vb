@@ -2,13 +2,13 @@ Namespace Global.modReportes
     ''' <summary>
     ''' The kilometres the fleet drove in a period, from the SIUT fleet summary
     ''' (vehiculos/resumenflota of URL_API, the session's SIUT user, Basic credentials USUARIO_API
-    ''' and CLAVE_API, as ClsWebServices calls it): each vehicle's codigo is the nro_deposito of the
-    ''' deposit that is the seller's mobile unit.
+    ''' and CLAVE_API, as ClsWebServices calls it): each vehicle's cliente_id is the nro_deposito of
+    ''' the deposit it belongs to, and a seller's vehicles are those of the deposits of its entity.
     ''' </summary>
     Friend Class FlotaSiut
 
-        ''' <summary>The distance driven between the dates per vehicle codigo; empty when the service does not answer.</summary>
-        Public Shared Function KmsPorVehiculo(ByVal desde As Date, ByVal hasta As Date) As Dictionary(Of String, Decimal)
+        ''' <summary>The distance driven between the dates per deposit number (the vehicles' cliente_id); empty when the service does not answer.</summary>
+        Public Shared Function KmsPorDeposito(ByVal desde As Date, ByVal hasta As Date) As Dictionary(Of String, Decimal)
             Dim kms As New Dictionary(Of String, Decimal)
             Try
                 Dim url = CStr(parametro.GetValor("URL_API", "http://localhost/ws_siut/1.0/rest/", "Path de la api del SIUT", ClsEnumerados.Acceso.Administrador, "SISTEMA"))
@@ -24,10 +24,10 @@ Namespace Global.modReportes
                 End Using
                 If String.IsNullOrWhiteSpace(json) OrElse json.Contains("ZERO_RESULTS") Then Return kms
                 For Each v In Newtonsoft.Json.Linq.JArray.Parse(json)
-                    Dim codigo = CStr(v("codigo")).Trim
+                    Dim nro = CStr(v("cliente_id")).Trim
                     Dim distancia As Decimal
                     If Decimal.TryParse(CStr(v("distancia_conducida")).Replace(",", "."), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, distancia) Then
-                        kms(codigo) = If(kms.ContainsKey(codigo), kms(codigo), 0D) + distancia
+                        kms(nro) = If(kms.ContainsKey(nro), kms(nro), 0D) + distancia
                     End If
                 Next
             Catch ex As Exception
@@ -42,7 +42,7 @@ Namespace Global.modReportes
         ''' </summary>
         Public Shared Sub AgregarKms(ByVal conn As MySql.Data.MySqlClient.MySqlConnection, ByVal t As DataTable, ByVal desde As Date, ByVal hasta As Date)
             t.Columns.Add("Kms", GetType(Decimal))
-            Dim kms = KmsPorVehiculo(desde, hasta)
+            Dim kms = KmsPorDeposito(desde, hasta)
             Dim depositos = EntidadBase.LeerSQL(conn, "SELECT u.id AS usuario_id, d.nro_deposito FROM usuario u JOIN deposito_entidad de ON de.entidad_id = u.entidad_id " &
                                                 "JOIN deposito d ON d.id = de.deposito_id")
             For Each f As DataRow In t.Rows
