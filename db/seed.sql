@@ -421,3 +421,7 @@ INSERT INTO remito_linea (remito_id, producto_stk_id, producto_id, deposito_orig
 INSERT INTO movimiento_cantidad (fechahora, movimiento_estado_id, producto_id, deposito_id, cantidad, usuario_id) VALUES
  (NOW() - INTERVAL 2 DAY, 6, 4, 2, 6, 1), (NOW() - INTERVAL 1 DAY, 2, 4, 2, 12, 1), (NOW() - INTERVAL 1 DAY, 3, 4, 4, 12, 1);
 INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4, 12);
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');

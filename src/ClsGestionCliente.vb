@@ -183,8 +183,29 @@ Public Class ClsGestionCliente : Inherits ClsMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Moves every invoice of the customer that is still owed on a single current-account
+    ''' payment to the agreement of the customer's bank: the CTA CTE payment form whose adicional
+    ''' cbu_banco is the bank code of the customer's first CBU. One transaction.
+    ''' </summary>
     Sub ModificarConveniosPorLote()
-
+        Dim cta = Cliente.lstEntidadCuenta.FirstOrDefault
+        If cta Is Nothing Then Throw New Exception("El cliente no tiene cuentas bancarias cargadas.")
+        Dim nuevaFP = ClsEnumerados.Instancia.Formas_Pago.Find(Function(fp) fp.tipo = "CTA CTE" AndAlso fp.hasAdicional("cbu_banco", CStr(cta.v_cbuBanco)))
+        If nuevaFP Is Nothing Then Throw New Exception("No hay un convenio para el banco " & cta.v_cbuBanco & ".")
+        IniciarTrn()
+        Try
+            For Each f In factura.FillListByParameters(getConn, "", Nothing, Nothing, Cliente.id, False, "CLIENTE")
+                If f.lst_Pago.Count = 1 AndAlso f.lst_Pago.First.Forma_pago.tipo = "CTA CTE" AndAlso f.lst_Pago.First.forma_pago_id <> nuevaFP.id AndAlso f.v_DeudaTotal > 0 Then
+                    Factura = f
+                    ActualizarFacturaFormaPago(nuevaFP)
+                End If
+            Next
+            gettrn.Commit()
+        Catch
+            gettrn.Rollback()
+            Throw
+        End Try
     End Sub
 #End Region
 

@@ -136,6 +136,7 @@ Partial Public Class FrmGestionCliente
         PintarComunicaciones()
     End Sub
     Private Sub dgvComunicacion_SelectionChanged(sender As Object, e As EventArgs) Handles dgvComunicacion.SelectionChanged
+        If Disposing OrElse IsDisposed Then Exit Sub ' Mono clears the grid's selection while disposing the form
         If dgvComunicacion.CurrentRow IsNot Nothing Then
             ' The selected comunicacion is updated even while noRefrescar is set. Only the drawing
             ' is skipped.

@@ -184,7 +184,7 @@ Namespace Global.modVentas
                     .vencimiento = .fecha
                     .tipo = cbxTipo.Text
                     .pto_vta_id = CInt(cbxPtoVta.SelectedValue)
-                    .nro_factura = lblSuc.Text & "-" & modFunciones.FuncUtiles.CerosAIzq(txtNroFact.Text, 8)
+                    .nro_factura = modFunciones.FuncUtiles.CerosAIzq(CType(cbxPtoVta.SelectedItem, pto_vta).nro, 4) & "-" & modFunciones.FuncUtiles.CerosAIzq(txtNroFact.Text, 8)
                 End If
                 .observacion = txtObservacion.Text
             End With
