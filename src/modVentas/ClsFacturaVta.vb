@@ -163,8 +163,9 @@ Namespace Global.modVentas
         End Function
 
         ''' <summary>
-        ''' Adds a one-instalment current-account payment due at the end of the month; from then on
-        ''' AplicarInteresesCtaCte keeps its amount at what the other payments leave of the total.
+        ''' Adds a one-instalment current-account payment for the voucher's total (at this moment)
+        ''' due at the end of the month; AjustarPagoAutomatico can keep it at what the other
+        ''' payments leave of the total.
         ''' </summary>
         Public Sub CrearPagoCuentaCorriente()
             Dim p As New pago
@@ -179,19 +180,26 @@ Namespace Global.modVentas
         End Sub
 
         ''' <summary>
-        ''' The interest of the current-account payments: the payment made by
-        ''' CrearPagoCuentaCorriente takes what the other payments leave of the total; each
-        ''' payment takes the interest of the company's financing plan of its number of
-        ''' instalments (when there is one); and the interest is spread onto the lines in
-        ''' proportion to their subtotals (interes and the adicional of its rate).
+        ''' The payment made by CrearPagoCuentaCorriente takes what the other payments leave of
+        ''' the total (keeping the total's sign: a credit note's is negative).
         ''' </summary>
-        Public Sub AplicarInteresesCtaCte()
+        Public Sub AjustarPagoAutomatico()
             With Factura
                 If _PagoAutomatico IsNot Nothing AndAlso .lst_Pago.Contains(_PagoAutomatico) Then
                     Dim otros = .lst_Pago.Where(Function(p) p IsNot _PagoAutomatico).Sum(Function(p) p.ImportePesos)
-                    ' The amount keeps the sign of the total (a credit note's is negative).
                     _PagoAutomatico.importe = If(.v_TotalFactura >= 0, Math.Max(0D, .v_TotalFactura - otros), Math.Min(0D, .v_TotalFactura - otros))
                 End If
+            End With
+        End Sub
+
+        ''' <summary>
+        ''' The interest of the current-account payments: each takes the interest of the company's
+        ''' financing plan of its number of instalments (when there is one), and the interest is
+        ''' spread onto the lines in proportion to their subtotals (interes and the adicional of
+        ''' its rate).
+        ''' </summary>
+        Public Sub AplicarInteresesCtaCte()
+            With Factura
                 Dim empresa_id = ClsVariablesSesion.Instancia.Empresa.id
                 For Each p In .lst_Pago.Where(Function(x) x.Forma_pago.tipo = "CTA CTE")
                     Dim cuotas = p.PagoCtaCte.cuotas

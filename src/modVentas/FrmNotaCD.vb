@@ -108,6 +108,7 @@ Namespace Global.modVentas
         End Sub
 
         Protected Sub ActualizarTotales()
+            Cls.AjustarPagoAutomatico()
             Cls.AplicarInteresesCtaCte()
             bgsLineas.ResetBindings(False)
             bgsPagos.ResetBindings(False)
