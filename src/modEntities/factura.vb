@@ -321,14 +321,17 @@ Namespace Global.modEntities
         End Property
 
         ''' <summary>
-        ''' The instalment credits that came from a bank or card debit (a credit on an instalment
-        ''' made by a process of the DEBITO / RENDICION kind).
+        ''' The instalment credits that came from a debit (posted by a LIQUIDACION BANCARIA or
+        ''' DESCUENTO ECOM process, or one named for a debit) and were not reverted yet.
         ''' </summary>
         Public ReadOnly Property vLstLibroDiarioCuotasDebitadas As List(Of libro_diario)
             Get
                 Return ListaSQL(Of libro_diario)(Nothing, "SELECT ld.* FROM libro_diario ld JOIN proceso p ON p.id=ld.proceso_id " &
                                                  "WHERE ld.comprobante=@p0 AND ld.entidad_id=@p1 AND ld.cuota>0 AND ld.haber>0 " &
-                                                 "AND (p.nombre LIKE '%DEBITO%' OR p.nombre LIKE '%RENDICION%') ORDER BY ld.cuota, ld.id", nro_factura, entidad_id)
+                                                 "AND (p.nombre IN ('LIQUIDACION BANCARIA','DESCUENTO ECOM') OR p.nombre LIKE '%DEBITO%') AND p.nombre<>'REVERSION DEBITO' " &
+                                                 "AND NOT EXISTS (SELECT 1 FROM libro_diario r JOIN proceso rp ON rp.id=r.proceso_id WHERE rp.nombre='REVERSION DEBITO' " &
+                                                 "AND r.comprobante=ld.comprobante AND r.entidad_id=ld.entidad_id AND r.cuenta_id=ld.cuenta_id AND r.cuota=ld.cuota AND r.debe=ld.haber) " &
+                                                 "ORDER BY ld.cuota, ld.id", nro_factura, entidad_id)
             End Get
         End Property
 
