@@ -193,8 +193,8 @@ Namespace Global.modVentas
         End Sub
 
         ''' <summary>
-        ''' The interest of the current-account payments: each takes the interest of the company's
-        ''' financing plan of its number of instalments (when there is one), and the interest is
+        ''' The interest of the current-account payments: one with no interest given takes that of
+        ''' the company's financing plan of its number of instalments (when there is one), and the interest is
         ''' spread onto the lines in proportion to their subtotals (interes and the adicional of
         ''' its rate).
         ''' </summary>
@@ -204,7 +204,7 @@ Namespace Global.modVentas
                 For Each p In .lst_Pago.Where(Function(x) x.Forma_pago.tipo = "CTA CTE")
                     Dim cuotas = p.PagoCtaCte.cuotas
                     Dim plan = EntidadBase.ListaSQL(Of planes_financiacion)(Nothing, "SELECT * FROM planes_financiacion WHERE empresa_id=@p0 AND cuota=@p1 ORDER BY id", empresa_id, cuotas).FirstOrDefault
-                    If plan IsNot Nothing Then p.PagoCtaCte.interes = plan.interes
+                    If plan IsNot Nothing AndAlso p.PagoCtaCte.interes = 0 Then p.PagoCtaCte.interes = plan.interes
                 Next
                 Dim interes = .lst_Pago.Sum(Function(p) p.v_Interes)
                 RepartirEnLineas(interes, Sub(l, parte)
@@ -243,7 +243,8 @@ Namespace Global.modVentas
         ''' <summary>
         ''' The payments of a credit note: with rehacer (or when it has none) they are made again
         ''' like the invoice's, one per payment form of the invoice (current account when the
-        ''' invoice had none); with actualizarImportes the note's total (negative) is spread over
+        ''' invoice had none; a current-account one with the invoice's interest rate, so the interest is
+        ''' given back); with actualizarImportes the note's total (negative) is spread over
         ''' them in proportion to the invoice's payments, the first one taking the rounding.
         ''' </summary>
         Public Sub ActualizarPagosCredito(ByVal actualizarImportes As Boolean, Optional ByVal rehacer As Boolean = False)
@@ -258,7 +259,11 @@ Namespace Global.modVentas
                     If p.Forma_pago.tipo = "CTA CTE" Then
                         p.PagoCtaCte.cuotas = 1
                         p.PagoCtaCte.vencimiento = FechaHoy()
-                        If orig IsNot Nothing Then p.PagoCtaCte.comprobante = orig.PagoCtaCte.comprobante
+                        If orig IsNot Nothing Then
+                            p.PagoCtaCte.comprobante = orig.PagoCtaCte.comprobante
+                            ' The interest of the invoice is given back too, unless the parametro says not to.
+                            If "1" = parametro.GetValor("NC DEVUELVE INTERESES CTA CTE", "1", "", ClsEnumerados.Acceso.Interno, "CONTABLE,VENTA") Then p.PagoCtaCte.interes = orig.PagoCtaCte.interes
+                        End If
                     End If
                     nuevos.Add(p)
                 Next
