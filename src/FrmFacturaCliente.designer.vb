@@ -1346,6 +1346,7 @@ Partial Class FrmFacturaCliente
         Me.Controls.Add(Me.ToolStrip2)
         Me.MinimumSize = New System.Drawing.Size(900, 612)
         Me.Name = "FrmFacturaCliente"
+        Me.KeyPreview = True
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Factura de Cliente:"
         Me.gbxLineas.ResumeLayout(False)
