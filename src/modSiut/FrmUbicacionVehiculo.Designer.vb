@@ -12,13 +12,21 @@ Namespace Global.modSiut
 
         Private Sub InitializeComponent()
             Me.dgvVehiculos = New System.Windows.Forms.DataGridView()
+            Me.dgvVehiculos.Name = "dgvVehiculos"
             Me.colChapa = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colChapa.Name = "colChapa"
             Me.colMarca = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colMarca.Name = "colMarca"
             Me.colDireccion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDireccion.Name = "colDireccion"
             Me.colFecha = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colFecha.Name = "colFecha"
             Me.pnlAbajo = New System.Windows.Forms.Panel()
+            Me.pnlAbajo.Name = "pnlAbajo"
             Me.lblEstado = New System.Windows.Forms.Label()
+            Me.lblEstado.Name = "lblEstado"
             Me.btnElegir = New System.Windows.Forms.Button()
+            Me.btnElegir.Name = "btnElegir"
             CType(Me.dgvVehiculos, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.pnlAbajo.SuspendLayout()
             Me.SuspendLayout()

@@ -12,8 +12,11 @@ Namespace Global.modVentas
 
         Private Sub InitializeComponent()
             Me.dgvComponentes = New System.Windows.Forms.DataGridView()
+            Me.dgvComponentes.Name = "dgvComponentes"
             Me.colCodigo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colCodigo.Name = "colCodigo"
             Me.colDescripcion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDescripcion.Name = "colDescripcion"
             CType(Me.dgvComponentes, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.SuspendLayout()
             Me.dgvComponentes.AllowUserToAddRows = False

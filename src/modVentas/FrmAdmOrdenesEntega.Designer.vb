@@ -13,24 +13,42 @@ Namespace Global.modVentas
         Private Sub InitializeComponent()
             Me.components = New System.ComponentModel.Container()
             Me.tabOrdenes = New System.Windows.Forms.TabControl()
+            Me.tabOrdenes.Name = "tabOrdenes"
             Me.tbpOrdenEntrega = New System.Windows.Forms.TabPage()
             Me.split = New System.Windows.Forms.SplitContainer()
+            Me.split.Name = "split"
             Me.dgvOrdenes = New System.Windows.Forms.DataGridView()
+            Me.dgvOrdenes.Name = "dgvOrdenes"
             Me.colNro = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colNro.Name = "colNro"
             Me.colFactura = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colFactura.Name = "colFactura"
             Me.colFecha = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colFecha.Name = "colFecha"
             Me.colEstado = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colEstado.Name = "colEstado"
             Me.colTipo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colTipo.Name = "colTipo"
             Me.dgvLineas = New System.Windows.Forms.DataGridView()
+            Me.dgvLineas.Name = "dgvLineas"
             Me.colDescripcion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDescripcion.Name = "colDescripcion"
             Me.colCantidad = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colCantidad.Name = "colCantidad"
             Me.colPendiente = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colPendiente.Name = "colPendiente"
             Me.colEntrega = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colEntrega.Name = "colEntrega"
             Me.pnlArriba = New System.Windows.Forms.Panel()
+            Me.pnlArriba.Name = "pnlArriba"
             Me.chkTodas = New System.Windows.Forms.CheckBox()
+            Me.chkTodas.Name = "chkTodas"
             Me.cmsOrdenes = New System.Windows.Forms.ContextMenuStrip(Me.components)
+            Me.cmsOrdenes.Name = "cmsOrdenes"
             Me.mnuRetiro = New System.Windows.Forms.ToolStripMenuItem()
+            Me.mnuRetiro.Name = "mnuRetiro"
             Me.mnuAnular = New System.Windows.Forms.ToolStripMenuItem()
+            Me.mnuAnular.Name = "mnuAnular"
             Me.tabOrdenes.SuspendLayout()
             Me.tbpOrdenEntrega.SuspendLayout()
             CType(Me.split, System.ComponentModel.ISupportInitialize).BeginInit()

@@ -13,24 +13,42 @@ Namespace Global.modVentas
         Private Sub InitializeComponent()
             Me.components = New System.ComponentModel.Container()
             Me.tabContratos = New System.Windows.Forms.TabControl()
+            Me.tabContratos.Name = "tabContratos"
             Me.tbpContrato = New System.Windows.Forms.TabPage()
             Me.dgvContratos = New System.Windows.Forms.DataGridView()
+            Me.dgvContratos.Name = "dgvContratos"
             Me.colNro = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colNro.Name = "colNro"
             Me.colDescripcion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDescripcion.Name = "colDescripcion"
             Me.colInicio = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colInicio.Name = "colInicio"
             Me.colFin = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colFin.Name = "colFin"
             Me.colImporte = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colImporte.Name = "colImporte"
             Me.colActivo = New System.Windows.Forms.DataGridViewCheckBoxColumn()
+            Me.colActivo.Name = "colActivo"
             Me.pnlNuevo = New System.Windows.Forms.Panel()
+            Me.pnlNuevo.Name = "pnlNuevo"
             Me.lblDescripcion = New System.Windows.Forms.Label()
+            Me.lblDescripcion.Name = "lblDescripcion"
             Me.txtDescripcion = New System.Windows.Forms.TextBox()
+            Me.txtDescripcion.Name = "txtDescripcion"
             Me.lblInicio = New System.Windows.Forms.Label()
+            Me.lblInicio.Name = "lblInicio"
             Me.dtpInicio = New System.Windows.Forms.DateTimePicker()
+            Me.dtpInicio.Name = "dtpInicio"
             Me.lblImporte = New System.Windows.Forms.Label()
+            Me.lblImporte.Name = "lblImporte"
             Me.txtImporte = New System.Windows.Forms.TextBox()
+            Me.txtImporte.Name = "txtImporte"
             Me.btnAgregar = New System.Windows.Forms.Button()
+            Me.btnAgregar.Name = "btnAgregar"
             Me.cmsContratos = New System.Windows.Forms.ContextMenuStrip(Me.components)
+            Me.cmsContratos.Name = "cmsContratos"
             Me.mnuBaja = New System.Windows.Forms.ToolStripMenuItem()
+            Me.mnuBaja.Name = "mnuBaja"
             Me.tabContratos.SuspendLayout()
             Me.tbpContrato.SuspendLayout()
             CType(Me.dgvContratos, System.ComponentModel.ISupportInitialize).BeginInit()

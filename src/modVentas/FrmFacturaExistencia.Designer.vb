@@ -12,28 +12,51 @@ Namespace Global.modVentas
 
         Private Sub InitializeComponent()
             Me.gbxLineas = New System.Windows.Forms.GroupBox()
+            Me.gbxLineas.Name = "gbxLineas"
             Me.lblDeposito = New System.Windows.Forms.Label()
+            Me.lblDeposito.Name = "lblDeposito"
             Me.cbxDeposito = New System.Windows.Forms.ComboBox()
+            Me.cbxDeposito.Name = "cbxDeposito"
             Me.lblCodigo = New System.Windows.Forms.Label()
+            Me.lblCodigo.Name = "lblCodigo"
             Me.txtCodigo = New System.Windows.Forms.TextBox()
+            Me.txtCodigo.Name = "txtCodigo"
             Me.nudCantidad = New System.Windows.Forms.NumericUpDown()
+            Me.nudCantidad.Name = "nudCantidad"
             Me.btnAgregar = New System.Windows.Forms.Button()
+            Me.btnAgregar.Name = "btnAgregar"
             Me.btnQuitar = New System.Windows.Forms.Button()
+            Me.btnQuitar.Name = "btnQuitar"
             Me.dgvLineas = New System.Windows.Forms.DataGridView()
+            Me.dgvLineas.Name = "dgvLineas"
             Me.colCodigo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colCodigo.Name = "colCodigo"
             Me.colDescripcion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDescripcion.Name = "colDescripcion"
             Me.colId = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colId.Name = "colId"
             Me.colPrecio = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colPrecio.Name = "colPrecio"
             Me.lblTipo = New System.Windows.Forms.Label()
+            Me.lblTipo.Name = "lblTipo"
             Me.cbxTipo = New System.Windows.Forms.ComboBox()
+            Me.cbxTipo.Name = "cbxTipo"
             Me.lblFormaPago = New System.Windows.Forms.Label()
+            Me.lblFormaPago.Name = "lblFormaPago"
             Me.cbxFormaPago = New System.Windows.Forms.ComboBox()
+            Me.cbxFormaPago.Name = "cbxFormaPago"
             Me.lblCuotas = New System.Windows.Forms.Label()
+            Me.lblCuotas.Name = "lblCuotas"
             Me.nudCuotas = New System.Windows.Forms.NumericUpDown()
+            Me.nudCuotas.Name = "nudCuotas"
             Me.txtObservacion = New System.Windows.Forms.TextBox()
+            Me.txtObservacion.Name = "txtObservacion"
             Me.lblTotal = New System.Windows.Forms.Label()
+            Me.lblTotal.Name = "lblTotal"
             Me.btnGuardar = New System.Windows.Forms.Button()
+            Me.btnGuardar.Name = "btnGuardar"
             Me.btnSalir = New System.Windows.Forms.Button()
+            Me.btnSalir.Name = "btnSalir"
             CType(Me.nudCantidad, System.ComponentModel.ISupportInitialize).BeginInit()
             CType(Me.nudCuotas, System.ComponentModel.ISupportInitialize).BeginInit()
             CType(Me.dgvLineas, System.ComponentModel.ISupportInitialize).BeginInit()

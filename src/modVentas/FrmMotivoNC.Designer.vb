@@ -13,9 +13,13 @@ Namespace Global.modVentas
         Private Sub InitializeComponent()
             Me.components = New System.ComponentModel.Container()
             Me.lblProducto = New System.Windows.Forms.Label()
+            Me.lblProducto.Name = "lblProducto"
             Me.cbxMotivo = New System.Windows.Forms.ComboBox()
+            Me.cbxMotivo.Name = "cbxMotivo"
             Me.btnAceptar = New System.Windows.Forms.Button()
+            Me.btnAceptar.Name = "btnAceptar"
             Me.btnCancelar = New System.Windows.Forms.Button()
+            Me.btnCancelar.Name = "btnCancelar"
             Me.erpError = New System.Windows.Forms.ErrorProvider(Me.components)
             Me.SuspendLayout()
             Me.lblProducto.Location = New System.Drawing.Point(12, 12)

@@ -12,15 +12,25 @@ Namespace Global.modVentas
 
         Private Sub InitializeComponent()
             Me.lblBuscar = New System.Windows.Forms.Label()
+            Me.lblBuscar.Name = "lblBuscar"
             Me.txtBuscar = New System.Windows.Forms.TextBox()
+            Me.txtBuscar.Name = "txtBuscar"
             Me.dgvServicios = New System.Windows.Forms.DataGridView()
+            Me.dgvServicios.Name = "dgvServicios"
             Me.colDescripcion = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colDescripcion.Name = "colDescripcion"
             Me.colTipo = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colTipo.Name = "colTipo"
             Me.colImporte = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colImporte.Name = "colImporte"
             Me.colIva = New System.Windows.Forms.DataGridViewTextBoxColumn()
+            Me.colIva.Name = "colIva"
             Me.pnlBotones = New System.Windows.Forms.Panel()
+            Me.pnlBotones.Name = "pnlBotones"
             Me.btnAceptar = New System.Windows.Forms.Button()
+            Me.btnAceptar.Name = "btnAceptar"
             Me.btnCancelar = New System.Windows.Forms.Button()
+            Me.btnCancelar.Name = "btnCancelar"
             CType(Me.dgvServicios, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.pnlBotones.SuspendLayout()
             Me.SuspendLayout()
