@@ -427,3 +427,7 @@ INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4,
 -- The bank charges report (rptGastosBancarios) lists the ledger lines on the accounts of the expense kinds of GASTOS BANCARIOS.
 INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES (52110003, 'GASTOS BANCARIOS', 51000000, 1, 0, 0);
 INSERT INTO gasto_tipo (descripcion, pertenece, cuenta_id) VALUES ('COMISIONES Y GASTOS BANCARIOS', 'GASTOS BANCARIOS', 52110003);
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');

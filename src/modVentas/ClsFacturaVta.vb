@@ -163,8 +163,9 @@ Namespace Global.modVentas
         End Function
 
         ''' <summary>
-        ''' Adds a one-instalment current-account payment due at the end of the month; from then on
-        ''' AplicarInteresesCtaCte keeps its amount at what the other payments leave of the total.
+        ''' Adds a one-instalment current-account payment for the voucher's total (at this moment)
+        ''' due at the end of the month; AjustarPagoAutomatico can keep it at what the other
+        ''' payments leave of the total.
         ''' </summary>
         Public Sub CrearPagoCuentaCorriente()
             Dim p As New pago
@@ -179,24 +180,31 @@ Namespace Global.modVentas
         End Sub
 
         ''' <summary>
-        ''' The interest of the current-account payments: the payment made by
-        ''' CrearPagoCuentaCorriente takes what the other payments leave of the total; each
-        ''' payment takes the interest of the company's financing plan of its number of
-        ''' instalments (when there is one); and the interest is spread onto the lines in
-        ''' proportion to their subtotals (interes and the adicional of its rate).
+        ''' The payment made by CrearPagoCuentaCorriente takes what the other payments leave of
+        ''' the total (keeping the total's sign: a credit note's is negative).
         ''' </summary>
-        Public Sub AplicarInteresesCtaCte()
+        Public Sub AjustarPagoAutomatico()
             With Factura
                 If _PagoAutomatico IsNot Nothing AndAlso .lst_Pago.Contains(_PagoAutomatico) Then
                     Dim otros = .lst_Pago.Where(Function(p) p IsNot _PagoAutomatico).Sum(Function(p) p.ImportePesos)
-                    ' The amount keeps the sign of the total (a credit note's is negative).
                     _PagoAutomatico.importe = If(.v_TotalFactura >= 0, Math.Max(0D, .v_TotalFactura - otros), Math.Min(0D, .v_TotalFactura - otros))
                 End If
+            End With
+        End Sub
+
+        ''' <summary>
+        ''' The interest of the current-account payments: one with no interest given takes that of
+        ''' the company's financing plan of its number of instalments (when there is one), and the interest is
+        ''' spread onto the lines in proportion to their subtotals (interes and the adicional of
+        ''' its rate).
+        ''' </summary>
+        Public Sub AplicarInteresesCtaCte()
+            With Factura
                 Dim empresa_id = ClsVariablesSesion.Instancia.Empresa.id
                 For Each p In .lst_Pago.Where(Function(x) x.Forma_pago.tipo = "CTA CTE")
                     Dim cuotas = p.PagoCtaCte.cuotas
                     Dim plan = EntidadBase.ListaSQL(Of planes_financiacion)(Nothing, "SELECT * FROM planes_financiacion WHERE empresa_id=@p0 AND cuota=@p1 ORDER BY id", empresa_id, cuotas).FirstOrDefault
-                    If plan IsNot Nothing Then p.PagoCtaCte.interes = plan.interes
+                    If plan IsNot Nothing AndAlso p.PagoCtaCte.interes = 0 Then p.PagoCtaCte.interes = plan.interes
                 Next
                 Dim interes = .lst_Pago.Sum(Function(p) p.v_Interes)
                 RepartirEnLineas(interes, Sub(l, parte)
@@ -235,7 +243,8 @@ Namespace Global.modVentas
         ''' <summary>
         ''' The payments of a credit note: with rehacer (or when it has none) they are made again
         ''' like the invoice's, one per payment form of the invoice (current account when the
-        ''' invoice had none); with actualizarImportes the note's total (negative) is spread over
+        ''' invoice had none; a current-account one with the invoice's interest rate, so the interest is
+        ''' given back); with actualizarImportes the note's total (negative) is spread over
         ''' them in proportion to the invoice's payments, the first one taking the rounding.
         ''' </summary>
         Public Sub ActualizarPagosCredito(ByVal actualizarImportes As Boolean, Optional ByVal rehacer As Boolean = False)
@@ -250,7 +259,11 @@ Namespace Global.modVentas
                     If p.Forma_pago.tipo = "CTA CTE" Then
                         p.PagoCtaCte.cuotas = 1
                         p.PagoCtaCte.vencimiento = FechaHoy()
-                        If orig IsNot Nothing Then p.PagoCtaCte.comprobante = orig.PagoCtaCte.comprobante
+                        If orig IsNot Nothing Then
+                            p.PagoCtaCte.comprobante = orig.PagoCtaCte.comprobante
+                            ' The interest of the invoice is given back too, unless the parametro says not to.
+                            If "1" = parametro.GetValor("NC DEVUELVE INTERESES CTA CTE", "1", "", ClsEnumerados.Acceso.Interno, "CONTABLE,VENTA") Then p.PagoCtaCte.interes = orig.PagoCtaCte.interes
+                        End If
                     End If
                     nuevos.Add(p)
                 Next
