@@ -7,6 +7,8 @@ Partial Public Class FrmGestionSucursal
     Inherits Form
 
     Private Sub tabGestion_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tabGestion.SelectedIndexChanged
+        ' Mono raises this while the tabs are cleared in the constructor, with no tab selected.
+        If tabGestion.SelectedTab Is Nothing Then Exit Sub
         Select Case tabGestion.SelectedTab.Name
             Case tabVentas.Name : BuscarFacturasVenta()
             ' Passing Nothing works because the handler never reads sender or e. Entering this tab

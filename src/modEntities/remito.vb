@@ -228,11 +228,12 @@ Namespace Global.modEntities
 
         ''' <summary>
         ''' The remitos received between two dates: from entities (suppliers) when deEntidad, else
-        ''' from the branches into sucursal_id (any branch when 0).
+        ''' from other branches into sucursal_id (into any branch when 0); the
+        ''' transfers within a branch are left out.
         ''' </summary>
         Public Shared Function FillListByRemitosRecibidos(ByVal desde As Date, ByVal hasta As Date, ByVal deEntidad As Boolean, ByVal sucursal_id As Integer) As List(Of remito)
             Dim sql = "SELECT * FROM remito WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND " &
-                      If(deEntidad, "entidad_origen_id>0", "sucursal_origen_id>0 AND sucursal_destino_id>0 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
+                      If(deEntidad, "entidad_origen_id>0", "sucursal_origen_id>0 AND sucursal_destino_id>0 AND sucursal_origen_id<>sucursal_destino_id AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
             Return ListaSQL(Of remito)(Nothing, sql, desde.Date, hasta.Date, sucursal_id)
         End Function
 
@@ -243,7 +244,7 @@ Namespace Global.modEntities
         Public Shared Function FillListByRemitosEnviados(ByVal desde As Date, ByVal hasta As Date, ByVal aEntidad As Boolean, ByVal sucursal_id As Integer,
                                                          ByVal sucursalSesion_id As Integer) As List(Of remito)
             Dim sql = "SELECT * FROM remito WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND sucursal_origen_id=@p3 AND " &
-                      If(aEntidad, "entidad_destino_id>0", "sucursal_destino_id>0 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
+                      If(aEntidad, "entidad_destino_id>0", "sucursal_destino_id>0 AND sucursal_destino_id<>@p3 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
             Return ListaSQL(Of remito)(Nothing, sql, desde.Date, hasta.Date, sucursal_id, sucursalSesion_id)
         End Function
 
