@@ -21,7 +21,7 @@ CREATE TABLE usuario_autorizado (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id I
 CREATE TABLE usuario_sucursal (id INT AUTO_INCREMENT PRIMARY KEY, usuario_id INT, sucursal_id INT);
 CREATE TABLE deposito_entidad (id INT AUTO_INCREMENT PRIMARY KEY, deposito_id INT, entidad_id INT, permiso INT, KEY (entidad_id));
 CREATE TABLE enumerado (id INT AUTO_INCREMENT PRIMARY KEY, lista VARCHAR(100), valor VARCHAR(255), orden INT, KEY (lista));
-CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_acobrar INT);
+CREATE TABLE impuesto (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(100), tipo VARCHAR(50), valor DECIMAL(18,4), cuenta_id INT);
 
 -- clientes
 CREATE TABLE entidad (id INT AUTO_INCREMENT PRIMARY KEY, apellido VARCHAR(255), nombre VARCHAR(255), cuil VARCHAR(255), tipo_documento VARCHAR(255), nro_documento BIGINT, sexo VARCHAR(255), estado_civil VARCHAR(255), fecha_nacimiento DATETIME, domicilio VARCHAR(255), localidad_id INT, mail VARCHAR(255), iva VARCHAR(255), observacion TEXT, foto LONGBLOB, baja TINYINT(1), KEY (localidad_id));
@@ -71,6 +71,7 @@ CREATE TABLE proceso (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), co
 CREATE TABLE libro_diario (id INT AUTO_INCREMENT PRIMARY KEY, proceso_id INT, cuenta_id INT, entidad_id INT, sucursal_id INT, moneda_id INT, debe DECIMAL(18,4), haber DECIMAL(18,4), vencimiento DATETIME, comprobante VARCHAR(255), cuota INT, cuotas INT, conciliado TINYINT(1), reg_real INT, factura_origen_sub_id INT, KEY (entidad_id, cuenta_id, comprobante, cuota), KEY (proceso_id), KEY (cuenta_id, vencimiento));
 CREATE TABLE recibo (id INT AUTO_INCREMENT PRIMARY KEY, nro_recibo VARCHAR(255), proceso_id INT, cliente_id INT, sucursal_id INT, usuario_id INT, pto_vta_id INT, fechahora DATETIME, tipo VARCHAR(255), tipo_recibo VARCHAR(255), conciliado TINYINT(1), observaciones TEXT, anulado TINYINT(1));
 CREATE TABLE recibo_linea (id INT AUTO_INCREMENT PRIMARY KEY, recibo_id INT, cuenta_id INT, comprobante VARCHAR(255), cuota INT, vencimiento DATETIME, importe DECIMAL(18,4));
+CREATE TABLE cheque (id INT AUTO_INCREMENT PRIMARY KEY, pago_id INT, banco VARCHAR(255), nro_cheque VARCHAR(255), pertenece VARCHAR(255), fecha_emision DATETIME, vencimiento DATETIME, importe DECIMAL(18,4), KEY (pago_id));
 CREATE TABLE cheque_movimiento (id INT AUTO_INCREMENT PRIMARY KEY, cheque_id INT, movimiento_estado_id INT, sucursal_id INT, pago_id INT, pago_prov_id INT, libro_diario_id INT, fechahora DATETIME);
 CREATE TABLE lote (id INT AUTO_INCREMENT PRIMARY KEY, nro_lote INT, fecha DATETIME, tarjeta_cobro_id INT, sucursal_id INT);
 CREATE TABLE cuenta_digital (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, cuenta_id INT, fecha_alta DATETIME);
@@ -120,6 +121,8 @@ CREATE TABLE servicio (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(25
 CREATE TABLE planes_financiacion (id INT AUTO_INCREMENT PRIMARY KEY, empresa_id INT, nombre VARCHAR(255), cuota INT, interes DECIMAL(18,4));
 CREATE TABLE contrato (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, producto_id INT, nro_contrato VARCHAR(255), descripcion VARCHAR(255), fecha_inicio DATETIME, fecha_fin DATETIME, importe_mensual DECIMAL(18,4), baja TINYINT(1), observaciones TEXT, KEY (entidad_id));
 CREATE TABLE cred_deb (id INT AUTO_INCREMENT PRIMARY KEY, factura_linea_id INT, cred_deb_linea_id INT, observaciones TEXT, KEY (factura_linea_id), KEY (cred_deb_linea_id));
+CREATE TABLE tarjeta_cobro (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), tarjeta_id INT);
+CREATE TABLE tarjeta (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), cuenta_id INT);
 CREATE TABLE orden_compra (id INT AUTO_INCREMENT PRIMARY KEY, nro_orden VARCHAR(255), proveedor_id INT, sucursal_id INT, usuario_id INT, fecha DATETIME, importe DECIMAL(18,4), estado VARCHAR(255), usuario_autoriza_id INT, fecha_autorizacion DATETIME, observacion TEXT);
 -- stock
 CREATE TABLE deposito (id INT AUTO_INCREMENT PRIMARY KEY, nombre VARCHAR(255), descripcion VARCHAR(255), sector_id INT, nro_deposito VARCHAR(255));
@@ -158,3 +161,6 @@ CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucu
 CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
 -- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
 CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));
+-- shared
+ALTER TABLE sucursal ADD COLUMN color VARCHAR(50);
+ALTER TABLE servicio ADD COLUMN aplicable VARCHAR(255);
