@@ -30,6 +30,7 @@ Namespace Global.modEntities
         Private _EntidadOrigen As entidad
         Public Property EntidadOrigen As entidad
             Get
+                If _EntidadOrigen IsNot Nothing AndAlso entidad_origen_id = 0 Then Return _EntidadOrigen
                 Return FilaRelacionada(_EntidadOrigen, entidad_origen_id)
             End Get
             Set(value As entidad)
@@ -40,6 +41,7 @@ Namespace Global.modEntities
         Private _EntidadDestino As entidad
         Public Property EntidadDestino As entidad
             Get
+                If _EntidadDestino IsNot Nothing AndAlso entidad_destino_id = 0 Then Return _EntidadDestino
                 Return FilaRelacionada(_EntidadDestino, entidad_destino_id)
             End Get
             Set(value As entidad)
@@ -50,6 +52,7 @@ Namespace Global.modEntities
         Private _ClienteSucursal As cliente_sucursal
         Public Property ClienteSucursal As cliente_sucursal
             Get
+                If _ClienteSucursal IsNot Nothing AndAlso cliente_sucursal_id = 0 Then Return _ClienteSucursal
                 Return FilaRelacionada(_ClienteSucursal, cliente_sucursal_id)
             End Get
             Set(value As cliente_sucursal)
@@ -60,6 +63,7 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
+                If _Usuario IsNot Nothing AndAlso usuario_id = 0 Then Return _Usuario
                 Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
@@ -228,11 +232,12 @@ Namespace Global.modEntities
 
         ''' <summary>
         ''' The remitos received between two dates: from entities (suppliers) when deEntidad, else
-        ''' from the branches into sucursal_id (any branch when 0).
+        ''' from other branches into sucursal_id (into any branch when 0); the
+        ''' transfers within a branch are left out.
         ''' </summary>
         Public Shared Function FillListByRemitosRecibidos(ByVal desde As Date, ByVal hasta As Date, ByVal deEntidad As Boolean, ByVal sucursal_id As Integer) As List(Of remito)
             Dim sql = "SELECT * FROM remito WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND " &
-                      If(deEntidad, "entidad_origen_id>0", "sucursal_origen_id>0 AND sucursal_destino_id>0 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
+                      If(deEntidad, "entidad_origen_id>0", "sucursal_origen_id>0 AND sucursal_destino_id>0 AND sucursal_origen_id<>sucursal_destino_id AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
             Return ListaSQL(Of remito)(Nothing, sql, desde.Date, hasta.Date, sucursal_id)
         End Function
 
@@ -243,7 +248,7 @@ Namespace Global.modEntities
         Public Shared Function FillListByRemitosEnviados(ByVal desde As Date, ByVal hasta As Date, ByVal aEntidad As Boolean, ByVal sucursal_id As Integer,
                                                          ByVal sucursalSesion_id As Integer) As List(Of remito)
             Dim sql = "SELECT * FROM remito WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND sucursal_origen_id=@p3 AND " &
-                      If(aEntidad, "entidad_destino_id>0", "sucursal_destino_id>0 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
+                      If(aEntidad, "entidad_destino_id>0", "sucursal_destino_id>0 AND sucursal_destino_id<>@p3 AND (@p2=0 OR sucursal_destino_id=@p2)") & " ORDER BY fechahora, id"
             Return ListaSQL(Of remito)(Nothing, sql, desde.Date, hasta.Date, sucursal_id, sucursalSesion_id)
         End Function
 
