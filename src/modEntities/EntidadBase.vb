@@ -242,9 +242,11 @@ Namespace Global.modEntities
 
         ''' <summary>The query's result as a DataTable, for grids and reports.</summary>
         Public Shared Function TablaSQL(ByVal conn As MySqlConnection, ByVal sql As String, ByVal ParamArray p() As Object) As DataTable
+            ' A data adapter, not DataTable.Load: Load keys the table on its primary-key column and
+            ' merges the rows that repeat it.
             Dim dt As New DataTable
-            Using r = Comando(conn, Nothing, sql, p).ExecuteReader
-                dt.Load(r)
+            Using da As New MySqlDataAdapter(Comando(conn, Nothing, sql, p))
+                da.Fill(dt)
             End Using
             Return dt
         End Function

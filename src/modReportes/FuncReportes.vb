@@ -107,36 +107,9 @@ Namespace Global.modReportes
             Return " AND NOT EXISTS (SELECT 1 FROM servicio srf WHERE srf.id = " & aliasLinea & ".servicio_id AND srf.tipo = 'REFINANCIACION')"
         End Function
 
-        ''' <summary>
-        ''' The rows of the query as a DataTable, with parameters as EntidadBase takes them (@p0, @p1,
-        ''' …; a list expands for IN). Unlike DataTable.Load it keeps every row: Load makes the key
-        ''' columns of the tables read a primary key and merges the rows that repeat them.
-        ''' </summary>
+        ''' <summary>The rows of the query as a DataTable (EntidadBase.TablaSQL).</summary>
         Public Function Tabla(ByVal conn As MySql.Data.MySqlClient.MySqlConnection, ByVal sql As String, ByVal ParamArray p() As Object) As DataTable
-            Using cmd As New MySql.Data.MySqlClient.MySqlCommand(sql, conn)
-                If p Is Nothing Then p = {Nothing}
-                For i = p.Length - 1 To 0 Step -1
-                    Dim v = p(i)
-                    If TypeOf v Is IEnumerable AndAlso Not TypeOf v Is String AndAlso Not TypeOf v Is Byte() Then
-                        Dim nombres As New List(Of String)
-                        For Each elemento In CType(v, IEnumerable)
-                            nombres.Add("@p" & i & "_" & nombres.Count)
-                            cmd.Parameters.AddWithValue(nombres.Last, elemento)
-                        Next
-                        If nombres.Count = 0 Then nombres.Add("NULL")
-                        cmd.CommandText = Text.RegularExpressions.Regex.Replace(cmd.CommandText, "@p" & i & "\b", String.Join(",", nombres))
-                    Else
-                        cmd.Parameters.AddWithValue("@p" & i, If(v, DBNull.Value))
-                    End If
-                Next
-                Dim trn = ClsVariablesSesion.Instancia?.getTrn
-                If trn IsNot Nothing AndAlso trn.Connection Is conn Then cmd.Transaction = trn
-                Dim t As New DataTable
-                Using da As New MySql.Data.MySqlClient.MySqlDataAdapter(cmd)
-                    da.Fill(t)
-                End Using
-                Return t
-            End Using
+            Return EntidadBase.TablaSQL(conn, sql, p)
         End Function
 
         ''' <summary>
