@@ -18,6 +18,13 @@ Partial Class FrmPrincipal
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.mnuPrincipal = New System.Windows.Forms.MenuStrip()
+        Me.mnuClientes = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuTesoreria = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuStock = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSucursal = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuProveedores = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuTareas = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuReportes = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuVentanas = New System.Windows.Forms.ToolStripMenuItem()
         Me.stsPrincipal = New System.Windows.Forms.StatusStrip()
         Me.lblUsuario = New System.Windows.Forms.ToolStripStatusLabel()
@@ -29,9 +36,44 @@ Partial Class FrmPrincipal
         '
         'mnuPrincipal
         '
-        Me.mnuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuVentanas})
+        Me.mnuPrincipal.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuClientes, Me.mnuTesoreria, Me.mnuStock, Me.mnuSucursal, Me.mnuProveedores, Me.mnuTareas, Me.mnuReportes, Me.mnuVentanas})
         Me.mnuPrincipal.MdiWindowListItem = Me.mnuVentanas
         Me.mnuPrincipal.Name = "mnuPrincipal"
+        '
+        'mnuClientes
+        '
+        Me.mnuClientes.Name = "mnuClientes"
+        Me.mnuClientes.Text = "&Clientes"
+        '
+        'mnuTesoreria
+        '
+        Me.mnuTesoreria.Name = "mnuTesoreria"
+        Me.mnuTesoreria.Text = "&Tesorería"
+        '
+        'mnuStock
+        '
+        Me.mnuStock.Name = "mnuStock"
+        Me.mnuStock.Text = "&Stock"
+        '
+        'mnuSucursal
+        '
+        Me.mnuSucursal.Name = "mnuSucursal"
+        Me.mnuSucursal.Text = "S&ucursal"
+        '
+        'mnuProveedores
+        '
+        Me.mnuProveedores.Name = "mnuProveedores"
+        Me.mnuProveedores.Text = "&Proveedores"
+        '
+        'mnuTareas
+        '
+        Me.mnuTareas.Name = "mnuTareas"
+        Me.mnuTareas.Text = "T&areas"
+        '
+        'mnuReportes
+        '
+        Me.mnuReportes.Name = "mnuReportes"
+        Me.mnuReportes.Text = "&Reportes"
         '
         'mnuVentanas
         '
@@ -65,6 +107,13 @@ Partial Class FrmPrincipal
     End Sub
 
     Friend WithEvents mnuPrincipal As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuClientes As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTesoreria As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStock As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSucursal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProveedores As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTareas As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuReportes As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuVentanas As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents stsPrincipal As System.Windows.Forms.StatusStrip
     Friend WithEvents lblUsuario As System.Windows.Forms.ToolStripStatusLabel
