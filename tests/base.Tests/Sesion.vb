@@ -4,7 +4,9 @@
 Public Module Sesion
     Public Function Abrir() As ClsVariablesSesion
         Dim s = base.My.MySettings.Default
-        ClsVariablesSesion.Instancia = New ClsVariablesSesion(s.CadenaConexion, s.UsuarioId, s.SucursalId)
+        ' tests/run.sh may point the tests at another database (DB_NAME) through GESTION_CONEXION.
+        Dim cadena = If(Environment.GetEnvironmentVariable("GESTION_CONEXION"), s.CadenaConexion)
+        ClsVariablesSesion.Instancia = New ClsVariablesSesion(cadena, s.UsuarioId, s.SucursalId)
         Return ClsVariablesSesion.Instancia
     End Function
 End Module
