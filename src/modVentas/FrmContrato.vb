@@ -46,6 +46,14 @@ Namespace Global.modVentas
             Next
         End Sub
 
+        ''' <summary>An open-ended contract shows no end date.</summary>
+        Private Sub dgvContratos_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvContratos.CellFormatting
+            If TypeOf e.Value Is Date AndAlso CDate(e.Value) = Date.MinValue Then
+                e.Value = ""
+                e.FormattingApplied = True
+            End If
+        End Sub
+
         Private Sub btnAgregar_Click(sender As Object, e As EventArgs) Handles btnAgregar.Click
             If _cliente Is Nothing OrElse txtDescripcion.Text.Trim = "" OrElse Not IsNumeric(txtImporte.Text) Then
                 MessageBox.Show("Indique la descripción y el importe mensual del contrato.", "Contrato", MessageBoxButtons.OK, MessageBoxIcon.Information)
