@@ -35,7 +35,7 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                Return FilaRelacionada(_Entidad, entidad_id)
+                Return FilaVinculada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value
@@ -67,7 +67,7 @@ Namespace Global.modEntities
         Private _Sucursal As sucursal
         Public Property Sucursal As sucursal
             Get
-                Return FilaRelacionada(_Sucursal, sucursal_id)
+                Return FilaVinculada(_Sucursal, sucursal_id)
             End Get
             Set(value As sucursal)
                 _Sucursal = value
@@ -78,7 +78,7 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                Return FilaRelacionada(_Usuario, usuario_id)
+                Return FilaVinculada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
                 _Usuario = value
@@ -89,7 +89,7 @@ Namespace Global.modEntities
         Private _Pto_vta As pto_vta
         Public Property Pto_vta As pto_vta
             Get
-                Return FilaRelacionada(_Pto_vta, pto_vta_id)
+                Return FilaVinculada(_Pto_vta, pto_vta_id)
             End Get
             Set(value As pto_vta)
                 _Pto_vta = value
@@ -100,7 +100,7 @@ Namespace Global.modEntities
         Private _Proceso As proceso
         Public Property Proceso As proceso
             Get
-                Return FilaRelacionada(_Proceso, proceso_id)
+                Return FilaVinculada(_Proceso, proceso_id)
             End Get
             Set(value As proceso)
                 _Proceso = value
@@ -111,7 +111,7 @@ Namespace Global.modEntities
         Private _Prefactura As prefactura
         Public Property Prefactura As prefactura
             Get
-                Return FilaRelacionada(_Prefactura, prefactura_id)
+                Return FilaVinculada(_Prefactura, prefactura_id)
             End Get
             Set(value As prefactura)
                 _Prefactura = value
@@ -122,7 +122,7 @@ Namespace Global.modEntities
         Private _Comunicacion_linea As comunicacion_linea
         Public Property Comunicacion_linea As comunicacion_linea
             Get
-                Return FilaRelacionada(_Comunicacion_linea, comunicacion_linea_id)
+                Return FilaVinculada(_Comunicacion_linea, comunicacion_linea_id)
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value
@@ -321,14 +321,17 @@ Namespace Global.modEntities
         End Property
 
         ''' <summary>
-        ''' The instalment credits that came from a bank or card debit (a credit on an instalment
-        ''' made by a process of the DEBITO / RENDICION kind).
+        ''' The instalment credits that came from a debit (posted by a LIQUIDACION BANCARIA or
+        ''' DESCUENTO ECOM process, or one named for a debit) and were not reverted yet.
         ''' </summary>
         Public ReadOnly Property vLstLibroDiarioCuotasDebitadas As List(Of libro_diario)
             Get
                 Return ListaSQL(Of libro_diario)(Nothing, "SELECT ld.* FROM libro_diario ld JOIN proceso p ON p.id=ld.proceso_id " &
                                                  "WHERE ld.comprobante=@p0 AND ld.entidad_id=@p1 AND ld.cuota>0 AND ld.haber>0 " &
-                                                 "AND (p.nombre LIKE '%DEBITO%' OR p.nombre LIKE '%RENDICION%') ORDER BY ld.cuota, ld.id", nro_factura, entidad_id)
+                                                 "AND (p.nombre IN ('LIQUIDACION BANCARIA','DESCUENTO ECOM') OR p.nombre LIKE '%DEBITO%') AND p.nombre<>'REVERSION DEBITO' " &
+                                                 "AND NOT EXISTS (SELECT 1 FROM libro_diario r JOIN proceso rp ON rp.id=r.proceso_id WHERE rp.nombre='REVERSION DEBITO' " &
+                                                 "AND r.comprobante=ld.comprobante AND r.entidad_id=ld.entidad_id AND r.cuenta_id=ld.cuenta_id AND r.cuota=ld.cuota AND r.debe=ld.haber) " &
+                                                 "ORDER BY ld.cuota, ld.id", nro_factura, entidad_id)
             End Get
         End Property
 
