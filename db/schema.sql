@@ -142,9 +142,9 @@ CREATE TABLE promocion (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(2
 CREATE TABLE promocion_linea (id INT AUTO_INCREMENT PRIMARY KEY, promocion_id INT, producto_id INT, rubro_id INT, entidad_id INT, descripcion VARCHAR(255), tipo VARCHAR(255), descuento DECIMAL(18,4), tope DECIMAL(18,4), acumulativo TINYINT(1), autorizar TINYINT(1), orden INT, KEY (producto_id));
 CREATE TABLE rubro (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255), rubro_padre_id INT);
 CREATE TABLE marca (id INT AUTO_INCREMENT PRIMARY KEY, descripcion VARCHAR(255));
-CREATE TABLE material (id INT AUTO_INCREMENT PRIMARY KEY, material VARCHAR(255), costo DECIMAL(18,4), moneda_id INT);
-CREATE TABLE material_utilidad (id INT AUTO_INCREMENT PRIMARY KEY, material_id INT, desde DECIMAL(18,4), hasta DECIMAL(18,4), utilidad DECIMAL(18,4));
-CREATE TABLE costo_material (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, material_id INT, cantidad DECIMAL(18,4), costo DECIMAL(18,4));
+CREATE TABLE material (id INT AUTO_INCREMENT PRIMARY KEY, material VARCHAR(255));
+CREATE TABLE material_utilidad (id INT AUTO_INCREMENT PRIMARY KEY, material_id INT, utilidad DECIMAL(18,4));
+CREATE TABLE costo_material (id INT AUTO_INCREMENT PRIMARY KEY, producto_stk_id INT, material_id INT, costo DECIMAL(18,4));
 CREATE TABLE propiedad (id INT AUTO_INCREMENT PRIMARY KEY, rubro_id INT, nombre VARCHAR(255), tipo VARCHAR(255), pertenece VARCHAR(255), codifica TINYINT(1), orden INT);
 CREATE TABLE propiedad_valor (id INT AUTO_INCREMENT PRIMARY KEY, propiedad_id INT, nombre VARCHAR(255), codigo VARCHAR(255));
 CREATE TABLE propiedad_producto (id INT AUTO_INCREMENT PRIMARY KEY, producto_id INT, propiedad_valor_id INT, valor VARCHAR(255));
@@ -157,7 +157,7 @@ CREATE TABLE inventario_deposito_producto (id INT AUTO_INCREMENT PRIMARY KEY, in
 CREATE TABLE inventario_diferencia (id INT AUTO_INCREMENT PRIMARY KEY, inventario_id INT, deposito_id INT, producto_id INT, error_stock_id INT, usuario_diferencia_id INT, usuario_correccion_id INT, fechahora DATETIME, situacion VARCHAR(255), solucion VARCHAR(255));
 CREATE TABLE hoja_ruta (id INT AUTO_INCREMENT PRIMARY KEY, nro INT, fechahora DATETIME, fecha_entrega DATETIME, despachada DATETIME, liquidada DATETIME, sucursal_id INT, usuario_id INT, vehiculo VARCHAR(255), chofer VARCHAR(255));
 CREATE TABLE hoja_ruta_comprobante (id INT AUTO_INCREMENT PRIMARY KEY, hoja_ruta_id INT, remito_id INT);
-CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_origen_id INT, sucursal_destino_id INT, usuario_id INT, estado VARCHAR(255), observaciones VARCHAR(255));
+CREATE TABLE pedido (id INT AUTO_INCREMENT PRIMARY KEY, fechahora DATETIME, sucursal_origen_id INT, sucursal_destino_id INT, estado VARCHAR(255));
 CREATE TABLE orden_produccion (id INT AUTO_INCREMENT PRIMARY KEY);
 -- The units in stock now: a unit is in the deposit of its latest ingreso when no egreso or ingreso came after it.
 CREATE VIEW stock_actual AS SELECT m.producto_stk_id, m.deposito_id, m.id AS movimiento_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.efecto='INGRESO' AND NOT EXISTS (SELECT 1 FROM movimiento m2 JOIN movimiento_estado e2 ON e2.id=m2.movimiento_estado_id WHERE m2.producto_stk_id=m.producto_stk_id AND e2.efecto IN ('INGRESO','EGRESO') AND (m2.fechahora>m.fechahora OR (m2.fechahora=m.fechahora AND m2.id>m.id)));

@@ -1,14 +1,13 @@
 Imports MySql.Data.MySqlClient
 
 Namespace Global.modEntities
-    ''' <summary>The quantity of a material in a stock unit and its cost.</summary>
+    ''' <summary>The cost of a material in a stock unit.</summary>
     Public Class costo_material
         Inherits EntidadBase
 
         Public Property id As Integer
         Public Property producto_stk_id As Integer
         Public Property material_id As Integer
-        Public Property cantidad As Decimal
         Public Property costo As Decimal
 
         Private _Material As material

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' A difference found for a product in the count of a deposit: the kind of error, who caused
@@ -86,10 +84,5 @@ Namespace Global.modEntities
                 Return If(u Is Nothing, "", u.usuario)
             End Get
         End Property
-
-        ''' <summary>The differences recorded in the count of a deposit.</summary>
-        Public Shared Function FillListByInventarioDeposito(ByVal inventario_id As Integer, ByVal deposito_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of inventario_diferencia)
-            Return ListaSQL(Of inventario_diferencia)(conn, "SELECT * FROM inventario_diferencia WHERE inventario_id=@p0 AND deposito_id=@p1 ORDER BY id", inventario_id, deposito_id)
-        End Function
     End Class
 End Namespace

@@ -5,8 +5,6 @@ Namespace Global.modEntities
 
         Public Property id As Integer
         Public Property material As String = ""
-        Public Property costo As Decimal
-        Public Property moneda_id As Integer
 
         Private _lst_MaterialUtilidad As List(Of material_utilidad)
         ''' <summary>The margins of the material.</summary>

@@ -9,9 +9,7 @@ Namespace Global.modEntities
         Public Property fechahora As Date = ClsMain.FechaHora
         Public Property sucursal_origen_id As Integer
         Public Property sucursal_destino_id As Integer
-        Public Property usuario_id As Integer
         Public Property estado As String = ""
-        Public Property observaciones As String = ""
 
         ''' <summary>Writes through the connection given (no transaction of its own).</summary>
         Public Overloads Sub Update(ByVal conn As MySqlConnection)

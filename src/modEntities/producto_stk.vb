@@ -252,11 +252,6 @@ Namespace Global.modEntities
         End Property
 #End Region
 
-        ''' <summary>A unit stands for its product where a product is expected.</summary>
-        Public Shared Narrowing Operator CType(ByVal ps As producto_stk) As producto
-            Return If(ps Is Nothing, Nothing, ps.Producto)
-        End Operator
-
 #Region "Búsquedas"
         Private Const SQL_UNIDAD As String = "SELECT ps.*, IF(sa.producto_stk_id IS NULL, 0, 1) AS cantidad FROM producto_stk ps LEFT JOIN stock_actual sa ON sa.producto_stk_id=ps.id "
 

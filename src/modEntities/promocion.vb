@@ -26,14 +26,6 @@ Namespace Global.modEntities
             End Set
         End Property
 
-        ''' <summary>True when today is within desde and hasta (an empty date leaves that side open).</summary>
-        Public ReadOnly Property v_Vigente As Boolean
-            Get
-                Dim hoy = ClsMain.FechaHoy
-                Return (desde = Date.MinValue OrElse desde.Date <= hoy) AndAlso (hasta = Date.MinValue OrElse hasta.Date >= hoy)
-            End Get
-        End Property
-
         ''' <summary>The price lists of the session's company that apply to a customer category.</summary>
         Public Shared Function FillListAplicableCliente_categoria(Optional ByVal conn As MySqlConnection = Nothing) As List(Of promocion)
             Return ListaSQL(Of promocion)(conn, "SELECT * FROM promocion WHERE cliente_categoria_id>0 AND empresa_id=@p0 ORDER BY descripcion",

@@ -165,12 +165,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>The number of units or quantity on the note.</summary>
-        Public ReadOnly Property v_Cantidad As Decimal
-            Get
-                Return lst_RemitoLinea.Sum(Function(l) l.cantidad)
-            End Get
-        End Property
 #End Region
 
 #Region "Numeración"
