@@ -27,6 +27,18 @@ Namespace Global.modEntities
             Me.usuario_id = ClsVariablesSesion.Instancia.Usuario.id
             Me.EstadoFila = "N"
         End Sub
+
+        Private _Usuario As usuario
+        ''' <summary>The user of the entry (usuario_id follows it).</summary>
+        Public Property Usuario As usuario
+            Get
+                Return FilaRelacionada(_Usuario, usuario_id)
+            End Get
+            Set(ByVal value As usuario)
+                _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.id
+            End Set
+        End Property
     End Class
 
     Public Class log_categoria
