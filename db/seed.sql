@@ -431,3 +431,61 @@ INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden
  (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
 INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');
+-- Sales, their ledger and a pre-sale, as the invoice and pre-sale screens write them (ids taken
+-- as they come): today the admin invoices the first customer a fridge from the sales floor and
+-- the freight, paid in cash and in three current-account instalments; 150 days ago the
+-- salesperson invoiced the second customer 24 glasses and their fitting on two instalments, both
+-- overdue; three days ago the salesperson took the first customer's pre-sale of 12 glasses.
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
+ ('FACTURACION VENTA', 'Fc B 0001-00000001', NOW(), CURDATE(), '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000001', CURDATE(), CURDATE(), 1001, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000001');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 1, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1, 850000, 0, 21, 0, 0, '7790001000011', 'HELADERA CON FREEZER 300 L'),
+ (@fac, 0, 0, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1500, 0, 21, 0, 0, '', 'FLETE');
+UPDATE producto_stk SET vendido = 1 WHERE id = 4;
+INSERT INTO movimiento (fechahora, movimiento_estado_id, estado, producto_stk_id, deposito_id, usuario_id, factura_id, prefactura_id, remito_id, orden_linea_id, propio) VALUES
+ (NOW(), 4, '', 4, 1, 1, @fac, 0, 0, 0, 0);
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 1, 251500, 0, 0, NOW());
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 2, 600000, 0, 0, NOW());
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, CURDATE() + INTERVAL 30 DAY, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11110001, 1001, 1, 1, 251500, 0, CURDATE(), '0001-00000001', 1, 1, 1, 0, 0),
+ (@proc, 11410004, 1001, 1, 1, 200000, 0, CURDATE() + INTERVAL 30 DAY, '0001-00000001', 1, 3, 1, 0, 0),
+ (@proc, 11410004, 1001, 1, 1, 200000, 0, CURDATE() + INTERVAL 30 DAY + INTERVAL 1 MONTH, '0001-00000001', 2, 3, 1, 0, 0),
+ (@proc, 11410004, 1001, 1, 1, 200000, 0, CURDATE() + INTERVAL 30 DAY + INTERVAL 2 MONTH, '0001-00000001', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1001, 1, 1, 0, 702479.34, CURDATE(), '0001-00000001', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1001, 1, 1, 0, 147520.66, CURDATE(), '0001-00000001', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1001, 1, 1, 0, 1239.67, CURDATE(), '0001-00000001', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1001, 1, 1, 0, 260.33, CURDATE(), '0001-00000001', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
+ ('FACTURACION VENTA', 'Fc B 0001-00000002', NOW() - INTERVAL 150 DAY, CURDATE() - INTERVAL 150 DAY, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000002', CURDATE() - INTERVAL 150 DAY, CURDATE() - INTERVAL 150 DAY, 1002, 1, 1101, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000002');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 24, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@fac, 0, 0, 5, 0, 0, 0, 0, 0, 0, 1, 1, 5000, 0, 21, 0, 0, '', 'INSTALACION');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 2, 48200, 0, 0, NOW() - INTERVAL 150 DAY);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, CURDATE() - INTERVAL 120 DAY, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410004, 1002, 1, 1, 24100, 0, CURDATE() - INTERVAL 120 DAY, '0001-00000002', 1, 2, 1, 0, 0),
+ (@proc, 11410004, 1002, 1, 1, 24100, 0, CURDATE() - INTERVAL 120 DAY + INTERVAL 1 MONTH, '0001-00000002', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1002, 1, 1, 0, 35702.48, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1002, 1, 1, 0, 7497.52, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1002, 1, 1, 0, 4132.23, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1002, 1, 1, 0, 867.77, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0);
+INSERT INTO prefactura (nro_prefactura, tipo_factura, fecha, entidad_id, sucursal_id, usuario_id, usuario_registra_id, comunicacion_linea_id, factura_id, ticket_proforma, observaciones, baja, anulada, conciliado) VALUES
+ ('0001-00000001', 'VENTA', CURDATE() - INTERVAL 3 DAY, 1001, 1, 1101, 1, 1, 0, '', '', 0, 0, 1);
+SET @pre = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('prefactura', @pre, 'fechahora', DATE_FORMAT(NOW() - INTERVAL 3 DAY, '%Y-%m-%d %H:%i:%s'));
+INSERT INTO prefactura_linea (prefactura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, deposito_id, orden_entrega_linea_id, cantidad, precio, bonificacion, iva, suntuario, cod_bar, descripcion) VALUES
+ (@pre, 4, 0, 0, 0, 0, 1, 0, 12, 1800, 0, 21, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@pre, 0, 0, 4, 0, 0, 0, 0, 1, 1500, 0, 21, 0, '', 'FLETE');
+INSERT INTO prefactura_pago (prefactura_id, forma_pago_id, importe, anulado) VALUES (@pre, 2, 23100, 0);
+INSERT INTO prepago_ctacte (pago_id, cuotas, interes, vencimiento) VALUES (LAST_INSERT_ID(), 1, 0, CURDATE() + INTERVAL 27 DAY);

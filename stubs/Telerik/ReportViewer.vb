@@ -68,7 +68,12 @@ Namespace Telerik.ReportViewer.WinForms
             _contenido.BackColor = Color.White
             Controls.Add(_contenido)
             Controls.Add(_lblEstado)
-            _lblEstado.Text = _resources.NoPageToDisplay
+        End Sub
+
+        ''' <summary>Until a report is shown, the status line says there is none (in the texts the form set).</summary>
+        Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+            MyBase.OnLoad(e)
+            If _lblEstado.Text = "" Then _lblEstado.Text = _resources.NoPageToDisplay
         End Sub
 
         Public Property Report As IReportDocument
@@ -182,10 +187,10 @@ Namespace Telerik.ReportViewer.WinForms
                                    .Margin = New Padding(3, 3, 3, 3), .Visible = Not String.IsNullOrEmpty(t)}
         End Function
 
+        ''' <summary>A read-only grid of the rows (its row headers stay: without them Mono's grid can't scroll to its last columns).</summary>
         Private Function Grilla(ByVal tabla As DataTable) As DataGridView
             Return New DataGridView With {.ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
-                                          .RowHeadersVisible = False, .BackgroundColor = Color.White,
-                                          .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.AllCells,
+                                          .RowHeadersWidth = 20, .BackgroundColor = Color.White,
                                           .DataSource = tabla}
         End Function
 
@@ -203,6 +208,8 @@ Namespace Telerik.ReportViewer.WinForms
                                       col.DefaultCellStyle.Format = "d"
                                   End If
                               Next
+                              ' Sized once the cells hold their text (Mono's automatic sizing leaves the last columns out of the scroll range).
+                              dgv.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
                           End Sub
             ' The grid makes its columns when it binds, which may be once it is shown.
             AddHandler dgv.DataBindingComplete, Sub() formato()
@@ -217,6 +224,7 @@ Namespace Telerik.ReportViewer.WinForms
                     dgv.DefaultCellStyle.Font = New Font(Me.Font.FontFamily, tam)
                     dgv.ColumnHeadersDefaultCellStyle.Font = New Font(Me.Font.FontFamily, tam, FontStyle.Bold)
                     dgv.RowTemplate.Height = CInt(tam * 2) + 4
+                    dgv.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
                 ElseIf TypeOf c Is Label Then
                     Dim negrita = CStr(c.Tag) = "negrita"
                     c.Font = New Font(Me.Font.FontFamily, If(negrita, tam * 1.2F, tam), If(negrita, FontStyle.Bold, FontStyle.Regular))
