@@ -1,7 +1,5 @@
 ' Stand-in for Telerik Reporting's report types (Telerik.Reporting: Report, ReportBook). A report
 ' here is plain data: a title, a few heading lines and its rows; the viewer shows them as they are.
-Imports System.ComponentModel
-
 Namespace Telerik.Reporting
 
     ''' <summary>What the viewer accepts: a single report or a book of reports.</summary>
@@ -10,11 +8,10 @@ Namespace Telerik.Reporting
     End Interface
 
     ''' <summary>
-    ''' A report: the program's report classes inherit it and fill Title, Subtitle and DataSource
-    ''' (a DataTable, DataView or any list of objects) when they load their data.
+    ''' A report: the program's report classes inherit it and fill Title, Subtitle, DataSource (a
+    ''' DataTable) and Footer when they load their data.
     ''' </summary>
     Public Class Report
-        Inherits Component
         Implements IReportDocument
 
         ''' <summary>The heading shown above the rows.</summary>
@@ -38,7 +35,6 @@ Namespace Telerik.Reporting
 
     ''' <summary>Several reports shown one after the other.</summary>
     Public Class ReportBook
-        Inherits Component
         Implements IReportDocument
 
         Private ReadOnly _reports As New List(Of Report)

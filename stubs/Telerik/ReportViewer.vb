@@ -123,7 +123,7 @@ Namespace Telerik.ReportViewer.WinForms
                                                        .WrapContents = False, .AutoScroll = True}
                 If reports.Count <> 1 Then _contenido.Controls.Add(lista)
                 For Each r In reports
-                    Dim tabla = Processing.ReportProcessor.ProcessReport(r)
+                    Dim tabla = If(TryCast(r.DataSource, DataTable), New DataTable)
                     filas += tabla.Rows.Count
                     If reports.Count = 1 Then
                         MostrarUnico(r, tabla)
