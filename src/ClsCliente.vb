@@ -273,6 +273,8 @@ Public Class ClsCliente
                 Me.PersistirRelaciones()
                 Me.UpdateCuentas()
             End If
+            Me.UpdateMotivaciones()
+            Me.GuardarHobbieCliente()
             Dim imagenes = New ClsImagenFoto
             For Each foto In Me.Cliente.lstFoto
                 foto.entidad_id = Me.Cliente.entidad_id
@@ -430,6 +432,7 @@ Public Class ClsCliente
 
     Public Sub GuardarHobbieCliente()
         For Each hobb As cliente_hobbie In Me.Cliente.lst_ClienteHobbie
+            hobb.entidad_id = Me.Cliente.entidad_id
             If hobb.EstadoFila = "N" Then
                 hobb.Insert(Me.getConn, Me.gettrn)
             ElseIf hobb.EstadoFila = "D" Then

@@ -131,6 +131,8 @@ tareaId = ClsEnumerados.Instancia.lst_TareaCategoria.Find(Function(x) x.descripc
         descripcionCom.DefaultCellStyle.WrapMode = DataGridViewTriState.True
         dgvTareas.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.AllCells
         dgvTareas.DataSource = bgstarea
+        ' Mono's grid raises no DataBindingComplete when the binding source's list is replaced.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then dgvTareas_DataBindingComplete(dgvTareas, Nothing)
     End Sub
 
     Private Sub lklEstado_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lklFinalizada.LinkClicked, lklIniciada.LinkClicked, lklProcesando.LinkClicked, lklConflicto.LinkClicked

@@ -394,6 +394,7 @@ Partial Public Class FrmAsociado
         If cbxCategoria.Visible = True And Cls.Cliente.lst_ClienteClienteCat.Count Then
             cbxCategoria.SelectedValue = c.lst_ClienteClienteCat.First.cliente_categoria_id
         End If
+        CargarDatosCrediticios()
 
     End Sub
 

@@ -375,4 +375,36 @@ Partial Public Class FrmAsociado
         dgvProductos.DataSource = bgsIntoleranciaProductos
         bgsIntoleranciaProductos.ResetBindings(False)
     End Sub
+
+    ''' <summary>
+    ''' Shows the stored credit data in its page, the way the save reads it back: a tenure not in
+    ''' the list is "Otros" with its text (saved with a final period), and the commercial
+    ''' references, saved joined, go whole into the first box so that saving again keeps them.
+    ''' </summary>
+    Private Sub CargarDatosCrediticios()
+        If Cls.Cliente.entidad_id = 0 OrElse Not tabGeneral.TabPages.Contains(tabDatosComple) Then Exit Sub
+        Dim dc As dato_crediticio = Cls.Cliente.Dato_Crediticio
+        If dc.id = 0 Then Exit Sub
+        txtDomicilioDatosCrediticios.Text = dc.domicilio_propiedad
+        If dc.estado_propiedad <> "" AndAlso Not cbxEstadoPropiedad.Items.Contains(dc.estado_propiedad) AndAlso cbxEstadoPropiedad.Items.Contains("Otros") Then
+            cbxEstadoPropiedad.Text = "Otros"
+            txtOtrosCasos.Text = dc.estado_propiedad.TrimEnd("."c)
+        Else
+            cbxEstadoPropiedad.Text = dc.estado_propiedad
+        End If
+        cbxPagoPropiedad.Text = dc.pago_propiedad
+        If dc.habita_desde > DateTimePicker.MinimumDateTime Then dtpHabitaDesde.Value = dc.habita_desde
+        If dc.fecha_fin > DateTimePicker.MinimumDateTime Then dtpFechaFin.Value = dc.fecha_fin
+        txtPropietario.Text = dc.propietario
+        txtLugarTrabajo.Text = dc.lugar_trabajo
+        cbxRelacionLaboral.Text = dc.relacion_laboral
+        If dc.fecha_ingreso > DateTimePicker.MinimumDateTime Then dtpFechaIngreso.Value = dc.fecha_ingreso
+        txtJubiladoCaja.Text = dc.jubilado_caja
+        txtNroBeneficiario.Text = dc.nro_beneficiario
+        txtIngresosMensuales.Text = If(dc.ingresos = 0, "", dc.ingresos.ToString)
+        txtIngresosDemostrables.Text = If(dc.ingresos_demostrables = 0, "", dc.ingresos_demostrables.ToString)
+        txtOtrosIngresos.Text = If(dc.otros_ingresos = 0, "", dc.otros_ingresos.ToString)
+        txtObservacionesDatosLaborales.Text = dc.observaciones
+        txtCasa1.Text = dc.referenciascomerciales
+    End Sub
 End Class

@@ -35,7 +35,7 @@ Public Class FrmNotificaciones
             Cls.ArmarArbolRoles(trvRolesAsignados, True)
             Cls.ArmarArbolUsuarios(trvUsuariosAdignados, True)
 
-            MostrarHtml(ClsNotificaciones.MostrarNotificaciones(Cls.Notificacion))
+            modComunicacion.FrmNoticias.Mostrar(webMostrar, ClsNotificaciones.MostrarNotificaciones(Cls.Notificacion))
         End If
 
 
@@ -150,24 +150,26 @@ Public Class FrmNotificaciones
 
 #Region "Editor without a browser engine"
     ' Under Mono the WebBrowser has no engine (no Document): the notice is then edited as HTML
-    ' text in a plain box, and shown as its text, in place of the two browsers.
-    Private txtEditor As TextBox
-    Private txtMostrar As TextBox
+    ' text in a plain box laid over the editor (FrmNoticias.Mostrar shows it as its text).
+    Private _txtEditor As TextBox
 
     Private Function SinNavegador() As Boolean
         Return Type.GetType("Mono.Runtime") IsNot Nothing
     End Function
 
-    Private Function CajaTexto(ByVal panel As Control, ByVal soloLectura As Boolean) As TextBox
-        Dim t As New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Fill, .ReadOnly = soloLectura}
-        panel.Controls.Add(t)
-        t.BringToFront()
-        Return t
-    End Function
+    Private ReadOnly Property txtEditor As TextBox
+        Get
+            If _txtEditor Is Nothing Then
+                _txtEditor = New TextBox With {.Multiline = True, .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Fill}
+                webNuevo.Parent.Controls.Add(_txtEditor)
+                _txtEditor.BringToFront()
+            End If
+            Return _txtEditor
+        End Get
+    End Property
 
     Private Sub SetContenido(ByVal html As String)
         If SinNavegador() Then
-            If txtEditor Is Nothing Then txtEditor = CajaTexto(webNuevo.Parent, False)
             txtEditor.Text = html
         Else
             webNuevo.Document.InvokeScript("SetContent", {html})
@@ -176,20 +178,10 @@ Public Class FrmNotificaciones
 
     Private Function GetContenido() As Object
         If SinNavegador() Then
-            If txtEditor Is Nothing Then txtEditor = CajaTexto(webNuevo.Parent, False)
             Return txtEditor.Text
         End If
         Return webNuevo.Document.InvokeScript("GetContent")
     End Function
-
-    Private Sub MostrarHtml(ByVal html As String)
-        If SinNavegador() Then
-            If txtMostrar Is Nothing Then txtMostrar = CajaTexto(webMostrar.Parent, True)
-            txtMostrar.Text = System.Text.RegularExpressions.Regex.Replace(html.Replace("<br>", vbCrLf).Replace("</div>", vbCrLf), "<[^>]*>", "").Trim
-        Else
-            webMostrar.DocumentText = html
-        End If
-    End Sub
 #End Region
 
 End Class

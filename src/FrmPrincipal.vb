@@ -14,6 +14,12 @@ Public Class FrmPrincipal
         lblBase.Text = "Base: " & s.getConn.Database & "@" & s.getConn.DataSource
     End Sub
 
+    ''' <summary>The active notices of the session's user (to it or to one of its roles), in their own child window.</summary>
+    Private Sub FrmPrincipal_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        Dim html = ClsNotificaciones.MostrarNotificaciones()
+        If html <> "" Then ClsNotificaciones.MostrarFormularioNoticias(New modComunicacion.FrmNoticias(html), Me)
+    End Sub
+
     ''' <summary>The names of the reports that FrmReportes offers, one menu entry each.</summary>
     Private Shared ReadOnly Reportes As String() = {
         "BalanceSumasYSaldos", "LibroMayor", "LibroIvaVentaPtoVta", "ReporteUtilidadesVentas", "ReporteVentasPorRubro",

@@ -33,12 +33,14 @@ Namespace Global.modComunicacion
             Me.pnlFiltros.SuspendLayout()
             CType(Me.dgvTareas, System.ComponentModel.ISupportInitialize).BeginInit()
             Me.SuspendLayout()
-            Dim x = 8
-            For Each chk In {Me.chkIniciada, Me.chkProcesando, Me.chkConflicto, Me.chkFinalizada}
-                chk.Location = New System.Drawing.Point(x, 9)
-                chk.AutoSize = True
-                x += 100
-            Next
+            Me.chkIniciada.Location = New System.Drawing.Point(8, 9)
+            Me.chkIniciada.AutoSize = True
+            Me.chkProcesando.Location = New System.Drawing.Point(95, 9)
+            Me.chkProcesando.AutoSize = True
+            Me.chkConflicto.Location = New System.Drawing.Point(210, 9)
+            Me.chkConflicto.AutoSize = True
+            Me.chkFinalizada.Location = New System.Drawing.Point(310, 9)
+            Me.chkFinalizada.AutoSize = True
             Me.chkIniciada.Name = "chkIniciada"
             Me.chkIniciada.Text = "INICIADA"
             Me.chkIniciada.Checked = True

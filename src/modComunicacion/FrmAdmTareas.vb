@@ -42,6 +42,7 @@ Namespace Global.modComunicacion
                                                              End Function).ToList
             dgvTareas.DataSource = bgsTareas
             lblCantidad.Text = "#" & bgsTareas.Count
+            ColorearFilas()
         End Sub
 
         Private Sub Filtros_Changed(sender As Object, e As EventArgs) Handles chkIniciada.CheckedChanged, chkProcesando.CheckedChanged, chkConflicto.CheckedChanged, chkFinalizada.CheckedChanged
@@ -58,8 +59,11 @@ Namespace Global.modComunicacion
             Filtrar()
         End Sub
 
-        Private Sub dgvTareas_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgvTareas.DataBindingComplete
-            ' Unfinished tasks past their due date are shown red.
+        ''' <summary>
+        ''' Unfinished tasks past their due date are shown red. Called after each binding (Mono's grid
+        ''' raises no DataBindingComplete when the list of its binding source is replaced).
+        ''' </summary>
+        Private Sub ColorearFilas()
             For Each r As DataGridViewRow In dgvTareas.Rows
                 Dim t = DirectCast(r.DataBoundItem, tarea)
                 r.DefaultCellStyle.BackColor = If(t.estado <> "FINALIZADA" AndAlso t.fecha_hora_fin < ClsMain.FechaHora, Color.LightCoral, dgvTareas.DefaultCellStyle.BackColor)
@@ -80,8 +84,8 @@ Namespace Global.modComunicacion
         End Sub
 
         ''' <summary>
-        ''' Opens the customer hub (FrmGestionCliente, found by name in the program) of the
-        ''' selected task's entity as a sibling MDI window.
+        ''' Opens the customer hub (FrmGestionCliente) of the selected task's entity as a sibling MDI
+        ''' window.
         ''' </summary>
         Protected Overridable Sub btnGestionCliente_Click(sender As Object, e As EventArgs)
             Dim t = TareaActual()
@@ -90,9 +94,7 @@ Namespace Global.modComunicacion
             c.FillByEntidad(t.entidad_id, ClsVariablesSesion.Instancia.getConn)
             c.entidad_id = t.entidad_id
             c.Entidad = t.Entidad
-            Dim tipo = Me.GetType.Assembly.GetTypes.FirstOrDefault(Function(x) x.Name = "FrmGestionCliente" AndAlso GetType(Form).IsAssignableFrom(x))
-            If tipo Is Nothing Then Return
-            Dim frm = DirectCast(Activator.CreateInstance(tipo, c), Form)
+            Dim frm As New Global.base.FrmGestionCliente(c)
             frm.MdiParent = MdiParent
             frm.Show()
         End Sub
