@@ -1,5 +1,5 @@
 Namespace Global.modCompras
-    ''' <summary>The supplier's delivery notes (with their lines below), a tab of the supplier hub.</summary>
+    ''' <summary>The delivery notes from (or back to) the supplier, with their lines below: a tab of the supplier hub.</summary>
     Public Class FrmRemitosProveedor
         Inherits FrmPestaniaProveedor
 
@@ -20,18 +20,16 @@ Namespace Global.modCompras
         End Property
 
         Protected Overrides Sub ConfigurarColumnas()
-            AgregarColumna(dgvLista, "fecha", "Fecha", "d")
+            AgregarColumna(dgvLista, "fechahora", "Fecha", "d")
             AgregarColumna(dgvLista, "num_remito", "Número")
             AgregarColumna(dgvLista, "observaciones", "Observaciones")
             AgregarColumna(dgvDetalle, "descripcion", "Descripción")
             AgregarColumna(dgvDetalle, "cantidad", "Cantidad")
-            If Cfg.UtilizaRemitosValorizados = Cfg_RemitosProveedor.cfg_utilizaRemitosValorizados.True Then
-                AgregarColumna(dgvDetalle, "precio", "Precio", "C2")
-            End If
+            AgregarColumna(dgvDetalle, "cod_bar", "Código")
         End Sub
 
         Protected Overrides Function Cargar(ByVal desde As Date, ByVal hasta As Date) As Object
-            Return EntidadBase.ListaSQL(Of remito)(Nothing, "SELECT * FROM remito WHERE entidad_id=@p0 AND DATE(fecha) BETWEEN DATE(@p1) AND DATE(@p2) ORDER BY fecha DESC, id DESC",
+            Return EntidadBase.ListaSQL(Of remito)(Nothing, "SELECT * FROM remito WHERE (entidad_origen_id=@p0 OR entidad_destino_id=@p0) AND DATE(fechahora) BETWEEN DATE(@p1) AND DATE(@p2) ORDER BY fechahora DESC, id DESC",
                                                 modTesoreria.ClsPagosProveedores.EntidadDe(Proveedor), desde, hasta)
         End Function
 
