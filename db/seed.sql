@@ -91,7 +91,16 @@ INSERT INTO enumerado (lista, valor, orden) VALUES
   ('RELACION_LABORAL', 'Relación de dependencia', 1), ('RELACION_LABORAL', 'Autónomo', 2), ('RELACION_LABORAL', 'Jubilado', 3), ('RELACION_LABORAL', 'Pensionado', 4), ('RELACION_LABORAL', 'Desocupado', 5),
   ('COMISION_PERIODO', 'SEMANAL', 1), ('COMISION_PERIODO', 'MENSUAL', 2), ('COMISION_PERIODO', 'ANUAL', 3),
   ('POSNET', 'POSNET', 1), ('POSNET', 'LAPOS', 2);
-INSERT INTO impuesto (nombre, tipo, valor, cuenta_acobrar) VALUES ('IVA', 'DEBITO', 21, 0), ('IVA', 'CREDITO', 21, 0);
+INSERT INTO impuesto (nombre, tipo, valor, cuenta_id) VALUES ('IVA', 'DEBITO', 21, 21310001);
+-- The administrator is also a person (entidad 1, as a user's entity shares its id) and sells from
+-- the deposits of the branch; roles 10 to 13 let it sell to the customers of each category.
+INSERT INTO entidad (id, apellido, nombre, tipo_documento, iva) VALUES (1, 'Gómez', 'Ana', 'D.N.I.', 'CONSUMIDOR FINAL');
+UPDATE usuario SET entidad_id = 1 WHERE id = 1;
+INSERT INTO deposito_entidad (deposito_id, entidad_id, permiso) VALUES (1, 1, 3), (2, 1, 3);
+INSERT INTO rol (id, nombre) VALUES (10, 'VENTA CONSUMIDOR'), (11, 'VENTA ADM. PUBLICA'), (12, 'VENTA COMERCIO'), (13, 'VENTA MAYORISTA');
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('rol', 10, 'filtrar_categoria_cliente', '1'), ('rol', 11, 'filtrar_categoria_cliente', '2'),
+  ('rol', 12, 'filtrar_categoria_cliente', '3'), ('rol', 13, 'filtrar_categoria_cliente', '8');
+INSERT INTO usuario_rol (usuario_id, rol_id) VALUES (1, 10), (1, 11), (1, 12), (1, 13);
 
 -- clientes
 INSERT INTO pais (id, nombre) VALUES (1, 'Argentina'), (2, 'Paraguay');
@@ -115,9 +124,9 @@ INSERT INTO motivo (id, descripcion, padre_id) VALUES (1, 'PREFACTURA', 0), (2, 
 INSERT INTO tarea_categoria (id, descripcion) VALUES (1, 'REVERIFICAR PREFACTURA'), (2, 'LLAMADO');
 -- Customers and a supplier (entity ids from 1001; a customer's row takes its entity's id).
 INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
-  (1001, 'Fernández', 'María Laura', '27-28456789-3', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
-  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-7', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
-  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-1', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
+  (1001, 'Fernández', 'María Laura', '27-28456789-2', 'D.N.I.', 28456789, 'FEMENINO', 'CASADO/A', '1980-05-14', 'Av. Sarmiento 1250', 1, '', 'CONSUMIDOR FINAL', '', 0),
+  (1002, 'Benítez', 'Carlos Alberto', '20-25111222-4', 'D.N.I.', 25111222, 'MASCULINO', 'SOLTERO/A', '1976-09-02', 'Güemes 455', 2, '', 'CONSUMIDOR FINAL', '', 0),
+  (1003, 'Distribuidora Litoral', 'S.R.L.', '30-70999888-5', 'C.U.I.T.', 0, '', '', '1900-01-01', 'Ruta 11 km 1003', 1, '', 'RESPONSABLE INSCRIPTO', '', 0);
 INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
   (1001, 1001, 501, 150000, '2005-03-19', 0, '', 'Escuela 12', 1, 2, 2, 0, 1, 1, 1),
   (1002, 1002, 502, 80000, '1900-01-01', 0, '', '', 1, 3, 4, 0, 0, 1, 1);
@@ -126,8 +135,10 @@ INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario
   (1002, 'CELULAR', '362', '4667788', '', '8 - 12', '16 - 20'), (1003, 'TRABAJO', '362', '4430000', '', '8 - 12', '16 - 20');
 INSERT INTO mail (entidad_id, email, tipo) VALUES (1001, 'mlfernandez@example.com', 'PARTICULAR'), (1003, 'ventas@litoral.example.com', 'LABORAL');
 INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1001, 2), (1002, 1);
-INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-3', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
+INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES (1001, '2850590940090418135201', '27-28456789-2', 'Fernández María Laura', 'CAJA DE AHORRO', 'BANCO MACRO');
 INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (1, 1003, 'Distribuidora Litoral S.R.L.', 'P001', '001');
+-- The salesperson of the tesoreria rows (entity and user 1101) is also a supplier (salespeople are paid as suppliers).
+INSERT INTO proveedor (id, entidad_id, razon_social, legajo, codigo) VALUES (2, 1101, 'Paz Víctor Hugo', '29333444', '002');
 -- The agenda of the first customer, with tasks to verify its pre-invoices.
 INSERT INTO comunicacion (id, entidad_id, comunicacion_cat_id, comunicacion_estado_id, fecha_hora, sucursal_id, usuario_id) VALUES
   (1, 1001, 1, 1, NOW() - INTERVAL 3 DAY, 1, 1), (2, 1002, 2, 3, NOW() - INTERVAL 20 DAY, 1, 1);
@@ -194,10 +205,12 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('USA RETIRO POSTERIOR', '1', 'Para habilitar la opción de Retiro Posterior en una FC', 0, 0, 'VENTA'),
  ('ACEPTA MAS DE UNA FORMA DE PAGO', 'SI', 'Especifica si al momento de facturar el cliente se reciben mas de una forma de pago', 0, 0, 'VENTA'),
  ('URL_API', 'http://127.0.0.1:8085/ws_siut/1.0/rest/', 'Path de la api del SIUT', 0, 1, 'SISTEMA'),
- ('USUARIO_API', 'belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
+ ('USUARIO_API', 'api_belvitix', 'Usuario de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('CLAVE_API', 'api-belvitix', 'Clave de la api definido en el servidor en servidor_usuarios.ini', 0, 1, 'SISTEMA'),
  ('USUARIO_SIUT', 'belvitix', 'Nombre de usuario del Siut', 0, 0, 'SISTEMA'),
  ('CLAVE_SIUT', 'siut-belvitix', 'Clave del usuario del Siut', 0, 0, 'SISTEMA');
+INSERT INTO tarjeta (id, nombre, cuenta_id) VALUES (1, 'VISA', 11140001), (2, 'MASTERCARD', 11140001), (3, 'NARANJA', 11210029);
+INSERT INTO tarjeta_cobro (id, nombre, tarjeta_id) VALUES (1, 'POSNET VISA', 1), (2, 'POSNET MASTERCARD', 2), (3, 'NARANJA', 3);
 -- tesoreria
 -- The chart of accounts (ids are the account numbers). The current accounts of the customers
 -- and of the bank and card agreements hang from 11410000 (MADRE_CTAS_CTES).
@@ -287,6 +300,13 @@ INSERT INTO comision (id, descripcion, periodo, porcentaje) VALUES
 -- carries it back and ClsRendiciones recognises the agreement by it.
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('PRESENTACION_BCSA_DA', 'COMERCIOEJ', 'CODIGO DE PRESENTACION DEL ARCHIVO DEL BANCO DE CORRIENTES DEBITO AUTOMATICO', 0, 0, 'TESORERIA');
+-- The seeded branch is in Resistencia (new customers start there).
+UPDATE sucursal SET localidad_id=1 WHERE id=1 AND IFNULL(localidad_id,0)=0;
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('DEPOSITO RESERVADOS', '3', 'Identificador del depósito donde se colocan los productos de stock reservados por una orden de entrega', 1, 2, 'VENTA');
+UPDATE servicio SET aplicable = 'CLIENTE' WHERE id IN (1, 2, 3, 4, 5, 9);
+INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, observacion, conciliado, activo, aplicable) VALUES
+ (10, 'COMISION POR VENTAS', 'Comisiones de vendedores', 'FACTURA,COMISION', 0, 0, 52110002, '', 1, 1, 'PROVEEDOR');
 -- The bank and card agreements: a current-account payment form per agreement (on its agreement
 -- account), offered on invoices, and a conciliated point of sale per agreement whose adicional
 -- forma_pago names it (FrmConvenio lists these).
@@ -346,3 +366,68 @@ INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, o
  (44, 'COMISION VENTAS CHEQUE', 'Comisión por ventas con cheque', 'COMISION', 0, 0, 52110002, '4', 1, 1),
  (45, 'COMISION VENTAS CONVENIO NARANJA', 'Comisión por ventas con convenio Naranja', 'COMISION', 0, 0, 52110002, '10', 1, 1);
 INSERT INTO comision_forma_pago (comision_id, forma_pago_id) VALUES (1, 1), (3, 2), (2, 3), (1, 4), (3, 10);
+-- stock
+-- A second branch to send transfers to, the sectors and deposits of both, the movement reasons
+-- and price components the code names, the count errors, and a small catalogue: three products
+-- sold by unit with their units in stock and one kept by quantity, their prices, a wholesale
+-- price list, and two pending remitos of the branch (one to a customer, one to the other branch).
+INSERT IGNORE INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (2, 'Sucursal Norte', 2, 1, 0);
+INSERT INTO sector (id, nombre, tipo, sucursal_id) VALUES (1, 'SALON', 'VENTA', 1), (2, 'DEPOSITO', 'DEPOSITO', 1), (3, 'RESERVADOS', 'RESERVADO', 1), (4, 'SALON', 'VENTA', 2);
+INSERT INTO deposito (id, nombre, descripcion, sector_id, nro_deposito) VALUES
+ (1, 'SALON CENTRAL', 'Salón de ventas', 1, '1'), (2, 'DEPOSITO CENTRAL', 'Depósito de mercadería', 2, '2'),
+ (3, 'RESERVADOS', 'Productos reservados para entregar', 3, '3'), (4, 'SALON NORTE', 'Salón de la sucursal norte', 4, '4');
+INSERT INTO movimiento_estado (id, nombre, efecto) VALUES (1, 'INGRESO DESDE PROVEEDOR', 'INGRESO'), (2, 'REPOSICION EGRESO', 'EGRESO'), (3, 'REPOSICION INGRESO', 'INGRESO'),
+ (4, 'VENTA', 'EGRESO'), (5, 'RESERVADO', 'INGRESO'), (6, 'EGRESO', 'EGRESO'), (7, 'INGRESO', 'INGRESO');
+INSERT INTO tipo_producto_calculo (id, tipo, descripcion, orden) VALUES (1, 'PRECIO VENTA', 'Precio de venta al público', 1), (2, 'MAYORISTA', 'Precio mayorista', 2),
+ (3, 'IVA', 'Alícuota de IVA (%)', 3), (4, 'COSTO BRUTO', 'Costo de compra', 4), (5, 'UTILIDAD', 'Utilidad sobre el costo (%)', 5);
+INSERT INTO error_stock (id, descripcion) VALUES (1, 'FALTANTE'), (2, 'SOBRANTE'), (3, 'ERROR DE CARGA'), (4, 'UBICACION INCORRECTA');
+INSERT INTO marca (id, descripcion) VALUES (1, 'FRIOTEC'), (2, 'LAVAMAX'), (3, 'COCINEX');
+INSERT INTO rubro (id, descripcion, rubro_padre_id) VALUES (1, 'ELECTRODOMESTICOS', 0), (2, 'HELADERAS', 1), (3, 'LAVARROPAS', 1), (4, 'BAZAR', 0);
+INSERT INTO producto (id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, padre_producto_id, proveedor_id, es_producto_stk, es_combo, baja) VALUES
+ (1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 0, 1, 1, 0, '1900-01-01'),
+ (2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 0, 1, 1, 0, '1900-01-01'),
+ (3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 0, 1, 1, 0, '1900-01-01'),
+ (4, 'VASO DE VIDRIO 300 CC', 3, '7790001000042', 'CX-V300', '', 24, 0, 4, 0, 1, 0, 0, '1900-01-01');
+INSERT INTO producto_calculo (producto_id, tipo_producto_calculo_id, importe, empresa_id, moneda_id, fechahora) VALUES
+ (1, 1, 850000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 2, 780000, 1, 1, NOW() - INTERVAL 30 DAY), (1, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (2, 1, 620000, 1, 1, NOW() - INTERVAL 30 DAY), (2, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (3, 1, 95000, 1, 1, NOW() - INTERVAL 30 DAY), (3, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY),
+ (4, 1, 1800, 1, 1, NOW() - INTERVAL 30 DAY), (4, 3, 21, 1, 1, NOW() - INTERVAL 30 DAY);
+INSERT INTO producto_stk (id, producto_id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, proveedor_id, precio, costo, utilidad, vendido, cantidad, fecha_hora) VALUES
+ (1, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (2, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (3, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (4, 1, 'HELADERA CON FREEZER 300 L', 1, '7790001000011', 'FT-300', '', 2, 12, 2, 1, 702479.34, 500000, 40.5, 0, 1, NOW() - INTERVAL 20 DAY),
+ (5, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (6, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (7, 2, 'LAVARROPAS AUTOMATICO 8 KG', 2, '7790001000028', 'LM-8', '', 1, 12, 3, 1, 512396.69, 380000, 34.84, 0, 1, NOW() - INTERVAL 20 DAY),
+ (8, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (9, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY),
+ (10, 3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY);
+INSERT INTO movimiento (fechahora, movimiento_estado_id, estado, producto_stk_id, deposito_id, usuario_id, factura_id, prefactura_id, remito_id, orden_linea_id, propio) VALUES
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 1, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 2, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 3, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 4, 1, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 5, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 6, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 7, 1, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 8, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 9, 2, 1, 0, 0, 0, 0, 1), (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', 10, 2, 1, 0, 0, 0, 0, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 2, 120), (4, 1, 24);
+INSERT INTO promocion (id, descripcion, desde, hasta, empresa_id, cliente_categoria_id) VALUES (1, 'Mayorista', NULL, NULL, 1, 8), (2, 'Contado', NULL, NULL, 1, 0);
+INSERT INTO promocion_linea (promocion_id, producto_id, rubro_id, entidad_id, descripcion, tipo, descuento, tope, acumulativo, autorizar, orden) VALUES
+ (1, 2, 0, 0, 'LAVARROPAS AUTOMATICO 8 KG', 'IMPORTE', 40000, 0, 0, 0, 1), (2, 0, 0, 0, 'Descuento por pago contado', 'PORCENTAJE', 5, 0, 0, 0, 1),
+ (2, 0, 1, 0, 'Electrodomésticos 10 %', 'PORCENTAJE', 10, 0, 0, 1, 2);
+INSERT INTO remito (id, num_remito, fechahora, entregado, anulado, usuario_id, observaciones, sucursal_origen_id, sucursal_destino_id, entidad_origen_id, entidad_destino_id, cliente_sucursal_id, factura_id, pto_vta_id) VALUES
+ (1, '0001-00000101', NOW() - INTERVAL 2 DAY, '1900-01-01', 0, 1, 'Entrega a domicilio', 1, 0, 0, 1001, 0, 0, 0),
+ (2, '0001-00000102', NOW() - INTERVAL 1 DAY, '1900-01-01', 0, 1, 'Envío a Sucursal Norte', 1, 2, 0, 0, 0, 0, 0);
+INSERT INTO remito_linea (remito_id, producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, cantidad, descripcion, factura_linea_id) VALUES
+ (1, 0, 4, 2, 0, 6, 'VASO DE VIDRIO 300 CC (COCINEX)', 0), (2, 0, 4, 2, 4, 12, 'VASO DE VIDRIO 300 CC (COCINEX)', 0);
+INSERT INTO movimiento_cantidad (fechahora, movimiento_estado_id, producto_id, deposito_id, cantidad, usuario_id) VALUES
+ (NOW() - INTERVAL 2 DAY, 6, 4, 2, 6, 1), (NOW() - INTERVAL 1 DAY, 2, 4, 2, 12, 1), (NOW() - INTERVAL 1 DAY, 3, 4, 4, 12, 1);
+INSERT INTO producto_cantidad (producto_id, deposito_id, cantidad) VALUES (4, 4, 12);
+-- reportes
+-- The bank charges report (rptGastosBancarios) lists the ledger lines on the accounts of the expense kinds of GASTOS BANCARIOS.
+INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES (52110003, 'GASTOS BANCARIOS', 51000000, 1, 0, 0);
+INSERT INTO gasto_tipo (descripcion, pertenece, cuenta_id) VALUES ('COMISIONES Y GASTOS BANCARIOS', 'GASTOS BANCARIOS', 52110003);
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');

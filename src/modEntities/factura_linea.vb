@@ -41,10 +41,11 @@ Namespace Global.modEntities
         Private _Factura As factura
         Public Property Factura As factura
             Get
-                Return FilaRelacionada(_Factura, factura_id)
+                Return FilaVinculada(_Factura, factura_id)
             End Get
             Set(value As factura)
                 _Factura = value
+                If value IsNot Nothing Then factura_id = value.IdFila
             End Set
         End Property
 
@@ -52,60 +53,66 @@ Namespace Global.modEntities
         Public Property Producto As producto
             Get
                 Dim pid = If(producto_id = 0 AndAlso producto_stk_id > 0, Producto_stk.producto_id, producto_id)
-                Return FilaRelacionada(_Producto, pid)
+                Return FilaVinculada(_Producto, pid)
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
         Private _Producto_stk As producto_stk
         Public Property Producto_stk As producto_stk
             Get
-                Return FilaRelacionada(_Producto_stk, producto_stk_id)
+                Return FilaVinculada(_Producto_stk, producto_stk_id)
             End Get
             Set(value As producto_stk)
                 _Producto_stk = value
+                If value IsNot Nothing Then producto_stk_id = value.IdFila
             End Set
         End Property
 
         Private _Servicio As servicio
         Public Property Servicio As servicio
             Get
-                Return FilaRelacionada(_Servicio, servicio_id)
+                Return FilaVinculada(_Servicio, servicio_id)
             End Get
             Set(value As servicio)
                 _Servicio = value
+                If value IsNot Nothing Then servicio_id = value.IdFila
             End Set
         End Property
 
         Private _Orden As orden
         Public Property Orden As orden
             Get
-                Return FilaRelacionada(_Orden, orden_id)
+                Return FilaVinculada(_Orden, orden_id)
             End Get
             Set(value As orden)
                 _Orden = value
+                If value IsNot Nothing Then orden_id = value.IdFila
             End Set
         End Property
 
         Private _Promocion_linea As promocion_linea
         Public Property Promocion_linea As promocion_linea
             Get
-                Return FilaRelacionada(_Promocion_linea, promocion_linea_id)
+                Return FilaVinculada(_Promocion_linea, promocion_linea_id)
             End Get
             Set(value As promocion_linea)
                 _Promocion_linea = value
+                If value IsNot Nothing Then promocion_linea_id = value.IdFila
             End Set
         End Property
 
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaRelacionada(_Deposito, deposito_id)
+                Return FilaVinculada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
 
@@ -279,12 +286,13 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>The units not yet given back by credit notes (on lines linked by cred_deb).</summary>
+        ''' <summary>The units not yet given back by credit notes (their product lines linked by cred_deb).</summary>
         Public ReadOnly Property v_CantidadRemanente As Integer
             Get
                 If id = 0 Then Return CInt(cantidad)
                 Dim devuelto = EscalarSQL(Nothing, Nothing, "SELECT SUM(fl.cantidad) FROM cred_deb cd JOIN factura_linea fl ON fl.id=cd.cred_deb_linea_id " &
-                                          "JOIN factura f ON f.id=fl.factura_id WHERE cd.factura_linea_id=@p0 AND f.tipo_factura='NOTA DE CREDITO' AND f.anulado=0", id)
+                                          "JOIN factura f ON f.id=fl.factura_id WHERE cd.factura_linea_id=@p0 AND f.tipo_factura='NOTA DE CREDITO' AND f.anulado=0 " &
+                                          "AND (fl.producto_stk_id>0 OR fl.producto_id>0)", id)
                 Return CInt(cantidad - If(devuelto Is Nothing, 0D, CDec(devuelto)))
             End Get
         End Property

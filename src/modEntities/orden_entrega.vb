@@ -24,20 +24,22 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                Return FilaRelacionada(_Entidad, entidad_id)
+                Return FilaVinculada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value
+                If value IsNot Nothing Then entidad_id = value.IdFila
             End Set
         End Property
 
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                Return FilaRelacionada(_Usuario, usuario_id)
+                Return FilaVinculada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
                 _Usuario = value
+                If value IsNot Nothing Then usuario_id = value.IdFila
             End Set
         End Property
 

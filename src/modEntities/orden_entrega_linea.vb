@@ -21,40 +21,44 @@ Namespace Global.modEntities
         Private _Orden_entrega As orden_entrega
         Public Property Orden_entrega As orden_entrega
             Get
-                Return FilaRelacionada(_Orden_entrega, orden_entrega_id)
+                Return FilaVinculada(_Orden_entrega, orden_entrega_id)
             End Get
             Set(value As orden_entrega)
                 _Orden_entrega = value
+                If value IsNot Nothing Then orden_entrega_id = value.IdFila
             End Set
         End Property
 
         Private _Factura_linea As factura_linea
         Public Property Factura_linea As factura_linea
             Get
-                Return FilaRelacionada(_Factura_linea, factura_linea_id)
+                Return FilaVinculada(_Factura_linea, factura_linea_id)
             End Get
             Set(value As factura_linea)
                 _Factura_linea = value
+                If value IsNot Nothing Then factura_linea_id = value.IdFila
             End Set
         End Property
 
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                Return FilaRelacionada(_Producto, producto_id)
+                Return FilaVinculada(_Producto, producto_id)
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaRelacionada(_Deposito, deposito_id)
+                Return FilaVinculada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
 

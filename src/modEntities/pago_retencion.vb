@@ -12,10 +12,11 @@ Namespace Global.modEntities
         Private _Retencion As retencion
         Public Property Retencion As retencion
             Get
-                Return FilaRelacionada(_Retencion, retencion_id)
+                Return FilaVinculada(_Retencion, retencion_id)
             End Get
             Set(value As retencion)
                 _Retencion = value
+                If value IsNot Nothing Then retencion_id = value.IdFila
             End Set
         End Property
     End Class

@@ -15,20 +15,22 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                Return FilaRelacionada(_Producto, producto_id)
+                Return FilaVinculada(_Producto, producto_id)
             End Get
             Set(value As producto)
                 _Producto = value
+                If value IsNot Nothing Then producto_id = value.IdFila
             End Set
         End Property
 
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaRelacionada(_Deposito, deposito_id)
+                Return FilaVinculada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value
+                If value IsNot Nothing Then deposito_id = value.IdFila
             End Set
         End Property
     End Class

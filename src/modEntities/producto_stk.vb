@@ -31,6 +31,7 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
+                If _Producto IsNot Nothing AndAlso producto_id = 0 Then Return _Producto
                 Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)
@@ -42,6 +43,7 @@ Namespace Global.modEntities
         Private _Marca As marca
         Public Property Marca As marca
             Get
+                If _Marca IsNot Nothing AndAlso marca_id = 0 Then Return _Marca
                 Return FilaRelacionada(_Marca, marca_id)
             End Get
             Set(value As marca)
@@ -60,6 +62,7 @@ Namespace Global.modEntities
         Private _Proveedor As proveedor
         Public Property Proveedor As proveedor
             Get
+                If _Proveedor IsNot Nothing AndAlso proveedor_id = 0 Then Return _Proveedor
                 Return FilaRelacionada(_Proveedor, proveedor_id)
             End Get
             Set(value As proveedor)
@@ -248,11 +251,6 @@ Namespace Global.modEntities
             End Get
         End Property
 #End Region
-
-        ''' <summary>A unit stands for its product where a product is expected.</summary>
-        Public Shared Narrowing Operator CType(ByVal ps As producto_stk) As producto
-            Return If(ps Is Nothing, Nothing, ps.Producto)
-        End Operator
 
 #Region "Búsquedas"
         Private Const SQL_UNIDAD As String = "SELECT ps.*, IF(sa.producto_stk_id IS NULL, 0, 1) AS cantidad FROM producto_stk ps LEFT JOIN stock_actual sa ON sa.producto_stk_id=ps.id "
