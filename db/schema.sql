@@ -62,7 +62,7 @@ CREATE TABLE comunicacion_linea (id INT AUTO_INCREMENT PRIMARY KEY, comunicacion
 CREATE TABLE tarea (id INT AUTO_INCREMENT PRIMARY KEY, entidad_id INT, comunicacion_linea_id INT, tarea_categoria_id INT, descripcion TEXT, estado VARCHAR(255), fecha_hora DATETIME, fecha_hora_fin DATETIME, fecha_hora_tarea DATETIME, telefono_contacto TEXT, usuario_id_registro INT, usuario_id_responsable INT, KEY (entidad_id), KEY (comunicacion_linea_id), KEY (tarea_categoria_id));
 CREATE TABLE tarea_categoria (id INT AUTO_INCREMENT PRIMARY KEY, descripcion TEXT);
 CREATE TABLE tarea_tarea_finalizacion (id INT AUTO_INCREMENT PRIMARY KEY, tarea_id INT, usuario_id INT, fecha_hora DATETIME, observacion TEXT, KEY (tarea_id), KEY (usuario_id));
-CREATE TABLE notificacion (id INT AUTO_INCREMENT PRIMARY KEY, mensaje TEXT, fecha_inicio DATETIME, fecha_fin DATETIME, usuario_id INT, KEY (usuario_id));
+CREATE TABLE notificacion (id INT AUTO_INCREMENT PRIMARY KEY, mensaje TEXT, fecha_inicio DATETIME, fecha_fin DATETIME);
 CREATE TABLE notificacion_receptor (id INT AUTO_INCREMENT PRIMARY KEY, notificacion_id INT, usuario_id INT, rol_id INT, KEY (notificacion_id), KEY (usuario_id), KEY (rol_id));
 CREATE TABLE cliente_categoria_forma_pago (id INT AUTO_INCREMENT PRIMARY KEY, cliente_categoria_id INT, forma_pago_id INT, KEY (cliente_categoria_id));
 -- tesoreria

@@ -95,6 +95,7 @@ Namespace Global.modComunicacion
             Me.colDescripcion.DataPropertyName = "descripcion"
             Me.colDescripcion.HeaderText = "Descripción"
             Me.colDescripcion.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
+            Me.colDescripcion.MinimumWidth = 250
             Me.colDescripcion.DefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.True
             Me.colTelefono.DataPropertyName = "telefono_contacto"
             Me.colTelefono.HeaderText = "Teléfono"

@@ -12,7 +12,6 @@ Namespace Global.modEntities
         Public Property mensaje As String = ""
         Public Property fecha_inicio As Date = ClsMain.FechaHoy
         Public Property fecha_fin As Date = New Date(1900, 1, 1)
-        Public Property usuario_id As Integer
 
         Public ReadOnly Property v_FechaFin As String
             Get
