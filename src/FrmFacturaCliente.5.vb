@@ -125,6 +125,7 @@ Partial Public Class FrmFacturaCliente
     End Sub
 
     Private Sub dgvLineas_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgvLineas.DataBindingComplete
+        If dgvLineas.RowCount > 0 Then dgvLineas_RowsAdded(sender, Nothing) ' Mono raises no RowsAdded for bound rows
         If Cls.Factura.tipo_factura = "NOTA DE CREDITO" Then
             ' Credit note payments are rebuilt from the credit only when there is no prefactura.
             If Cls.Factura.prefactura_id = 0 Then

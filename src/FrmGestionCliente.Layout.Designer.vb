@@ -845,11 +845,12 @@ Partial Class FrmGestionCliente
         '
         'colRemito
         '
-        Me.colRemito.DataPropertyName = "v_NroRemito"
+        Me.colRemito.DataPropertyName = ""
         Me.colRemito.HeaderText = "Remito"
         Me.colRemito.ReadOnly = True
         Me.colRemito.Width = 100
         Me.colRemito.Name = "colRemito"
+        Me.colRemito.Visible = False
         '
         'totalDataGridView
         '
@@ -880,11 +881,12 @@ Partial Class FrmGestionCliente
         '
         'colCuotas
         '
-        Me.colCuotas.DataPropertyName = "v_Cuotas"
+        Me.colCuotas.DataPropertyName = ""
         Me.colCuotas.HeaderText = "Cuotas"
         Me.colCuotas.ReadOnly = True
         Me.colCuotas.Width = 50
         Me.colCuotas.Name = "colCuotas"
+        Me.colCuotas.Visible = False
         '
         'colCuotaImporte
         '
@@ -910,29 +912,32 @@ Partial Class FrmGestionCliente
         '
         'colFechaUltCobro
         '
-        Me.colFechaUltCobro.DataPropertyName = "v_FechaUltimoCobro"
+        Me.colFechaUltCobro.DataPropertyName = ""
         DataGridViewCellStyle5.Format = "d"
         Me.colFechaUltCobro.DefaultCellStyle = DataGridViewCellStyle5
         Me.colFechaUltCobro.HeaderText = "Último Cobro"
         Me.colFechaUltCobro.ReadOnly = True
         Me.colFechaUltCobro.Width = 80
         Me.colFechaUltCobro.Name = "colFechaUltCobro"
+        Me.colFechaUltCobro.Visible = False
         '
         'colUltLiq
         '
-        Me.colUltLiq.DataPropertyName = "v_UltimaLiquidacion"
+        Me.colUltLiq.DataPropertyName = ""
         Me.colUltLiq.HeaderText = "Última Liquidación"
         Me.colUltLiq.ReadOnly = True
         Me.colUltLiq.Width = 90
         Me.colUltLiq.Name = "colUltLiq"
+        Me.colUltLiq.Visible = False
         '
         'colFacRendiRpta
         '
-        Me.colFacRendiRpta.DataPropertyName = "v_RespuestaRendicion"
+        Me.colFacRendiRpta.DataPropertyName = ""
         Me.colFacRendiRpta.HeaderText = "Respuesta Rendición"
         Me.colFacRendiRpta.ReadOnly = True
         Me.colFacRendiRpta.Width = 120
         Me.colFacRendiRpta.Name = "colFacRendiRpta"
+        Me.colFacRendiRpta.Visible = False
         '
         'colLegajo
         '
@@ -976,11 +981,12 @@ Partial Class FrmGestionCliente
         '
         'colAdicionales
         '
-        Me.colAdicionales.DataPropertyName = "v_Adicionales"
+        Me.colAdicionales.DataPropertyName = ""
         Me.colAdicionales.HeaderText = "Adicionales"
         Me.colAdicionales.ReadOnly = True
         Me.colAdicionales.Width = 200
         Me.colAdicionales.Name = "colAdicionales"
+        Me.colAdicionales.Visible = False
         '
         'gbxLineasCompras
         '
@@ -1223,11 +1229,12 @@ Partial Class FrmGestionCliente
         '
         'colSucursal
         '
-        Me.colSucursal.DataPropertyName = "SucursalNombre"
+        Me.colSucursal.DataPropertyName = ""
         Me.colSucursal.HeaderText = "Sucursal"
         Me.colSucursal.ReadOnly = True
         Me.colSucursal.Width = 110
         Me.colSucursal.Name = "colSucursal"
+        Me.colSucursal.Visible = False
         '
         'ColTotal
         '
@@ -1242,19 +1249,21 @@ Partial Class FrmGestionCliente
         '
         'colRegistro
         '
-        Me.colRegistro.DataPropertyName = "vUsuarioFechaRegistra"
+        Me.colRegistro.DataPropertyName = ""
         Me.colRegistro.HeaderText = "Registró"
         Me.colRegistro.ReadOnly = True
         Me.colRegistro.Width = 150
         Me.colRegistro.Name = "colRegistro"
+        Me.colRegistro.Visible = False
         '
         'colPrefModificaciones
         '
-        Me.colPrefModificaciones.DataPropertyName = "vModificacionesUsuarioFecha"
+        Me.colPrefModificaciones.DataPropertyName = ""
         Me.colPrefModificaciones.HeaderText = "Modificaciones"
         Me.colPrefModificaciones.ReadOnly = True
         Me.colPrefModificaciones.Width = 150
         Me.colPrefModificaciones.Name = "colPrefModificaciones"
+        Me.colPrefModificaciones.Visible = False
         '
         'colPagoPrefactura
         '
@@ -1266,11 +1275,12 @@ Partial Class FrmGestionCliente
         '
         'colTarea
         '
-        Me.colTarea.DataPropertyName = "v_Tarea"
+        Me.colTarea.DataPropertyName = ""
         Me.colTarea.HeaderText = "Tarea"
         Me.colTarea.ReadOnly = True
         Me.colTarea.Width = 120
         Me.colTarea.Name = "colTarea"
+        Me.colTarea.Visible = False
         '
         'ColConciliado
         '
@@ -1290,11 +1300,12 @@ Partial Class FrmGestionCliente
         '
         'colRemitoImpreso
         '
-        Me.colRemitoImpreso.DataPropertyName = "v_RemitoImpreso"
+        Me.colRemitoImpreso.DataPropertyName = ""
         Me.colRemitoImpreso.HeaderText = "Remito Impreso"
         Me.colRemitoImpreso.ReadOnly = True
         Me.colRemitoImpreso.Width = 100
         Me.colRemitoImpreso.Name = "colRemitoImpreso"
+        Me.colRemitoImpreso.Visible = False
         '
         'gbxPrefacturaLinea
         '
@@ -2016,11 +2027,12 @@ Partial Class FrmGestionCliente
         '
         'DataGridViewTextBoxColumn19
         '
-        Me.DataGridViewTextBoxColumn19.DataPropertyName = "SucursalNombre"
+        Me.DataGridViewTextBoxColumn19.DataPropertyName = ""
         Me.DataGridViewTextBoxColumn19.HeaderText = "Sucursal"
         Me.DataGridViewTextBoxColumn19.ReadOnly = True
         Me.DataGridViewTextBoxColumn19.Width = 120
         Me.DataGridViewTextBoxColumn19.Name = "DataGridViewTextBoxColumn19"
+        Me.DataGridViewTextBoxColumn19.Visible = False
         '
         'DataGridViewTextBoxColumn21
         '
@@ -2035,19 +2047,21 @@ Partial Class FrmGestionCliente
         '
         'DataGridViewTextBoxColumn20
         '
-        Me.DataGridViewTextBoxColumn20.DataPropertyName = "UsuarioNombre"
+        Me.DataGridViewTextBoxColumn20.DataPropertyName = ""
         Me.DataGridViewTextBoxColumn20.HeaderText = "Usuario"
         Me.DataGridViewTextBoxColumn20.ReadOnly = True
         Me.DataGridViewTextBoxColumn20.Width = 130
         Me.DataGridViewTextBoxColumn20.Name = "DataGridViewTextBoxColumn20"
+        Me.DataGridViewTextBoxColumn20.Visible = False
         '
         'colCobrador
         '
-        Me.colCobrador.DataPropertyName = "v_Cobrador"
+        Me.colCobrador.DataPropertyName = ""
         Me.colCobrador.HeaderText = "Cobrador"
         Me.colCobrador.ReadOnly = True
         Me.colCobrador.Width = 130
         Me.colCobrador.Name = "colCobrador"
+        Me.colCobrador.Visible = False
         '
         'DataGridViewTextBoxColumn23
         '
@@ -2389,15 +2403,16 @@ Partial Class FrmGestionCliente
         '
         'Inicia
         '
-        Me.Inicia.DataPropertyName = "v_Inicia"
+        Me.Inicia.DataPropertyName = ""
         Me.Inicia.HeaderText = "Inicia"
         Me.Inicia.ReadOnly = True
         Me.Inicia.Width = 90
         Me.Inicia.Name = "Inicia"
+        Me.Inicia.Visible = False
         '
         'Categoria
         '
-        Me.Categoria.DataPropertyName = "v_Categoria"
+        Me.Categoria.DataPropertyName = "vCategoria"
         Me.Categoria.HeaderText = "Categoría"
         Me.Categoria.ReadOnly = True
         Me.Categoria.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.Fill
@@ -2405,7 +2420,7 @@ Partial Class FrmGestionCliente
         '
         'Estado
         '
-        Me.Estado.DataPropertyName = "v_Estado"
+        Me.Estado.DataPropertyName = "vEstado"
         Me.Estado.HeaderText = "Estado"
         Me.Estado.ReadOnly = True
         Me.Estado.Width = 90

@@ -379,6 +379,13 @@ Namespace Global.modEntities
                 Return Usuario.ApeyNom
             End Get
         End Property
+
+        ''' <summary>The branch's name, for the hub's invoice grid (its column is named after it).</summary>
+        Public ReadOnly Property SucursalNombre As String
+            Get
+                Return Sucursal.nombre
+            End Get
+        End Property
 #End Region
 
 #Region "Numeración"
