@@ -367,7 +367,8 @@ Namespace Global.modFunciones
                         Dim v = fila.Cells(columnas(c).Index).Value
                         If v Is Nothing OrElse v Is DBNull.Value Then Continue For
                         If TypeOf v Is Date Then
-                            hoja.Cell(f, c + 1).SetValue(CDate(v))
+                            ' A date before 1900 (an unset one) can't be an Excel date: the cell stays empty.
+                            If CDate(v).Year >= 1900 Then hoja.Cell(f, c + 1).SetValue(CDate(v))
                         ElseIf TypeOf v Is Boolean OrElse Not (TypeOf v Is String OrElse TypeOf v Is Char) AndAlso IsNumeric(v) Then
                             hoja.Cell(f, c + 1).Value = v
                         Else

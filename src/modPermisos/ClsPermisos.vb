@@ -36,15 +36,12 @@ Namespace Global.modPermisos
             Return EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, frm.GetType.Name, False, "", "Abrir la ventana " & frm.GetType.Name)
         End Function
 
-        ''' <summary>The program's main window (the MDI container), if it is open.</summary>
-        Public Shared Function VentanaPrincipal() As Form
-            Return Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.IsMdiContainer)
-        End Function
-
         ''' <summary>
-        ''' Readies a form to be opened: styles it and, unless it is to be shown modal, makes it a
-        ''' child of the main window. When the session's user may not open it, says so and the form
-        ''' closes as soon as it is shown (ShowDialog returns Cancel).
+        ''' Readies a form to be opened: styles it. When the session's user may not open it, says so
+        ''' and the form closes as soon as it is shown (ShowDialog returns Cancel). The form stays
+        ''' top level, modal or not: the callers that show it as a child of the main window set
+        ''' MdiParent themselves and the others clear it before ShowDialog, which under Mono would
+        ''' leave the MDI manager's handlers on the form and make the dialog fail when it moves.
         ''' </summary>
         Public Shared Function loadForm(ByVal frm As Form, Optional ByVal modal As Boolean = False) As Form
             If Not getPermisoForm(frm) Then
@@ -56,14 +53,10 @@ Namespace Global.modPermisos
                 Return frm
             End If
             modEstilos.ClsEstilo.AplicarEstilo(frm, ClsVariablesSesion.Instancia)
-            If Not modal Then
-                Dim principal = VentanaPrincipal()
-                If principal IsNot Nothing AndAlso principal IsNot frm Then frm.MdiParent = principal
-            End If
             Return frm
         End Function
 
-        ''' <summary>loadForm for a form that opens as a child of the main window.</summary>
+        ''' <summary>loadForm for a form that the caller opens as a child of the main window.</summary>
         Public Shared Function loadMForm(ByVal frm As Form) As Form
             Return loadForm(frm, False)
         End Function
