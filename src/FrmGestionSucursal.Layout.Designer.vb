@@ -712,6 +712,7 @@ Partial Class FrmGestionSucursal
         '
         Me.colRepLCant.DataPropertyName = "cantidad"
         Me.colRepLCant.HeaderText = "Cant."
+        Me.colRepLCant.DefaultCellStyle.Format = "0.##"
         Me.colRepLCant.ReadOnly = True
         Me.colRepLCant.Width = 60
         Me.colRepLCant.Name = "colRepLCant"
@@ -792,6 +793,7 @@ Partial Class FrmGestionSucursal
         '
         Me.DataGridViewTextBoxColumn19.DataPropertyName = "cantidad"
         Me.DataGridViewTextBoxColumn19.HeaderText = "Cant."
+        Me.DataGridViewTextBoxColumn19.DefaultCellStyle.Format = "0.##"
         Me.DataGridViewTextBoxColumn19.ReadOnly = True
         Me.DataGridViewTextBoxColumn19.Width = 60
         Me.DataGridViewTextBoxColumn19.Name = "DataGridViewTextBoxColumn19"
@@ -1020,7 +1022,7 @@ Partial Class FrmGestionSucursal
         '
         'lblResultadoVentas
         '
-        Me.lblResultadoVentas.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lblResultadoVentas.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.lblResultadoVentas.BackColor = System.Drawing.SystemColors.Info
         Me.lblResultadoVentas.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblResultadoVentas.Location = New System.Drawing.Point(20, 60)
@@ -1044,6 +1046,9 @@ Partial Class FrmGestionSucursal
         '
         'dgvFacturasVenta
         '
+        ' The invoices' binding source knows its item type from the start, so the grid reads the
+        ' invoice properties (under Mono a grid bound to an untyped source shows its rows empty).
+        Me.bgsFactura.DataSource = GetType(modEntities.factura)
         Me.dgvFacturasVenta.AllowUserToAddRows = False
         Me.dgvFacturasVenta.AllowUserToDeleteRows = False
         Me.dgvFacturasVenta.AllowUserToResizeRows = False
@@ -1077,7 +1082,7 @@ Partial Class FrmGestionSucursal
         '
         'DataGridViewTextBoxColumn4
         '
-        Me.DataGridViewTextBoxColumn4.DataPropertyName = "v_PrefijoNro"
+        Me.DataGridViewTextBoxColumn4.DataPropertyName = "v_PrefijoTipoNro"
         Me.DataGridViewTextBoxColumn4.HeaderText = "Número"
         Me.DataGridViewTextBoxColumn4.ReadOnly = True
         Me.DataGridViewTextBoxColumn4.Width = 110
@@ -1085,7 +1090,7 @@ Partial Class FrmGestionSucursal
         '
         'colClienteVenta
         '
-        Me.colClienteVenta.DataPropertyName = "v_ClienteAyN"
+        Me.colClienteVenta.DataPropertyName = "AyNentidad"
         Me.colClienteVenta.HeaderText = "Cliente"
         Me.colClienteVenta.ReadOnly = True
         Me.colClienteVenta.Width = 200
@@ -1726,6 +1731,7 @@ Partial Class FrmGestionSucursal
         '
         Me.colRemLCant.DataPropertyName = "cantidad"
         Me.colRemLCant.HeaderText = "Cant."
+        Me.colRemLCant.DefaultCellStyle.Format = "0.##"
         Me.colRemLCant.ReadOnly = True
         Me.colRemLCant.Width = 60
         Me.colRemLCant.Name = "colRemLCant"
@@ -1822,6 +1828,7 @@ Partial Class FrmGestionSucursal
         '
         Me.DataGridViewTextBoxColumn29.DataPropertyName = "cantidad"
         Me.DataGridViewTextBoxColumn29.HeaderText = "Cant."
+        Me.DataGridViewTextBoxColumn29.DefaultCellStyle.Format = "0.##"
         Me.DataGridViewTextBoxColumn29.ReadOnly = True
         Me.DataGridViewTextBoxColumn29.Width = 60
         Me.DataGridViewTextBoxColumn29.Name = "DataGridViewTextBoxColumn29"
