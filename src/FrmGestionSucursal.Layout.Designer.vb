@@ -2115,7 +2115,7 @@ Partial Class FrmGestionSucursal
         Me.dgvHojaRuta.RowHeadersVisible = False
         Me.dgvHojaRuta.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgvHojaRuta.TabIndex = 189
-        Me.dgvHojaRuta.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colHRSeleccionada, Me.DataGridViewTbxColFecha, Me.DataGridViewTextBoxColumn12, Me.colVehiculo, Me.DataGridViewTextBoxColumn15, Me.colHrEstado, Me.usuarioHojaRutaCol})
+        Me.dgvHojaRuta.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colHRSeleccionada, Me.DataGridViewTbxColFecha, Me.DataGridViewTextBoxColumn12, Me.colVehiculo, Me.DataGridViewTextBoxColumn15, Me.usuarioHojaRutaCol})
         Me.dgvHojaRuta.Name = "dgvHojaRuta"
         '
         'colHRSeleccionada
@@ -2146,7 +2146,7 @@ Partial Class FrmGestionSucursal
         '
         'colVehiculo
         '
-        Me.colVehiculo.DataPropertyName = "v_Vehiculo"
+        Me.colVehiculo.DataPropertyName = "vehiculo"
         Me.colVehiculo.HeaderText = "Vehículo"
         Me.colVehiculo.ReadOnly = True
         Me.colVehiculo.Width = 140
@@ -2154,15 +2154,15 @@ Partial Class FrmGestionSucursal
         '
         'DataGridViewTextBoxColumn15
         '
-        Me.DataGridViewTextBoxColumn15.DataPropertyName = "v_Chofer"
+        Me.DataGridViewTextBoxColumn15.DataPropertyName = "chofer"
         Me.DataGridViewTextBoxColumn15.HeaderText = "Chofer"
         Me.DataGridViewTextBoxColumn15.ReadOnly = True
         Me.DataGridViewTextBoxColumn15.Width = 140
         Me.DataGridViewTextBoxColumn15.Name = "DataGridViewTextBoxColumn15"
         '
-        'colHrEstado
+        'colHrEstado (no value of the sheet shows its state as a picture: the column stays out of the grid;
+        ' the code only toggles its Visible)
         '
-        Me.colHrEstado.DataPropertyName = "v_ImagenEstado"
         Me.colHrEstado.HeaderText = "Estado"
         Me.colHrEstado.ReadOnly = True
         Me.colHrEstado.Width = 50

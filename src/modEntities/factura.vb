@@ -379,6 +379,31 @@ Namespace Global.modEntities
                 Return Usuario.ApeyNom
             End Get
         End Property
+
+        ''' <summary>The branch the voucher was made in (the Sucursal column of the voucher grids).</summary>
+        Public ReadOnly Property SucursalNombre As String
+            Get
+                Return Sucursal.nombre
+            End Get
+        End Property
+
+        ''' <summary>The instalments of the first current-account payment, as v_CuotaImporte (0 without one).</summary>
+        Public ReadOnly Property v_Cuotas As Integer
+            Get
+                Dim p = lst_Pago.Find(Function(x) x.Forma_pago.tipo = "CTA CTE")
+                If p Is Nothing Then Return 0
+                Return Math.Max(1, p.PagoCtaCte.cuotas)
+            End Get
+        End Property
+
+        ''' <summary>When the last collection of its instalments was made (Nothing, an empty cell, when none was).</summary>
+        Public ReadOnly Property v_FechaUltimoCobro As Date?
+            Get
+                Dim cobros = CuotasCtaCte.Where(Function(ld) ld.haber > 0).ToList
+                If cobros.Count = 0 Then Return Nothing
+                Return cobros.Max(Function(ld) ld.Proceso.fecha_operacion)
+            End Get
+        End Property
 #End Region
 
 #Region "Numeración"

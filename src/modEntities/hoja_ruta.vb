@@ -34,18 +34,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Public ReadOnly Property v_Vehiculo As String
-            Get
-                Return vehiculo
-            End Get
-        End Property
-
-        Public ReadOnly Property v_Chofer As String
-            Get
-                Return chofer
-            End Get
-        End Property
-
         Public ReadOnly Property v_Usuario As String
             Get
                 Dim u = ListaSQL(Of usuario)(Nothing, "SELECT * FROM usuario WHERE id=@p0", usuario_id).FirstOrDefault
