@@ -1,7 +1,7 @@
 -- The rows that the start and the screens need to run.
 SET NAMES utf8mb4;
 
-INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Distribuidora del Norte S.A.', '30-71234567-9', 'DISNOR', 'RESPONSABLE INSCRIPTO');
+INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Distribuidora del Norte S.A.', '30-71234567-1', 'DISNOR', 'RESPONSABLE INSCRIPTO');
 INSERT INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (1, 'Casa Central', 1, 1, 0);
 INSERT INTO rol (id, nombre) VALUES (1, 'ADMINISTRADOR');
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1, 'admin', 'Ana', 'Gómez', 0, 1);
@@ -354,7 +354,7 @@ INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
 -- the commissions find the salesperson's invoices by the entity) and the commission services: one per customer payment
 -- form (observacion = the payment form's id), debited to the salespeople's commissions account.
 INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
- (1101, 'Paz', 'Víctor Hugo', '20-29333444-5', 'D.N.I.', 29333444, 'MASCULINO', 'CASADO/A', '1982-02-10', 'Belgrano 820', 1, '', 'MONOTRIBUTO', '', 0);
+ (1101, 'Paz', 'Víctor Hugo', '20-29333444-8', 'D.N.I.', 29333444, 'MASCULINO', 'CASADO/A', '1982-02-10', 'Belgrano 820', 1, '', 'MONOTRIBUTO', '', 0);
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1101, 'vpaz', 'Víctor Hugo', 'Paz', 1101, 0);
 UPDATE usuario SET clave = SHA2('vpaz', 256), activo = 1 WHERE id = 1101;
 INSERT INTO usuario_sucursal (usuario_id, sucursal_id) VALUES (1101, 1);
