@@ -1,5 +1,6 @@
 Imports System.Reflection
 Imports base
+Imports base.Tests.Pantalla
 
 ''' <summary>
 ''' Answers the modal dialogs a screen opens while a test drives it, as a user would: a timer
@@ -53,10 +54,10 @@ Friend Class Dialogos
 End Class
 
 ''' <summary>Reaches the private members of a screen as its own handlers do.</summary>
-Friend Module Pantalla
+Friend NotInheritable Class Pantalla
     Private Const Flags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.FlattenHierarchy
 
-    Function Campo(obj As Object, nombre As String) As Object
+    Shared Function Campo(obj As Object, nombre As String) As Object
         Dim t = obj.GetType
         While t IsNot Nothing
             Dim f = t.GetField(nombre, Flags)
@@ -66,7 +67,7 @@ Friend Module Pantalla
         Throw New MissingFieldException(nombre)
     End Function
 
-    Function Llamar(obj As Object, nombre As String, ParamArray args As Object()) As Object
+    Shared Function Llamar(obj As Object, nombre As String, ParamArray args As Object()) As Object
         Dim t = obj.GetType
         While t IsNot Nothing
             Dim m = t.GetMethods(Flags Or BindingFlags.DeclaredOnly).FirstOrDefault(Function(x) x.Name = nombre AndAlso x.GetParameters.Length >= args.Length)
@@ -79,12 +80,12 @@ Friend Module Pantalla
         Throw New MissingMethodException(nombre)
     End Function
 
-    Function Control(Of T As Control)(frm As Form, nombre As String) As T
+    Shared Function Control(Of T As Control)(frm As Form, nombre As String) As T
         Return DirectCast(frm.Controls.Find(nombre, True).First, T)
     End Function
 
     ''' <summary>Fills FrmPago's amount (and card data) and accepts.</summary>
-    Sub AceptarPago(frm As modTesoreria.FrmPago, forma_pago_id As Integer, importe As Decimal)
+    Shared Sub AceptarPago(frm As modTesoreria.FrmPago, forma_pago_id As Integer, importe As Decimal)
         Control(Of ComboBox)(frm, "cbxFormaPago").SelectedValue = forma_pago_id
         Control(Of TextBox)(frm, "txtImporte").Text = importe.ToString("0.00", Globalization.CultureInfo.CurrentCulture)
         Control(Of NumericUpDown)(frm, "nudLote").Value = 31
@@ -93,14 +94,14 @@ Friend Module Pantalla
     End Sub
 
     ''' <summary>Lets the timer and the screen run until cond holds (or a few seconds pass).</summary>
-    Sub Esperar(cond As Func(Of Boolean))
+    Shared Sub Esperar(cond As Func(Of Boolean))
         Dim fin = Date.Now.AddSeconds(10)
         While Not cond() AndAlso Date.Now < fin
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
     End Sub
-End Module
+End Class
 
 Public Class VentasTests
     Private Shared Function Escalar(sql As String, ParamArray p As Object()) As Object
@@ -262,6 +263,173 @@ Public Class VentasTests
         Assert.NotNull(oe)
         Assert.Equal(6D, CDec(Escalar("SELECT cantidad FROM orden_entrega_linea WHERE orden_entrega_id=@p0 AND producto_id=4", oe)))
         Assert.Equal(CLng(Escalar("SELECT id FROM factura_linea WHERE factura_id=@p0", id)), CLng(Escalar("SELECT factura_linea_id FROM orden_entrega_linea WHERE orden_entrega_id=@p0", oe)))
+    End Sub
+
+    Private Shared Sub Parametro(nombre As String, valor As String)
+        If CLng(Escalar("SELECT COUNT(*) FROM parametro WHERE nombre=@p0", nombre)) = 0 Then
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES (@p0,@p1,'',0,0,'')", nombre, valor)
+        Else
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE parametro SET valor=@p1 WHERE nombre=@p0", nombre, valor)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub LaNotaDeCreditoDevuelveLasUnidadesConTotalesPagosEImpuestosNegativos()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({6, 9}, {5})
+        Dim tot = Total(frm)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = Guardar(frm)
+        Dim fac As New factura
+        fac.FillByfactura(id, ClsVariablesSesion.Instancia.getConn)
+        Parametro("INDICAR_MOTIVO_DEVOLUCION_NOTA_DE_CREDITO", "SI")
+        Try
+            ' As FrmGestionCliente opens it: the note takes back the units, not the installation service.
+            Dim nc As New FrmFacturaCliente(fac.Clone, fac.conciliado)
+            nc.Show()
+            Application.DoEvents()
+            Dim cls = DirectCast(Campo(nc, "Cls"), base.ClsFacturaVta)
+            Assert.Equal(2, cls.Factura.lst_FacturaLinea.Count)
+            Assert.Equal(-(620000D + 95000D), cls.Factura.v_TotalFactura)
+            Assert.Equal(-(620000D + 95000D), cls.Factura.lst_Pago.Sum(Function(p) p.importe))
+            Dim salon = ClsEnumerados.Instancia.lst_DepositoSucursal.Find(Function(x) x.id = 1)
+            Using d As New Dialogos(nc)
+                d.Responder(Of modFunciones.FrmIngresar)(Sub(i)
+                                                            i.Tag = salon
+                                                            i.DialogResult = DialogResult.OK
+                                                        End Sub)
+                For k = 1 To 2
+                    d.Responder(Of modVentas.FrmMotivoNC)(Sub(m)
+                                                             Control(Of ComboBox)(m, "cbxMotivo").Text = "Falla"
+                                                             Control(Of Button)(m, "btnAceptar").PerformClick()
+                                                         End Sub)
+                Next
+                Llamar(nc, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+            End Using
+        Finally
+            Parametro("INDICAR_MOTIVO_DEVOLUCION_NOTA_DE_CREDITO", "NO")
+        End Try
+        Dim ncId = CInt(Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO'"))
+        Assert.True(ncId > id)
+        Assert.Equal(-715000D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", ncId)))
+        Assert.Equal(-715000D, CDec(Escalar("SELECT SUM(importe) FROM pago WHERE factura_id=@p0", ncId)))
+        ' VAT given back: the 21 % inside the returned amount.
+        Assert.Equal(-124090.91D, CDec(Escalar("SELECT SUM(importe) FROM factura_impuesto WHERE factura_id=@p0", ncId)))
+        ' Each returned line is tied to the invoice's line, with the reason asked.
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM cred_deb cd JOIN factura_linea l ON l.id=cd.factura_linea_id WHERE l.factura_id=@p0 AND cd.observaciones='Falla'", id))
+        ' The units come back to the deposit picked and can be sold again.
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM movimiento WHERE factura_id=@p0 AND deposito_id=1 AND producto_stk_id IN (6,9)", ncId))
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM producto_stk WHERE id IN (6,9) AND vendido=1"))
+        ' The entry reverses the sale: balanced, the cash on the credit side.
+        Dim proceso = Escalar("SELECT proceso_id FROM factura WHERE id=@p0", ncId)
+        Assert.Equal(715000D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0", proceso)))
+        Assert.Equal(715000D, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0", proceso)))
+        Assert.Equal(715000D, CDec(Escalar("SELECT haber FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11110001", proceso)))
+    End Sub
+
+    <Fact>
+    Public Sub LaPrefacturaGuardadaReservaSusUnidadesYAlFacturarseSeCierra()
+        Sesion.Abrir()
+        Dim pre As New FrmPrefacturaCliente(Cliente())
+        pre.Show()
+        Application.DoEvents()
+        Dim cls = DirectCast(Campo(pre, "Cls"), base.ClsFacturaVta)
+        Dim stk As New producto_stk
+        stk.FillBy(7, ClsVariablesSesion.Instancia.getConn)
+        ' The unit is in the sales floor, the deposit the line is taken from.
+        Control(Of ComboBox)(pre, "cbxDeposito").SelectedValue = 1
+        cls.lst_Producto_stk = Nothing
+        cls.lst_Producto_stk.Add(stk)
+        Llamar(pre, "AgregarProductoStkEnLinea")
+        cls.Factura.lst_Pago.Clear()
+        DirectCast(Campo(pre, "bgsPagos"), BindingSource).ResetBindings(False)
+        Using d As New Dialogos(pre)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, 620000D))
+            Llamar(pre, "btnAddPago_Click", Nothing, EventArgs.Empty)
+            Llamar(pre, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = CInt(Escalar("SELECT MAX(id) FROM prefactura WHERE entidad_id=1001"))
+        Assert.Matches("^[0-9]{4}-[0-9]{8}$", CStr(Escalar("SELECT nro_prefactura FROM prefactura WHERE id=@p0", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT precio FROM prefactura_linea WHERE prefactura_id=@p0 AND producto_stk_id=7", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT importe FROM prefactura_pago WHERE prefactura_id=@p0 AND forma_pago_id=1", id)))
+        ' The unit leaves its deposit for the reserved one while the pre-invoice waits.
+        Assert.Equal(3L, CLng(Escalar("SELECT deposito_id FROM movimiento WHERE prefactura_id=@p0 ORDER BY fechahora DESC, id DESC LIMIT 1", id)))
+        ' Its notice on the customer's agenda, with a task.
+        Dim linea = Escalar("SELECT comunicacion_linea_id FROM prefactura WHERE id=@p0", id)
+        Assert.Contains("Pre Venta", CStr(Escalar("SELECT observaciones FROM comunicacion_linea WHERE id=@p0", linea)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM tarea WHERE comunicacion_linea_id=@p0 AND estado<>'FINALIZADA'", linea))
+
+        ' Invoiced from the customer's hub: the invoice takes its lines and payments and closes it.
+        Dim pf As New prefactura
+        pf.FillBy(id, ClsVariablesSesion.Instancia.getConn)
+        Dim frm As New FrmFacturaCliente(pf, True)
+        frm.Show()
+        Application.DoEvents()
+        Dim facId = Guardar(frm)
+        Assert.NotEqual(0, facId)
+        Assert.Equal(CLng(id), CLng(Escalar("SELECT prefactura_id FROM factura WHERE id=@p0", facId)))
+        Assert.Equal(CLng(facId), CLng(Escalar("SELECT factura_id FROM prefactura WHERE id=@p0", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT SUM(importe) FROM pago WHERE factura_id=@p0", facId)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM movimiento WHERE factura_id=@p0 AND producto_stk_id=7 AND deposito_id=3", facId))
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM tarea WHERE comunicacion_linea_id=@p0 AND estado<>'FINALIZADA'", linea))
+        Assert.Contains("Facturación de la Prefactura", CStr(Escalar("SELECT observaciones FROM comunicacion_linea WHERE id=@p0", linea)))
+    End Sub
+
+    <Fact>
+    Public Sub CambiarElPrecioDeUnaLineaPideElPermisoYSinElNoCambia()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({10}, {})
+        Dim cls = DirectCast(Campo(frm, "Cls"), base.ClsFacturaVta)
+        Dim grilla = Control(Of DataGridView)(frm, "dgvLineas")
+        grilla.Rows(0).Selected = True
+        Dim permiso = Escalar("SELECT id FROM permiso WHERE nombre='MODIFICAR_PRECIO_FACTURA'")
+        Dim roles = EntidadBase.LeerSQL(Nothing, "SELECT rol_id FROM rol_permiso WHERE permiso_id=@p0", permiso).Select(Function(r) r("rol_id")).ToList
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "DELETE FROM rol_permiso WHERE permiso_id=@p0", permiso)
+        Try
+            ' Without it another user's authorisation is asked; refusing leaves the price.
+            Using d As New Dialogos(frm)
+                d.Responder(Of modPermisos.FrmAutorizar)(Sub(a) a.DialogResult = DialogResult.Cancel)
+                Llamar(frm, "btnModificarPrecio_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal(95000D, cls.Factura.lst_FacturaLinea.Single.precio)
+        Finally
+            For Each r In roles
+                EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO rol_permiso (rol_id, permiso_id) VALUES (@p0,@p1)", r, permiso)
+            Next
+        End Try
+        Using d As New Dialogos(frm)
+            d.Responder(Of modFunciones.FrmIngresar)(Sub(i)
+                                                        i.Tag = 90000D
+                                                        i.DialogResult = DialogResult.OK
+                                                    End Sub)
+            Llamar(frm, "btnModificarPrecio_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal(90000D, cls.Factura.lst_FacturaLinea.Single.precio)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub UnPagoPorQRQueLaPasarelaNoApruebaNoGuardaLaVenta()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({}, {4})
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 6, 1500D))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim antes = Escalar("SELECT COUNT(*) FROM factura")
+        Dim mensajes As List(Of String)
+        Using d As New Dialogos(frm)
+            Llamar(frm, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+            mensajes = d.Mensajes
+        End Using
+        Assert.Equal(antes, Escalar("SELECT COUNT(*) FROM factura"))
+        Assert.Equal({"Confirmar Venta", "Atención"}, mensajes.ToArray)
+        Assert.Equal("rejected", modWebServices.mp_pago.Historial.Last.Status)
+        Assert.True(frm.Visible)
+        frm.Dispose()
     End Sub
 End Class
 
