@@ -465,14 +465,14 @@ Namespace Global.modEntities
 #End Region
 
         ''' <summary>
-        ''' A copy of the voucher with lists of its own: its lines and payments (when loaded) are
-        ''' copies too, so changing the copy's lines leaves this voucher's as they were.
+        ''' A copy of the voucher that shares none of its lists: the copy's lines, payments and
+        ''' taxes load again for its own id (the stored ones, none for a new voucher). So the copy
+        ''' keeps the voucher as stored while this one's lines are changed (a credit note's
+        ''' FacturaDeNota), and a note made as a copy of a new invoice starts with no lines.
         ''' </summary>
         Public Shadows Function Clone() As factura
             Dim c = DirectCast(MyBase.Clone, factura)
-            If _lst_FacturaLinea IsNot Nothing Then c._lst_FacturaLinea = _lst_FacturaLinea.Select(Function(l) DirectCast(l.Clone, factura_linea)).ToList
-            If _lst_Pago IsNot Nothing Then c._lst_Pago = _lst_Pago.Select(Function(p) DirectCast(p.Clone, pago)).ToList
-            If _lst_FacturaImpuesto IsNot Nothing Then c._lst_FacturaImpuesto = New List(Of factura_impuesto)(_lst_FacturaImpuesto)
+            c._lst_FacturaLinea = Nothing : c._lst_Pago = Nothing : c._lst_FacturaImpuesto = Nothing
             Return c
         End Function
 

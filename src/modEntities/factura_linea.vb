@@ -297,12 +297,17 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>True when a credit note already gave this line back.</summary>
+        ''' <summary>
+        ''' True when credit notes already gave back all the units of this line as stored (their
+        ''' product lines linked to it by cred_deb, notes not voided). Lines without a product
+        ''' (services, refinancing) never count as given back.
+        ''' </summary>
         Public ReadOnly Property vFueDevuelta As Boolean
             Get
                 If id = 0 Then Return False
-                Return CInt(EscalarSQL(Nothing, Nothing, "SELECT COUNT(*) FROM cred_deb cd JOIN factura_linea fl ON fl.id=cd.cred_deb_linea_id " &
-                                       "JOIN factura f ON f.id=fl.factura_id WHERE cd.factura_linea_id=@p0 AND f.anulado=0", id)) > 0
+                Return CInt(EscalarSQL(Nothing, Nothing, "SELECT COUNT(*) FROM factura_linea l WHERE l.id=@p0 AND (l.producto_stk_id>0 OR l.producto_id>0) AND l.cantidad <= " &
+                                       "(SELECT IFNULL(SUM(fl.cantidad),0) FROM cred_deb cd JOIN factura_linea fl ON fl.id=cd.cred_deb_linea_id JOIN factura f ON f.id=fl.factura_id " &
+                                       "WHERE cd.factura_linea_id=l.id AND f.tipo_factura='NOTA DE CREDITO' AND f.anulado=0 AND (fl.producto_stk_id>0 OR fl.producto_id>0))", id)) > 0
             End Get
         End Property
 #End Region

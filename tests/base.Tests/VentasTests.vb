@@ -431,6 +431,38 @@ Public Class VentasTests
         Assert.True(frm.Visible)
         frm.Dispose()
     End Sub
+
+    <Fact>
+    Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({}, {})
+        Using d As New Dialogos(frm)
+            ' The second instalment of the customer's seeded invoice on account.
+            d.Responder(Of modTesoreria.DlgCuotasCliente)(Sub(c)
+                                                             Dim g = Control(Of DataGridView)(c, "dgvCuotas")
+                                                             Dim col = g.Columns.OfType(Of DataGridViewCheckBoxColumn).First
+                                                             For Each fila As DataGridViewRow In g.Rows
+                                                                 If CType(fila.DataBoundItem, libro_diario).cuota = 2 Then fila.Cells(col.Index).Value = True
+                                                             Next
+                                                             Control(Of Button)(c, "btnAceptar").PerformClick()
+                                                         End Sub)
+            Llamar(frm, "btnRefinanciacion_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim tot = Total(frm)
+        Assert.Equal(200000D, tot)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = Guardar(frm)
+        Assert.NotEqual(0, id)
+        Assert.Equal("REFINANCIACION. Comprobante 0001-00000001", Escalar("SELECT descripcion FROM factura_linea WHERE factura_id=@p0", id))
+        ' The note credits the refinanced amount on the old invoice, and nothing else.
+        Dim nc = Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=1001")
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM factura_linea WHERE factura_id=@p0", nc))
+        Assert.Equal(-200000D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=1001"))
+    End Sub
 End Class
 
 Public Class SiutTests
