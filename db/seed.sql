@@ -431,3 +431,7 @@ INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden
  (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
 INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');
+-- gestion
+-- Voiding an invoice from the customer hub asks for this permission; the administrator holds it.
+INSERT INTO permiso (nombre, descripcion) VALUES ('ANULAR FACTURA', 'Permite anular comprobantes de venta.');
+INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso WHERE nombre = 'ANULAR FACTURA';

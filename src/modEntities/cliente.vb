@@ -204,7 +204,7 @@ Namespace Global.modEntities
 
         ''' <summary>
         ''' The customer's balance on its current account: debe minus haber of its ledger lines on
-        ''' the accounts to collect (cuenta.acobrar), due between the dates, either of the
+        ''' the current accounts (those under MADRE_CTAS_CTES), due between the dates, either of the
         ''' conciliated documents or of the others.
         ''' </summary>
         Public Function Saldo(ByVal hasta As Date, ByVal conciliado As Boolean, Optional ByVal conn As MySqlConnection = Nothing,
@@ -222,10 +222,11 @@ Namespace Global.modEntities
         End Function
 
         Private Function SaldoCtaCte(ByVal hasta As Date, ByVal conciliado As Boolean?, ByVal conn As MySqlConnection, ByVal desde As Date) As Decimal
+            Dim madre = CInt(parametro.GetValor("MADRE_CTAS_CTES", "11410000", "Cuenta madre de las cuentas corrientes"))
             Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(l.debe) - SUM(l.haber) FROM libro_diario l JOIN cuenta c ON c.id=l.cuenta_id " &
-                               "WHERE l.entidad_id=@p0 AND c.acobrar=1 AND (@p1 IS NULL OR IFNULL(l.conciliado,0)=@p1) AND DATE(l.vencimiento) BETWEEN DATE(@p2) AND DATE(@p3)",
+                               "WHERE l.entidad_id=@p0 AND c.madre_id=@p4 AND (@p1 IS NULL OR IFNULL(l.conciliado,0)=@p1) AND DATE(l.vencimiento) BETWEEN DATE(@p2) AND DATE(@p3)",
                                entidad_id, If(conciliado.HasValue, CObj(conciliado.Value), Nothing), If(desde = Date.MinValue, New Date(1900, 1, 1), desde),
-                               If(hasta = Date.MinValue, Date.MaxValue, hasta))
+                               If(hasta = Date.MinValue, Date.MaxValue, hasta), madre)
             Return If(v Is Nothing, 0D, CDec(v))
         End Function
 

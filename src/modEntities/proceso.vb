@@ -54,8 +54,12 @@ Namespace Global.modEntities
             MyBase.Update(conn, trn)
         End Sub
 
-        ''' <summary>Updates the process writing the fechahora that the caller set.</summary>
+        ''' <summary>
+        ''' Updates the process writing the fechahora that the caller set, which becomes its
+        ''' operation date too (an invoice whose date is changed moves its process to that date).
+        ''' </summary>
         Public Sub UpdateConFecha(ByVal conn As MySqlConnection, ByVal trn As MySqlTransaction)
+            fecha_operacion = fechahora.Date
             MyBase.Update(conn, trn)
         End Sub
 
