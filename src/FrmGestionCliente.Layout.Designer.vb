@@ -881,12 +881,11 @@ Partial Class FrmGestionCliente
         '
         'colCuotas
         '
-        Me.colCuotas.DataPropertyName = ""
+        Me.colCuotas.DataPropertyName = "v_Cuotas"
         Me.colCuotas.HeaderText = "Cuotas"
         Me.colCuotas.ReadOnly = True
         Me.colCuotas.Width = 50
         Me.colCuotas.Name = "colCuotas"
-        Me.colCuotas.Visible = False
         '
         'colCuotaImporte
         '
@@ -912,14 +911,13 @@ Partial Class FrmGestionCliente
         '
         'colFechaUltCobro
         '
-        Me.colFechaUltCobro.DataPropertyName = ""
+        Me.colFechaUltCobro.DataPropertyName = "v_FechaUltimoCobro"
         DataGridViewCellStyle5.Format = "d"
         Me.colFechaUltCobro.DefaultCellStyle = DataGridViewCellStyle5
         Me.colFechaUltCobro.HeaderText = "Último Cobro"
         Me.colFechaUltCobro.ReadOnly = True
         Me.colFechaUltCobro.Width = 80
         Me.colFechaUltCobro.Name = "colFechaUltCobro"
-        Me.colFechaUltCobro.Visible = False
         '
         'colUltLiq
         '
