@@ -125,7 +125,8 @@ Partial Public Class FrmFacturaCliente
     End Sub
 
     Private Sub dgvLineas_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgvLineas.DataBindingComplete
-        If dgvLineas.RowCount > 0 Then dgvLineas_RowsAdded(sender, Nothing) ' Mono raises no RowsAdded for bound rows
+        ' Mono raises no RowsAdded for the rows a binding adds.
+        dgvLineas_RowsAdded(sender, Nothing)
         If Cls.Factura.tipo_factura = "NOTA DE CREDITO" Then
             ' Credit note payments are rebuilt from the credit only when there is no prefactura.
             If Cls.Factura.prefactura_id = 0 Then

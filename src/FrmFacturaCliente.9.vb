@@ -46,7 +46,8 @@ Partial Public Class FrmFacturaCliente
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
     Private Sub dgvPago_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles dgvPago.DataBindingComplete
-        If dgvPago.RowCount > 0 Then dgvPago_RowsAdded(sender, Nothing) ' Mono raises no RowsAdded for bound rows
+        ' Mono raises no RowsAdded for the rows a binding adds.
+        If dgvPago.RowCount > 0 Then dgvPago_RowsAdded(sender, Nothing)
         If dgvPago.SelectedRows.Count = 1 Then
             ' A first due date equal to the DateTime default means there is none. With any
             ' selection other than one row, the column keeps its visibility.

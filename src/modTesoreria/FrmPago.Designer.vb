@@ -19,6 +19,7 @@ Namespace Global.modTesoreria
             Me.cbxFormaPago = New System.Windows.Forms.ComboBox()
             Me.lblImporte = New System.Windows.Forms.Label()
             Me.txtImporte = New System.Windows.Forms.TextBox()
+            Me.chkVuelto = New System.Windows.Forms.CheckBox()
             Me.gbxTarjeta = New System.Windows.Forms.GroupBox()
             Me.lblLote = New System.Windows.Forms.Label()
             Me.nudLote = New System.Windows.Forms.NumericUpDown()
@@ -93,6 +94,16 @@ Namespace Global.modTesoreria
                 .TabIndex = 1
             End With
             Me.Controls.Add(Me.txtImporte)
+            'chkVuelto
+            With Me.chkVuelto
+                .Name = "chkVuelto"
+                .Location = New System.Drawing.Point(240, 42)
+                .AutoSize = True
+                .Text = "Es vuelto"
+                .Visible = False
+                .TabIndex = 2
+            End With
+            Me.Controls.Add(Me.chkVuelto)
             'gbxTarjeta
             With Me.gbxTarjeta
                 .Name = "gbxTarjeta"
@@ -429,6 +440,7 @@ Namespace Global.modTesoreria
         Friend WithEvents cbxFormaPago As System.Windows.Forms.ComboBox
         Friend WithEvents lblImporte As System.Windows.Forms.Label
         Friend WithEvents txtImporte As System.Windows.Forms.TextBox
+        Friend WithEvents chkVuelto As System.Windows.Forms.CheckBox
         Friend WithEvents gbxTarjeta As System.Windows.Forms.GroupBox
         Friend WithEvents lblLote As System.Windows.Forms.Label
         Friend WithEvents nudLote As System.Windows.Forms.NumericUpDown

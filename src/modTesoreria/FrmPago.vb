@@ -6,10 +6,11 @@ Namespace Global.modTesoreria
     ''' current account (instalments, first due date, interest, card number), cheque, withholding,
     ''' or the banknotes of foreign cash. Aceptar checks the data and hands the payment back in
     ''' Tag with DialogResult OK. Shapes: a new or prepared payment of a voucher; an existing
-    ''' payment to modify or complete; the change (vuelto) to give back.
+    ''' payment to modify or complete; the rest of a voucher's difference, paid with another
+    ''' payment form or, ticked as vuelto, the change given back in cash.
     ''' </summary>
     Public Class FrmPago
-        ''' <summary>The kind of voucher the payment is for (FACTURA, RECIBO, …): only payment forms that apply to it are offered.</summary>
+        ''' <summary>The kind of voucher the payment is for (FACTURA, RECIBO, …): only payment forms that apply to it (by their adicional comprobante or their aplicable) are offered.</summary>
         Public Property ComprobanteFormaPago As String = ""
         ''' <summary>True for conciliated operations, False for test ones, Nothing for either.</summary>
         Public Property Conciliado As Nullable(Of Boolean)
@@ -56,7 +57,7 @@ Namespace Global.modTesoreria
             Me.FormasPermitidas = formasPermitidas
         End Sub
 
-        ''' <summary>The change (vuelto) to give back, paid with a cash payment form.</summary>
+        ''' <summary>The rest of a voucher's difference; vuelto offers to tick it as the change given back.</summary>
         Public Sub New(ByVal sesion As ClsVariablesSesion, ByVal importe As Decimal, ByVal vuelto As Boolean)
             InitializeComponent()
             Me.Pago = New pago
@@ -69,11 +70,11 @@ Namespace Global.modTesoreria
         Private Sub FrmPago_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             Cargando = True
             If Cliente IsNot Nothing Then Text = "Pago de " & Cliente.AyN
-            If EsVuelto Then Text = "Vuelto"
+            If EsVuelto Then Text = "Resto o vuelto"
+            chkVuelto.Visible = EsVuelto
             Dim formas As New List(Of forma_pago)
             For Each fp As forma_pago In If(FormasPermitidas, ClsEnumerados.Instancia.Formas_Pago)
-                If EsVuelto AndAlso Not fp.tipo.ToLower.Contains("efectivo") Then Continue For
-                If ComprobanteFormaPago <> "" AndAlso Not fp.aplicable.ToUpper.Contains(ComprobanteFormaPago.ToUpper) Then Continue For
+                If ComprobanteFormaPago <> "" AndAlso Not fp.hasAdicional("comprobante", ComprobanteFormaPago) AndAlso Not fp.aplicable.ToUpper.Contains(ComprobanteFormaPago.ToUpper) Then Continue For
                 If Conciliado.HasValue Then
                     Dim oc = fp.operacion_conciliada.ToUpper
                     If oc = "SI" AndAlso Not Conciliado.Value Then Continue For
@@ -156,6 +157,7 @@ Namespace Global.modTesoreria
         Private Function FaltaDato(ByVal importe As Decimal) As String
             If cbxFormaPago.SelectedItem Is Nothing Then Return "Seleccione la forma de pago."
             If importe <= 0 Then Return "Ingrese un importe mayor a cero."
+            If chkVuelto.Checked AndAlso Not TipoSeleccionado().Contains("efectivo") Then Return "El vuelto se da en efectivo."
             If Not ValidarDatos Then Return ""
             Dim tipo = TipoSeleccionado()
             If tipo.Contains("tarjeta") Then
@@ -193,7 +195,7 @@ Namespace Global.modTesoreria
             Pago.forma_pago_id = fp.id
             Pago.Forma_pago = fp
             Pago.importe = If(ImporteInicial < 0 AndAlso Not EsVuelto, -importe, importe)
-            Pago.vuelto = EsVuelto
+            Pago.vuelto = chkVuelto.Checked
             If Pago.fechahora = Date.MinValue Then Pago.fechahora = ClsMain.FechaHora
             If tipo.Contains("tarjeta") Then
                 With Pago.PagoTarjeta
