@@ -493,3 +493,11 @@ INSERT INTO prefactura_linea (prefactura_id, producto_id, producto_stk_id, servi
  (@pre, 0, 0, 4, 0, 0, 0, 0, 1, 1500, 0, 21, 0, '', 'FLETE');
 INSERT INTO prefactura_pago (prefactura_id, forma_pago_id, importe, anulado) VALUES (@pre, 2, 23100, 0);
 INSERT INTO prepago_ctacte (pago_id, cuotas, interes, vencimiento) VALUES (LAST_INSERT_ID(), 1, 0, CURDATE() + INTERVAL 27 DAY);
+-- The payment forms offered on receipts (adicional comprobante RECIBO), as the notes have their own.
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (60, 'EFECTIVO', 'EFECTIVO', 'CLIENTE', 1, 11110001, 1, ''),
+ (61, 'TARJETA', 'TARJETA', 'CLIENTE', 1, 11140001, 3, 'SI'),
+ (62, 'CHEQUE', 'CHEQUE TERCERO', 'CLIENTE', 1, 11130001, 4, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (60, 1), (61, 1), (62, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('forma_pago', 60, 'comprobante', 'RECIBO'), ('forma_pago', 61, 'comprobante', 'RECIBO'), ('forma_pago', 62, 'comprobante', 'RECIBO');
