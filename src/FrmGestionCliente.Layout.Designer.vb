@@ -2429,6 +2429,7 @@ Partial Class FrmGestionCliente
         Me.spcDialogos.Dock = System.Windows.Forms.DockStyle.Fill
         Me.spcDialogos.Location = New System.Drawing.Point(0, 0)
         Me.spcDialogos.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.spcDialogos.FixedPanel = System.Windows.Forms.FixedPanel.Panel2
         Me.spcDialogos.Size = New System.Drawing.Size(766, 606)
         Me.spcDialogos.SplitterDistance = 380
         Me.spcDialogos.TabIndex = 0
