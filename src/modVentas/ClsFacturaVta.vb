@@ -606,7 +606,7 @@ Namespace Global.modVentas
                 For Each fl In .lst_FacturaLinea.Where(Function(l) l.producto_stk_id > 0)
                     Dim stk = fl.Producto_stk
                     Dim mov As New movimiento With {.fechahora = FechaHora(), .producto_stk_id = fl.producto_stk_id, .usuario_id = ClsVariablesSesion.Instancia.Usuario.id,
-                                                    .factura_id = .id}
+                                                    .factura_id = Factura.id}
                     If .tipo_factura = "NOTA DE CREDITO" Then
                         ' A voided credit note takes back out the units it had returned.
                         mov.movimiento_estado_id = movimiento_estado.getIdEstado("ANULACION NC", "EGRESO")
