@@ -501,3 +501,6 @@ INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden
 INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (60, 1), (61, 1), (62, 1);
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
  ('forma_pago', 60, 'comprobante', 'RECIBO'), ('forma_pago', 61, 'comprobante', 'RECIBO'), ('forma_pago', 62, 'comprobante', 'RECIBO');
+-- The bank of each agreement, by the bank code that opens a CBU (the batch change of agreements
+-- in the customer hub moves a customer's invoices to the agreement of its account's bank).
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 28, 'cbu_banco', '285');
