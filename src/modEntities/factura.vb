@@ -341,11 +341,11 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>True when a receipt (recibo_linea) cites this voucher's number for its entity.</summary>
+        ''' <summary>True when a receipt (recibo_linea) not voided cites this voucher's number for its entity.</summary>
         Public ReadOnly Property vTieneReciboAsociado As Boolean
             Get
                 Return CInt(EscalarSQL(Nothing, Nothing, "SELECT COUNT(*) FROM recibo_linea rl JOIN recibo r ON r.id=rl.recibo_id " &
-                                       "WHERE rl.comprobante=@p0 AND r.cliente_id=@p1", nro_factura, entidad_id)) > 0
+                                       "WHERE rl.comprobante=@p0 AND r.cliente_id=@p1 AND IFNULL(r.anulado,0)=0", nro_factura, entidad_id)) > 0
             End Get
         End Property
 

@@ -75,7 +75,7 @@ Public Class GestionTests
     End Sub
 
     <Fact>
-    Public Sub UnaFacturaConRecibosONotasNoSeAnulaYConRecibosNoSeElimina()
+    Public Sub UnaFacturaConRecibosONotasVigentesNoSeAnulaYConRecibosNoSeElimina()
         Dim s = Sesion.Abrir()
         s.IniciarTrn()
         Try
@@ -101,6 +101,9 @@ Public Class GestionTests
             Dim ex = Assert.Throws(Of Exception)(Sub() cls.EliminarFactura())
             Assert.Contains("recibos asociados", ex.Message)
             Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM factura WHERE id=@p0", fac.id)))
+            ' Once that receipt is voided it no longer holds the invoice.
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE recibo SET anulado=1 WHERE nro_recibo='0001-00000099'")
+            Assert.True(cls.PuedeAnularse(fac, motivo))
         Finally
             s.getTrn.Rollback()
         End Try
