@@ -89,7 +89,7 @@ Namespace Global.modStock
         ''' Adds cantidad (negative to take away) to the product's quantity in the deposit and writes
         ''' the movement of that quantity. A deposit id of 0 does nothing.
         ''' </summary>
-        Public Sub MoverCantidad(ByVal producto_id As Integer, ByVal deposito_id As Integer, ByVal cantidad As Decimal, ByVal motivo As String, ByVal efecto As String)
+        Private Sub MoverCantidad(ByVal producto_id As Integer, ByVal deposito_id As Integer, ByVal cantidad As Decimal, ByVal motivo As String, ByVal efecto As String)
             If deposito_id = 0 OrElse cantidad = 0 Then Exit Sub
             Dim pc = EntidadBase.ListaSQL(Of producto_cantidad)(getConn, "SELECT * FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=@p1", producto_id, deposito_id).FirstOrDefault
             If pc Is Nothing Then pc = New producto_cantidad With {.producto_id = producto_id, .deposito_id = deposito_id}

@@ -387,4 +387,84 @@ Public Class StockTests
                        "P1" & vbCrLf
         Assert.Equal(esperado, texto)
     End Sub
+
+    <Fact>
+    Public Sub UnProductoNuevoSeGuardaYSusCambiosYSuBajaQuedanEnElLog()
+        Sesion.Abrir()
+        Dim cls As New ClsProducto
+        cls.Producto = New producto With {.descripcion = "JARRA DE VIDRIO 1 L", .cod_bar = "7790001000990", .rubro_id = 4, .marca_id = 3, .baja = New Date(1900, 1, 1)}
+        Assert.True(cls.SaveProducto())
+        Dim id = cls.Producto.id
+        Assert.Equal("JARRA DE VIDRIO 1 L", Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
+        Dim logs = Function() CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
+        Assert.Equal(0L, logs())
+
+        ' A change is saved with the old and new values in the log; saving it unchanged logs nothing.
+        cls.Producto.descripcion = "JARRA DE VIDRIO 1,5 L"
+        Assert.True(cls.SaveProducto())
+        Assert.Equal("JARRA DE VIDRIO 1,5 L", Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
+        Assert.Equal(1L, logs())
+        Dim texto = CStr(Escalar("SELECT log FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
+        Assert.Contains("JARRA DE VIDRIO 1 L", texto)
+        Assert.Contains("JARRA DE VIDRIO 1,5 L", texto)
+        Assert.True(cls.SaveProducto())
+        Assert.Equal(1L, logs())
+
+        ' The soft delete stamps baja (and logs it); undoing it clears it.
+        cls.IniciarTrn()
+        cls.EliminarProductos(cls.Producto)
+        cls.gettrn.Commit()
+        Assert.True(CDate(Escalar("SELECT baja FROM producto WHERE id=@p0", id)) > New Date(1900, 1, 1))
+        Assert.Equal(2L, logs())
+        cls.IniciarTrn()
+        cls.EliminarProductos(cls.Producto, False)
+        cls.gettrn.Commit()
+        Assert.Equal(New Date(1900, 1, 1), CDate(Escalar("SELECT baja FROM producto WHERE id=@p0", id)))
+    End Sub
+
+    <Fact>
+    Public Sub FraccionarUnProductoPasaCantidadDelPadreAlDepositoDeSusHijos()
+        Sesion.Abrir()
+        ' A loose glass that comes from splitting the seeded box of glasses (product 4).
+        Dim hijo As New producto With {.descripcion = "VASO DE VIDRIO SUELTO", .cod_bar = "7790001000991", .rubro_id = 4, .marca_id = 3, .padre_producto_id = 4, .baja = New Date(1900, 1, 1)}
+        hijo.Insert(Nothing, Nothing)
+        Dim padre As New producto
+        Assert.True(padre.FillBy(4))
+        Dim caja = EntidadBase.ListaSQL(Of producto_cantidad)(Nothing, "SELECT * FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2").Single
+        Dim antes = caja.cantidad
+        padre.lst_HijoProducto.Single(Function(h) h.id = hijo.id).v_Ingresar = 12
+
+        Dim cls As New ClsProducto
+        cls.IniciarTrn()
+        cls.FraccionarProductos(padre, caja, 2, 1)
+        cls.gettrn.Commit()
+
+        Assert.Equal(antes - 2, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2")))
+        Assert.Equal(12D, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=1", hijo.id)))
+        Dim movs = EntidadBase.LeerSQL(Nothing, "SELECT e.nombre, m.producto_id, m.deposito_id, m.cantidad FROM movimiento_cantidad m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.nombre LIKE 'FRACCIONADO%' ORDER BY e.nombre") _
+            .Select(Function(x) x("nombre") & ":" & CInt(x("producto_id")) & "@" & x("deposito_id") & "=" & CInt(x("cantidad"))).ToList
+        Assert.Equal({"FRACCIONADO EGRESO:4@2=2", "FRACCIONADO INGRESO:" & hijo.id & "@1=12"}, movs)
+    End Sub
+
+    <Fact>
+    Public Sub LasPromocionesDeUnProductoSonLasSuyasYLasDeLosRubrosDeLosQueDesciende()
+        Sesion.Abrir()
+        Dim cls As New ClsPromocion
+        ' A new promotion with a line for the hob, saved in the caller's transaction.
+        cls.Promocion = New promocion With {.descripcion = "Semana del anafe", .empresa_id = 1, .desde = ClsMain.FechaHoy.AddDays(-1), .hasta = ClsMain.FechaHoy.AddDays(7)}
+        cls.Promocion.lstPromocionLinea.Add(New promocion_linea With {.producto_id = 3, .descripcion = "Anafe 5 %", .tipo = "PORCENTAJE", .descuento = 5})
+        cls.IniciarTrn()
+        cls.PersistirPromocion()
+        cls.gettrn.Commit()
+
+        Dim lineas = Function(p As Integer)
+                         Dim prod As New producto
+                         prod.FillBy(p)
+                         Return cls.FindPromociones(True, prod).Select(Function(l) l.descripcion).ToList
+                     End Function
+        ' The washing machine (rubro LAVARROPAS under ELECTRODOMESTICOS): its own wholesale line and its parent rubro's.
+        Assert.Equal({"Electrodomésticos 10 %", "LAVARROPAS AUTOMATICO 8 KG"}, lineas(2))
+        ' The hob (rubro BAZAR): only the new line.
+        Assert.Equal({"Anafe 5 %"}, lineas(3))
+    End Sub
 End Class
