@@ -11,7 +11,7 @@ Namespace Global.modStock
     Public Class FrmRemitoCantidad
         Private ReadOnly _sesion As ClsVariablesSesion
         Private ReadOnly _interno As Boolean
-        Private ReadOnly Cls As New ClsRemito
+        Private ReadOnly Cls As New Global.base.ClsRemito
         Private ReadOnly _lineas As New List(Of remito_linea)
 
         Public Sub New(ByVal sesion As ClsVariablesSesion, ByVal interno As Boolean)
