@@ -99,7 +99,6 @@ Namespace Global.modStock
             End If
             If marcada Then _seleccionados.Add(ps.id) Else _seleccionados.Remove(ps.id)
             fila.Cells(colSeleccionar.Index).Value = marcada
-            dgvUnidades.RefreshEdit()
             ActualizarTotales()
         End Sub
 

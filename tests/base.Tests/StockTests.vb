@@ -467,4 +467,29 @@ Public Class StockTests
         ' The hob (rubro BAZAR): only the new line.
         Assert.Equal({"Anafe 5 %"}, lineas(3))
     End Sub
+
+    <Fact>
+    Public Sub AlElegirUnidadesNoSePuedenMarcarMasDeLasPedidas()
+        Sesion.Abrir()
+        Dim lista = Unidades(2, 2)
+        Using d As New DlgProductoStkDetalle(lista, 1, False)
+            d.Show()
+            Application.DoEvents()
+            Dim grilla = Miembro(Of DataGridView)(d, "dgvUnidades")
+            Dim marcar = Sub(fila As Integer)
+                             ' As a click on the tick: the cell becomes the current one, then its content is clicked.
+                             grilla.CurrentCell = grilla.Rows(fila).Cells(0)
+                             Llamar(d, "dgvUnidades_CellContentClick", grilla, New DataGridViewCellEventArgs(0, fila))
+                         End Sub
+            marcar(0)
+            ' A second unit is refused (with a message); unticking the first lets it in.
+            Respondiendo(Sub() marcar(1), Pulsar("OK"))
+            Assert.False(CBool(grilla.Rows(1).Cells(0).Value))
+            marcar(0)
+            marcar(1)
+            Miembro(Of Button)(d, "btnAceptar").PerformClick()
+            Assert.Equal(DialogResult.OK, d.DialogResult)
+            Assert.Equal({lista(1).id}, DirectCast(d.Tag, List(Of producto_stk)).Select(Function(u) u.id))
+        End Using
+    End Sub
 End Class
