@@ -3,24 +3,13 @@ Imports base
 Imports ClosedXML.Excel
 Imports modStock
 
-''' <summary>What the stock and branch tests share: the form members they reach and the modal windows they answer.</summary>
+''' <summary>What the stock and branch tests share: the form methods they call and the modal windows they answer (form members are read with ClientesTests.Campo).</summary>
 Friend Module PruebasStock
     Private Const Todo As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-
-    ''' <summary>A control or field the form declares (Friend or Private, so read through reflection).</summary>
-    Friend Function Miembro(Of T)(ByVal f As Object, ByVal nombre As String) As T
-        Dim p = f.GetType.GetProperty(nombre, Todo)
-        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-        Return CType(f.GetType.GetField(nombre, Todo).GetValue(f), T)
-    End Function
 
     ''' <summary>Calls a private handler or method of the form.</summary>
     Friend Function Llamar(ByVal f As Object, ByVal metodo As String, ParamArray args As Object()) As Object
         Return f.GetType.GetMethod(metodo, Todo).Invoke(f, args)
-    End Function
-
-    Friend Function Escalar(ByVal sql As String, ParamArray p As Object()) As Object
-        Return EntidadBase.EscalarSQL(Nothing, Nothing, sql, p)
     End Function
 
     ''' <summary>
@@ -125,7 +114,7 @@ Public Class StockTests
         Assert.Equal(2, dep.deposito_id)
         Assert.Equal(1, dep.usuario_id)
         Assert.Equal(New Date(1900, 1, 1), dep.controlado)
-        Assert.Equal("INVENTARIO", Escalar("SELECT tipo FROM inventario WHERE id=@p0", cls.Inventario.id))
+        Assert.Equal("INVENTARIO", ClientesTests.Escalar("SELECT tipo FROM inventario WHERE id=@p0", cls.Inventario.id))
         ' One row per product with units in the deposit, its units as the system figure; the
         ' product kept by quantity (VASO) has no units and is not counted.
         Dim lineas = dep.lst_InventarioDepositoProducto
@@ -139,11 +128,11 @@ Public Class StockTests
         Using f As New FrmDiferenciasInventarios
             f.Show()
             Application.DoEvents()
-            Dim grilla = Miembro(Of DataGridView)(f, "dgvInventarioDepositos")
+            Dim grilla = ClientesTests.Campo(Of DataGridView)(f, "dgvInventarioDepositos")
             Dim fila = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) DirectCast(r.DataBoundItem, inventario_deposito).id = dep.id)
             Assert.Equal("DEPOSITO CENTRAL", fila.Cells("colDepDeposito").Value)
             grilla.CurrentCell = fila.Cells(0)
-            Dim menu = Miembro(Of ContextMenuStrip)(f, "cmsDepositos")
+            Dim menu = ClientesTests.Campo(Of ContextMenuStrip)(f, "cmsDepositos")
             Llamar(f, "cmsDepositos_Opening", menu, New ComponentModel.CancelEventArgs)
             Assert.True(menu.Enabled)
             EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE inventario_deposito SET usuario_id=1101 WHERE id=@p0", dep.id)
@@ -162,8 +151,8 @@ Public Class StockTests
         Using f As New FrmInventarioDeposito(dep)
             f.Show()
             Application.DoEvents()
-            Dim codigo = Miembro(Of TextBox)(f, "txtCodigo")
-            Dim panel = Miembro(Of Panel)(f, "pnlProductos")
+            Dim codigo = ClientesTests.Campo(Of TextBox)(f, "txtCodigo")
+            Dim panel = ClientesTests.Campo(Of Panel)(f, "pnlProductos")
             Dim escanear = Sub(cod As String)
                                codigo.Text = cod
                                Llamar(f, "txtCodigo_KeyPress", codigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
@@ -176,30 +165,30 @@ Public Class StockTests
             escanear(lineas(1).Producto.cod_bar)
             Assert.Equal(2D, DirectCast(panel.Controls("nudFisico" & a), NumericUpDown).Value)
             Assert.Equal(1D, DirectCast(panel.Controls("nudFisico" & b), NumericUpDown).Value)
-            Assert.Equal("3", Miembro(Of Label)(f, "lblTotFisico").Text)
+            Assert.Equal("3", ClientesTests.Campo(Of Label)(f, "lblTotFisico").Text)
             escanear("0000000000000")
-            Assert.True(Miembro(Of PictureBox)(f, "picEntontroProducto").Visible)
+            Assert.True(ClientesTests.Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
             Assert.Equal("0000000000000", codigo.Text)
             escanear(lineas(2).Producto.cod_bar)
-            Assert.False(Miembro(Of PictureBox)(f, "picEntontroProducto").Visible)
-            Miembro(Of NumericUpDown)(f, "nudRegistrado").Value = 3
+            Assert.False(ClientesTests.Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
+            ClientesTests.Campo(Of NumericUpDown)(f, "nudRegistrado").Value = 3
 
             ' The third product's difference is recorded in its dialog.
             Respondiendo(Sub() DirectCast(panel.Controls("btnDiferencias" & c), Button).PerformClick(),
                          Sub(dlg)
-                             Miembro(Of ComboBox)(dlg, "cbxError").SelectedValue = 1
-                             Miembro(Of TextBox)(dlg, "txtSituacion").Text = "Falta una unidad en la estantería"
-                             Miembro(Of Button)(dlg, "btnAgregar").PerformClick()
-                             Miembro(Of Button)(dlg, "btnAceptar").PerformClick()
+                             ClientesTests.Campo(Of ComboBox)(dlg, "cbxError").SelectedValue = 1
+                             ClientesTests.Campo(Of TextBox)(dlg, "txtSituacion").Text = "Falta una unidad en la estantería"
+                             ClientesTests.Campo(Of Button)(dlg, "btnAgregar").PerformClick()
+                             ClientesTests.Campo(Of Button)(dlg, "btnAceptar").PerformClick()
                          End Sub)
 
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
+            Respondiendo(Sub() ClientesTests.Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
 
-        Assert.True(CDate(Escalar("SELECT controlado FROM inventario_deposito WHERE id=@p0", dep.id)) > New Date(1900, 1, 1))
-        Assert.Equal(3, CInt(Escalar("SELECT registrado FROM inventario_deposito WHERE id=@p0", dep.id)))
-        Dim fisico = Function(p As Integer) CInt(Escalar("SELECT fisico FROM inventario_deposito_producto WHERE inventario_id=@p0 AND producto_id=@p1", dep.inventario_id, p))
+        Assert.True(CDate(ClientesTests.Escalar("SELECT controlado FROM inventario_deposito WHERE id=@p0", dep.id)) > New Date(1900, 1, 1))
+        Assert.Equal(3, CInt(ClientesTests.Escalar("SELECT registrado FROM inventario_deposito WHERE id=@p0", dep.id)))
+        Dim fisico = Function(p As Integer) CInt(ClientesTests.Escalar("SELECT fisico FROM inventario_deposito_producto WHERE inventario_id=@p0 AND producto_id=@p1", dep.inventario_id, p))
         Assert.Equal(2, fisico(a))
         Assert.Equal(1, fisico(b))
         Assert.Equal(1, fisico(c))
@@ -269,14 +258,14 @@ Public Class StockTests
             f.Cls.DepositoOrigenSeleccionado = Deposito(2)
             f.Cls.DepositoDestinoSeleccionado = Deposito(1)
             f.Cls.lst_ProductoStk.AddRange(lista)
-            Miembro(Of TextBox)(f, "txtObservaciones").Text = "Reposición de prueba"
+            ClientesTests.Campo(Of TextBox)(f, "txtObservaciones").Text = "Reposición de prueba"
             ' Confirmed, shown grouped by product, no labels.
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("Yes"), Pulsar("No"))
+            Respondiendo(Sub() ClientesTests.Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("Yes"), Pulsar("No"))
             Dim informe = Application.OpenForms.OfType(Of modReportes.FrmConsultaReports).Last
             Dim datos = DirectCast(informe.ReportViewer1.Report, modReportes.rptRemitoReposicion).Datos
             Assert.Equal(lista.Select(Function(u) u.producto_id).Distinct.Count, datos.Rows.Count)
             informe.Close()
-            remitoId = CInt(Escalar("SELECT MAX(id) FROM remito"))
+            remitoId = CInt(ClientesTests.Escalar("SELECT MAX(id) FROM remito"))
         End Using
 
         Dim r As New remito
@@ -290,14 +279,14 @@ Public Class StockTests
             Dim estados = EntidadBase.LeerSQL(Nothing, "SELECT e.nombre, m.deposito_id FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE m.remito_id=@p0 AND m.producto_stk_id=@p1 ORDER BY m.fechahora, m.id", remitoId, u.id) _
                 .Select(Function(x) x("nombre") & "@" & x("deposito_id")).ToList
             Assert.Equal({"REPOSICION EGRESO@2", "REPOSICION INGRESO@1"}, estados)
-            Assert.Equal(1, CInt(Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", u.id)))
+            Assert.Equal(1, CInt(ClientesTests.Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", u.id)))
         Next
     End Sub
 
     <Fact>
     Public Sub UnaReposicionConUnaUnidadQueNoEstaEnElOrigenNoGuardaNada()
         Sesion.Abrir()
-        Dim remitos = CLng(Escalar("SELECT COUNT(*) FROM remito"))
+        Dim remitos = CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM remito"))
         Dim ajena = Unidades(1, 1).Single
         Dim cls As New ClsRemito
         cls.lst_ProductoStk.AddRange(Unidades(2, 1))
@@ -307,8 +296,8 @@ Public Class StockTests
         cls.gettrn.Rollback()
         Assert.Contains("No se encontraron 1 unidades", ex.Message)
         Assert.Contains("IDs: " & ajena.id, ex.Message)
-        Assert.Equal(remitos, CLng(Escalar("SELECT COUNT(*) FROM remito")))
-        Assert.Equal(1, CInt(Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", ajena.id)))
+        Assert.Equal(remitos, CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM remito")))
+        Assert.Equal(1, CInt(ClientesTests.Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", ajena.id)))
     End Sub
 
     <Fact>
@@ -328,19 +317,19 @@ Public Class StockTests
             Next
             libro.SaveAs(archivo)
         End Using
-        Dim precio = Function(p As Integer, tipo As String) CDec(If(Escalar("SELECT pc.importe FROM producto_calculo pc JOIN tipo_producto_calculo t ON t.id=pc.tipo_producto_calculo_id WHERE pc.producto_id=@p0 AND t.tipo=@p1", p, tipo), 0D))
+        Dim precio = Function(p As Integer, tipo As String) CDec(If(ClientesTests.Escalar("SELECT pc.importe FROM producto_calculo pc JOIN tipo_producto_calculo t ON t.id=pc.tipo_producto_calculo_id WHERE pc.producto_id=@p0 AND t.tipo=@p1", p, tipo), 0D))
         Dim antes = precio(1, "PRECIO VENTA")
-        Dim logs = CLng(Escalar("SELECT COUNT(*) FROM log"))
+        Dim logs = CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM log"))
 
         Using f As New FrmImportarPreciosExcel(ClsVariablesSesion.Instancia)
             f.Show()
             Application.DoEvents()
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnImportar").PerformClick(), ElegirArchivo(archivo, "Open"))
-            Assert.Equal(2, Miembro(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
-            Dim noEncontrados = Miembro(Of DataGridView)(f, "dgvCodigosNoEncontrados")
+            Respondiendo(Sub() ClientesTests.Campo(Of Button)(f, "btnImportar").PerformClick(), ElegirArchivo(archivo, "Open"))
+            Assert.Equal(2, ClientesTests.Campo(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
+            Dim noEncontrados = ClientesTests.Campo(Of DataGridView)(f, "dgvCodigosNoEncontrados")
             Assert.Equal("7799999999999", DirectCast(noEncontrados.Rows.Cast(Of DataGridViewRow).Single.DataBoundItem, producto).cod_bar)
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnActualizarPrecios").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
-            Assert.False(Miembro(Of Button)(f, "btnActualizarPrecios").Enabled)
+            Respondiendo(Sub() ClientesTests.Campo(Of Button)(f, "btnActualizarPrecios").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
+            Assert.False(ClientesTests.Campo(Of Button)(f, "btnActualizarPrecios").Enabled)
         End Using
         IO.File.Delete(archivo)
 
@@ -350,9 +339,9 @@ Public Class StockTests
         Assert.Equal(830000D, precio(1, "MAYORISTA"))
         Assert.Equal(99000D, precio(3, "PRECIO VENTA"))
         Assert.Equal(0D, precio(3, "MAYORISTA"))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=1 AND importe=@p0", antes)))
-        Assert.Equal(logs + 2, CLng(Escalar("SELECT COUNT(*) FROM log")))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto_calculo' AND clave='3'")))
+        Assert.Equal(1L, CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=1 AND importe=@p0", antes)))
+        Assert.Equal(logs + 2, CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM log")))
+        Assert.Equal(1L, CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto_calculo' AND clave='3'")))
     End Sub
 
     <Fact>
@@ -361,12 +350,12 @@ Public Class StockTests
         Dim prod As New producto
         Assert.True(prod.FillBy(2))
         prod.lstProductoCalculo = producto_calculo.FillListByProductoIds(New List(Of Integer) From {2}, ClsVariablesSesion.Instancia.getConn, ClsVariablesSesion.Instancia.Empresa.id)
-        Dim historicos = CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico"))
+        Dim historicos = CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM producto_calculo_historico"))
         Dim cp As New ClsProducto
         ClsVariablesSesion.Instancia.IniciarTrn()
         Assert.False(cp.ActualizarProductosCalculos(prod, ClsMain.FechaHora))
         ClsVariablesSesion.Instancia.getTrn.Commit()
-        Assert.Equal(historicos, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico")))
+        Assert.Equal(historicos, CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM producto_calculo_historico")))
     End Sub
 
     <Fact>
@@ -395,16 +384,16 @@ Public Class StockTests
         cls.Producto = New producto With {.descripcion = "JARRA DE VIDRIO 1 L", .cod_bar = "7790001000990", .rubro_id = 4, .marca_id = 3, .baja = New Date(1900, 1, 1)}
         Assert.True(cls.SaveProducto())
         Dim id = cls.Producto.id
-        Assert.Equal("JARRA DE VIDRIO 1 L", Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
-        Dim logs = Function() CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
+        Assert.Equal("JARRA DE VIDRIO 1 L", ClientesTests.Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
+        Dim logs = Function() CLng(ClientesTests.Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
         Assert.Equal(0L, logs())
 
         ' A change is saved with the old and new values in the log; saving it unchanged logs nothing.
         cls.Producto.descripcion = "JARRA DE VIDRIO 1,5 L"
         Assert.True(cls.SaveProducto())
-        Assert.Equal("JARRA DE VIDRIO 1,5 L", Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
+        Assert.Equal("JARRA DE VIDRIO 1,5 L", ClientesTests.Escalar("SELECT descripcion FROM producto WHERE id=@p0", id))
         Assert.Equal(1L, logs())
-        Dim texto = CStr(Escalar("SELECT log FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
+        Dim texto = CStr(ClientesTests.Escalar("SELECT log FROM log WHERE tabla='producto' AND clave=@p0", CStr(id)))
         Assert.Contains("JARRA DE VIDRIO 1 L", texto)
         Assert.Contains("JARRA DE VIDRIO 1,5 L", texto)
         Assert.True(cls.SaveProducto())
@@ -414,12 +403,12 @@ Public Class StockTests
         cls.IniciarTrn()
         cls.EliminarProductos(cls.Producto)
         cls.gettrn.Commit()
-        Assert.True(CDate(Escalar("SELECT baja FROM producto WHERE id=@p0", id)) > New Date(1900, 1, 1))
+        Assert.True(CDate(ClientesTests.Escalar("SELECT baja FROM producto WHERE id=@p0", id)) > New Date(1900, 1, 1))
         Assert.Equal(2L, logs())
         cls.IniciarTrn()
         cls.EliminarProductos(cls.Producto, False)
         cls.gettrn.Commit()
-        Assert.Equal(New Date(1900, 1, 1), CDate(Escalar("SELECT baja FROM producto WHERE id=@p0", id)))
+        Assert.Equal(New Date(1900, 1, 1), CDate(ClientesTests.Escalar("SELECT baja FROM producto WHERE id=@p0", id)))
     End Sub
 
     <Fact>
@@ -439,8 +428,8 @@ Public Class StockTests
         cls.FraccionarProductos(padre, caja, 2, 1)
         cls.gettrn.Commit()
 
-        Assert.Equal(antes - 2, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2")))
-        Assert.Equal(12D, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=1", hijo.id)))
+        Assert.Equal(antes - 2, CDec(ClientesTests.Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2")))
+        Assert.Equal(12D, CDec(ClientesTests.Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=1", hijo.id)))
         Dim movs = EntidadBase.LeerSQL(Nothing, "SELECT e.nombre, m.producto_id, m.deposito_id, m.cantidad FROM movimiento_cantidad m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.nombre LIKE 'FRACCIONADO%' ORDER BY e.nombre") _
             .Select(Function(x) x("nombre") & ":" & CInt(x("producto_id")) & "@" & x("deposito_id") & "=" & CInt(x("cantidad"))).ToList
         Assert.Equal({"FRACCIONADO EGRESO:4@2=2", "FRACCIONADO INGRESO:" & hijo.id & "@1=12"}, movs)
@@ -475,7 +464,7 @@ Public Class StockTests
         Using d As New DlgProductoStkDetalle(lista, 1, False)
             d.Show()
             Application.DoEvents()
-            Dim grilla = Miembro(Of DataGridView)(d, "dgvUnidades")
+            Dim grilla = ClientesTests.Campo(Of DataGridView)(d, "dgvUnidades")
             Dim marcar = Sub(fila As Integer)
                              ' As a click on the tick: the cell becomes the current one, then its content is clicked.
                              grilla.CurrentCell = grilla.Rows(fila).Cells(0)
@@ -487,7 +476,7 @@ Public Class StockTests
             Assert.False(CBool(grilla.Rows(1).Cells(0).Value))
             marcar(0)
             marcar(1)
-            Miembro(Of Button)(d, "btnAceptar").PerformClick()
+            ClientesTests.Campo(Of Button)(d, "btnAceptar").PerformClick()
             Assert.Equal(DialogResult.OK, d.DialogResult)
             Assert.Equal({lista(1).id}, DirectCast(d.Tag, List(Of producto_stk)).Select(Function(u) u.id))
         End Using
