@@ -170,7 +170,7 @@ Namespace Global.modTesoreria
                                            procesoID, entidadId, M.id, True)
                 ld.comprobante = Recibo.nro_recibo
                 If tipo.Contains("tarjeta") Then
-                    ld.cuenta_id = CInt(CObj(pg.PagoTarjeta).Tarjeta_Cobro.Tarjeta.cuenta_id)
+                    ld.cuenta_id = pg.PagoTarjeta.Tarjeta_Cobro.Tarjeta.cuenta_id
                     ld.vencimiento = pg.PagoTarjeta.FechadeCobro
                     ld.cuotas = pg.PagoTarjeta.cuotas
                 End If
