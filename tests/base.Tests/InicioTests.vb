@@ -4,7 +4,7 @@ Public Class InicioTests
         Dim s = Sesion.Abrir()
         Assert.Equal("admin", s.Usuario.usuario)
         Assert.Equal("Casa Central", s.Sucursal.nombre)
-        Assert.Equal("30-71234567-1", s.Empresa.cuit)
+        Assert.Equal("30712345671", s.Empresa.cuit)
         Using f As New base.FrmPrincipal
             f.Show()
             Application.DoEvents()
