@@ -4,20 +4,6 @@ Imports base
 ''' <summary>The customer record (FrmAsociado) and its save (ClsCliente.SaveCliente).</summary>
 Public Class ClientesTests
 
-    ''' <summary>A control or component the form declares (Friend, so read through reflection).</summary>
-    Friend Shared Function Campo(Of T)(ByVal f As Object, ByVal nombre As String) As T
-        Return CType(f.GetType.GetProperty(nombre, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f, Nothing), T)
-    End Function
-
-    ''' <summary>Calls a private handler of the form.</summary>
-    Friend Shared Sub Invocar(ByVal f As Object, ByVal metodo As String, ByVal e As EventArgs)
-        f.GetType.GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, e})
-    End Sub
-
-    Friend Shared Function Escalar(ByVal sql As String, ParamArray p As Object()) As Object
-        Return EntidadBase.EscalarSQL(Nothing, Nothing, sql, p)
-    End Function
-
     <Fact>
     Public Sub SaveClienteGuardaElClienteNuevoConSusFilasYAlReabrirloGuardaSusCambios()
         Sesion.Abrir()
@@ -124,9 +110,9 @@ Public Class ClientesTests
 
             ' The document takes digits only; Enter moves on.
             Dim letra As New KeyPressEventArgs("a"c), digito As New KeyPressEventArgs("5"c), enter As New KeyPressEventArgs(ChrW(13))
-            Invocar(f, "txtDocumento_KeyPress", letra)
-            Invocar(f, "txtDocumento_KeyPress", digito)
-            Invocar(f, "txtDocumento_KeyPress", enter)
+            Llamar(f, "txtDocumento_KeyPress", f, letra)
+            Llamar(f, "txtDocumento_KeyPress", f, digito)
+            Llamar(f, "txtDocumento_KeyPress", f, enter)
             Assert.True(letra.Handled)
             Assert.False(digito.Handled)
             Assert.True(enter.Handled)

@@ -7,22 +7,6 @@ Imports modStock
 Friend Module PruebasStock
     Private Const Todo As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
 
-    ''' <summary>A control or field the form declares (Friend or Private, so read through reflection).</summary>
-    Friend Function Miembro(Of T)(ByVal f As Object, ByVal nombre As String) As T
-        Dim p = f.GetType.GetProperty(nombre, Todo)
-        If p IsNot Nothing Then Return CType(p.GetValue(f, Nothing), T)
-        Return CType(f.GetType.GetField(nombre, Todo).GetValue(f), T)
-    End Function
-
-    ''' <summary>Calls a private handler or method of the form.</summary>
-    Friend Function Llamar(ByVal f As Object, ByVal metodo As String, ParamArray args As Object()) As Object
-        Return f.GetType.GetMethod(metodo, Todo).Invoke(f, args)
-    End Function
-
-    Friend Function Escalar(ByVal sql As String, ParamArray p As Object()) As Object
-        Return EntidadBase.EscalarSQL(Nothing, Nothing, sql, p)
-    End Function
-
     ''' <summary>
     ''' Runs accion answering, in order, the modal windows it opens (message boxes and dialogs):
     ''' each paso gets the window once it shows. Fails when a window never showed or a paso could
@@ -139,11 +123,11 @@ Public Class StockTests
         Using f As New FrmDiferenciasInventarios
             f.Show()
             Application.DoEvents()
-            Dim grilla = Miembro(Of DataGridView)(f, "dgvInventarioDepositos")
+            Dim grilla = Campo(Of DataGridView)(f, "dgvInventarioDepositos")
             Dim fila = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) DirectCast(r.DataBoundItem, inventario_deposito).id = dep.id)
             Assert.Equal("DEPOSITO CENTRAL", fila.Cells("colDepDeposito").Value)
             grilla.CurrentCell = fila.Cells(0)
-            Dim menu = Miembro(Of ContextMenuStrip)(f, "cmsDepositos")
+            Dim menu = Campo(Of ContextMenuStrip)(f, "cmsDepositos")
             Llamar(f, "cmsDepositos_Opening", menu, New ComponentModel.CancelEventArgs)
             Assert.True(menu.Enabled)
             EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE inventario_deposito SET usuario_id=1101 WHERE id=@p0", dep.id)
@@ -162,8 +146,8 @@ Public Class StockTests
         Using f As New FrmInventarioDeposito(dep)
             f.Show()
             Application.DoEvents()
-            Dim codigo = Miembro(Of TextBox)(f, "txtCodigo")
-            Dim panel = Miembro(Of Panel)(f, "pnlProductos")
+            Dim codigo = Campo(Of TextBox)(f, "txtCodigo")
+            Dim panel = Campo(Of Panel)(f, "pnlProductos")
             Dim escanear = Sub(cod As String)
                                codigo.Text = cod
                                Llamar(f, "txtCodigo_KeyPress", codigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
@@ -176,24 +160,24 @@ Public Class StockTests
             escanear(lineas(1).Producto.cod_bar)
             Assert.Equal(2D, DirectCast(panel.Controls("nudFisico" & a), NumericUpDown).Value)
             Assert.Equal(1D, DirectCast(panel.Controls("nudFisico" & b), NumericUpDown).Value)
-            Assert.Equal("3", Miembro(Of Label)(f, "lblTotFisico").Text)
+            Assert.Equal("3", Campo(Of Label)(f, "lblTotFisico").Text)
             escanear("0000000000000")
-            Assert.True(Miembro(Of PictureBox)(f, "picEntontroProducto").Visible)
+            Assert.True(Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
             Assert.Equal("0000000000000", codigo.Text)
             escanear(lineas(2).Producto.cod_bar)
-            Assert.False(Miembro(Of PictureBox)(f, "picEntontroProducto").Visible)
-            Miembro(Of NumericUpDown)(f, "nudRegistrado").Value = 3
+            Assert.False(Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
+            Campo(Of NumericUpDown)(f, "nudRegistrado").Value = 3
 
             ' The third product's difference is recorded in its dialog.
             Respondiendo(Sub() DirectCast(panel.Controls("btnDiferencias" & c), Button).PerformClick(),
                          Sub(dlg)
-                             Miembro(Of ComboBox)(dlg, "cbxError").SelectedValue = 1
-                             Miembro(Of TextBox)(dlg, "txtSituacion").Text = "Falta una unidad en la estantería"
-                             Miembro(Of Button)(dlg, "btnAgregar").PerformClick()
-                             Miembro(Of Button)(dlg, "btnAceptar").PerformClick()
+                             Campo(Of ComboBox)(dlg, "cbxError").SelectedValue = 1
+                             Campo(Of TextBox)(dlg, "txtSituacion").Text = "Falta una unidad en la estantería"
+                             Campo(Of Button)(dlg, "btnAgregar").PerformClick()
+                             Campo(Of Button)(dlg, "btnAceptar").PerformClick()
                          End Sub)
 
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
+            Respondiendo(Sub() Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
 
@@ -269,9 +253,9 @@ Public Class StockTests
             f.Cls.DepositoOrigenSeleccionado = Deposito(2)
             f.Cls.DepositoDestinoSeleccionado = Deposito(1)
             f.Cls.lst_ProductoStk.AddRange(lista)
-            Miembro(Of TextBox)(f, "txtObservaciones").Text = "Reposición de prueba"
+            Campo(Of TextBox)(f, "txtObservaciones").Text = "Reposición de prueba"
             ' Confirmed, shown grouped by product, no labels.
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("Yes"), Pulsar("No"))
+            Respondiendo(Sub() Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("Yes"), Pulsar("No"))
             Dim informe = Application.OpenForms.OfType(Of modReportes.FrmConsultaReports).Last
             Dim datos = DirectCast(informe.ReportViewer1.Report, modReportes.rptRemitoReposicion).Datos
             Assert.Equal(lista.Select(Function(u) u.producto_id).Distinct.Count, datos.Rows.Count)
@@ -335,12 +319,12 @@ Public Class StockTests
         Using f As New FrmImportarPreciosExcel(ClsVariablesSesion.Instancia)
             f.Show()
             Application.DoEvents()
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnImportar").PerformClick(), ElegirArchivo(archivo, "Open"))
-            Assert.Equal(2, Miembro(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
-            Dim noEncontrados = Miembro(Of DataGridView)(f, "dgvCodigosNoEncontrados")
+            Respondiendo(Sub() Campo(Of Button)(f, "btnImportar").PerformClick(), ElegirArchivo(archivo, "Open"))
+            Assert.Equal(2, Campo(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
+            Dim noEncontrados = Campo(Of DataGridView)(f, "dgvCodigosNoEncontrados")
             Assert.Equal("7799999999999", DirectCast(noEncontrados.Rows.Cast(Of DataGridViewRow).Single.DataBoundItem, producto).cod_bar)
-            Respondiendo(Sub() Miembro(Of Button)(f, "btnActualizarPrecios").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
-            Assert.False(Miembro(Of Button)(f, "btnActualizarPrecios").Enabled)
+            Respondiendo(Sub() Campo(Of Button)(f, "btnActualizarPrecios").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
+            Assert.False(Campo(Of Button)(f, "btnActualizarPrecios").Enabled)
         End Using
         IO.File.Delete(archivo)
 

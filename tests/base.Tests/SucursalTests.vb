@@ -10,25 +10,25 @@ Public Class SucursalTests
         Dim f As New FrmGestionSucursal
         f.Show()
         Application.DoEvents()
-        Miembro(Of TabControl)(f, "tabGestion").SelectedTab = Miembro(Of TabPage)(f, "tabRemitos")
-        Miembro(Of DateTimePicker)(f, "dtpDesdeRem").Value = ClsMain.FechaHoy.AddDays(-5)
+        Campo(Of TabControl)(f, "tabGestion").SelectedTab = Campo(Of TabPage)(f, "tabRemitos")
+        Campo(Of DateTimePicker)(f, "dtpDesdeRem").Value = ClsMain.FechaHoy.AddDays(-5)
         Llamar(f, "lklRemEnviados_LinkClicked", Nothing, Nothing)
-        Miembro(Of CheckBox)(f, "chkEntidad").Checked = aClientes
+        Campo(Of CheckBox)(f, "chkEntidad").Checked = aClientes
         Llamar(f, "BuscarRemitos")
         Return f
     End Function
 
     ''' <summary>Selects the remito's row and opens its menu as a right click does.</summary>
     Private Shared Function Elegir(ByVal f As FrmGestionSucursal, ByVal remito_id As Integer) As DataGridViewRow
-        Dim grilla = Miembro(Of DataGridView)(f, "dgvRemitos")
+        Dim grilla = Campo(Of DataGridView)(f, "dgvRemitos")
         Dim fila = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) DirectCast(r.DataBoundItem, remito).id = remito_id)
         grilla.CurrentCell = fila.Cells(0)
-        Llamar(f, "cmsRemitos_Opening", Miembro(Of ContextMenuStrip)(f, "cmsRemitos"), New CancelEventArgs)
+        Llamar(f, "cmsRemitos_Opening", Campo(Of ContextMenuStrip)(f, "cmsRemitos"), New CancelEventArgs)
         Return fila
     End Function
 
     Private Shared Function Ofrece(ByVal f As FrmGestionSucursal, ByVal item As String) As Boolean
-        Return Miembro(Of ToolStripMenuItem)(f, item).Available
+        Return Campo(Of ToolStripMenuItem)(f, item).Available
     End Function
 
     <Fact>
@@ -39,7 +39,7 @@ Public Class SucursalTests
             Elegir(f, 1)
             Assert.True(Ofrece(f, "btnRemitoEntregado"))
             Assert.False(Ofrece(f, "btnAnularRemito"))
-            Miembro(Of ToolStripMenuItem)(f, "btnRemitoEntregado").PerformClick()
+            Campo(Of ToolStripMenuItem)(f, "btnRemitoEntregado").PerformClick()
 
             Dim entregado = CDate(Escalar("SELECT entregado FROM remito WHERE id=1"))
             Assert.True(entregado > ClsMain.FechaHoy.AddMinutes(-1))
@@ -60,7 +60,7 @@ Public Class SucursalTests
             Elegir(f, 2)
             Assert.True(Ofrece(f, "btnAnularRemito"))
             Assert.False(Ofrece(f, "btnRemitoEntregado"))
-            Respondiendo(Sub() Miembro(Of ToolStripMenuItem)(f, "btnAnularRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
+            Respondiendo(Sub() Campo(Of ToolStripMenuItem)(f, "btnAnularRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
 
             Assert.True(CBool(Escalar("SELECT anulado FROM remito WHERE id=2")))
             Assert.Equal(origen + 12, cantidad(2))
@@ -73,7 +73,7 @@ Public Class SucursalTests
             Dim fila = Elegir(f, 2)
             Assert.Equal(Color.Red, fila.DefaultCellStyle.BackColor)
             ' The menu still offers it (it is not delivered), but a voided note is not voided twice.
-            Respondiendo(Sub() Miembro(Of ToolStripMenuItem)(f, "btnAnularRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
+            Respondiendo(Sub() Campo(Of ToolStripMenuItem)(f, "btnAnularRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
             Assert.Equal(origen + 12, cantidad(2))
         End Using
     End Sub
@@ -94,7 +94,7 @@ Public Class SucursalTests
 
         Using f = RemitosEnviados(True)
             Elegir(f, r.id)
-            Respondiendo(Sub() Miembro(Of ToolStripMenuItem)(f, "btnEliminarRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
+            Respondiendo(Sub() Campo(Of ToolStripMenuItem)(f, "btnEliminarRemito").PerformClick(), Pulsar("OK"), Pulsar("OK"))
         End Using
         Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM movimiento WHERE remito_id=@p0", r.id)))
         Assert.Equal(1, CInt(Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", unidad)))

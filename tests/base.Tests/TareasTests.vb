@@ -1,5 +1,4 @@
 Imports base
-Imports base.Tests.ClientesTests
 
 ''' <summary>Tasks (the two task screens, both ClsTarea) and notifications.</summary>
 Public Class TareasTests
