@@ -1,7 +1,7 @@
 -- The rows that the start and the screens need to run.
 SET NAMES utf8mb4;
 
-INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Distribuidora del Norte S.A.', '30-71234567-1', 'DISNOR', 'RESPONSABLE INSCRIPTO');
+INSERT INTO empresa (id, razonsocial, cuit, marca, condicion_iva) VALUES (1, 'Distribuidora del Norte S.A.', '30712345671', 'DISNOR', 'RESPONSABLE INSCRIPTO');
 INSERT INTO sucursal (id, nombre, nro, empresa_id, entidad_id) VALUES (1, 'Casa Central', 1, 1, 0);
 INSERT INTO rol (id, nombre) VALUES (1, 'ADMINISTRADOR');
 INSERT INTO usuario (id, usuario, nombre, apellido, entidad_id, superusuario) VALUES (1, 'admin', 'Ana', 'Gómez', 0, 1);
@@ -431,6 +431,10 @@ INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden
  (14, 'CONVENIO BCO CORRIENTES', 'CTA CTE', 'CLIENTE', 1, 11410001, 11, '');
 INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (14, 1);
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('forma_pago', 14, 'comprobante', 'FACTURA'), ('forma_pago', 14, 'cbu_banco', '094');
+-- gestion
+-- Voiding an invoice from the customer hub asks for this permission; the administrator holds it.
+INSERT INTO permiso (nombre, descripcion) VALUES ('ANULAR FACTURA', 'Permite anular comprobantes de venta.');
+INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso WHERE nombre = 'ANULAR FACTURA';
 -- Sales, their ledger and a pre-sale, as the invoice and pre-sale screens write them (ids taken
 -- as they come): today the admin invoices the first customer a fridge from the sales floor and
 -- the freight, paid in cash and in three current-account instalments; 150 days ago the
@@ -489,3 +493,11 @@ INSERT INTO prefactura_linea (prefactura_id, producto_id, producto_stk_id, servi
  (@pre, 0, 0, 4, 0, 0, 0, 0, 1, 1500, 0, 21, 0, '', 'FLETE');
 INSERT INTO prefactura_pago (prefactura_id, forma_pago_id, importe, anulado) VALUES (@pre, 2, 23100, 0);
 INSERT INTO prepago_ctacte (pago_id, cuotas, interes, vencimiento) VALUES (LAST_INSERT_ID(), 1, 0, CURDATE() + INTERVAL 27 DAY);
+-- The payment forms offered on receipts (adicional comprobante RECIBO), as the notes have their own.
+INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
+ (60, 'EFECTIVO', 'EFECTIVO', 'CLIENTE', 1, 11110001, 1, ''),
+ (61, 'TARJETA', 'TARJETA', 'CLIENTE', 1, 11140001, 3, 'SI'),
+ (62, 'CHEQUE', 'CHEQUE TERCERO', 'CLIENTE', 1, 11130001, 4, '');
+INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (60, 1), (61, 1), (62, 1);
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
+ ('forma_pago', 60, 'comprobante', 'RECIBO'), ('forma_pago', 61, 'comprobante', 'RECIBO'), ('forma_pago', 62, 'comprobante', 'RECIBO');
