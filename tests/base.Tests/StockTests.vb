@@ -65,6 +65,32 @@ Friend Module PruebasStock
                End Sub
     End Function
 
+    ''' <summary>A product of the test's own (so the seeded ones stay as other tests expect them), with its retail price.</summary>
+    Friend Function NuevoProducto(ByVal descripcion As String, ByVal cod_bar As String, ByVal cod_proveedor As String, ByVal precio As Decimal,
+                                  Optional ByVal padre_producto_id As Integer = 0) As Integer
+        Dim p As New producto With {.descripcion = descripcion, .cod_bar = cod_bar, .cod_bar_proveedor = cod_proveedor, .rubro_id = 4, .marca_id = 3,
+                                    .padre_producto_id = padre_producto_id, .baja = New Date(1900, 1, 1)}
+        p.Insert(Nothing, Nothing)
+        Dim pc As New producto_calculo With {.producto_id = p.id, .tipo_producto_calculo_id = 1, .importe = precio, .empresa_id = 1, .moneda_id = 1, .fechahora = ClsMain.FechaHora.AddDays(-1)}
+        pc.Insert(Nothing, Nothing)
+        Return p.id
+    End Function
+
+    ''' <summary>Units of the product that came into the deposit from a supplier.</summary>
+    Friend Function NuevasUnidades(ByVal producto_id As Integer, ByVal deposito_id As Integer, ByVal cuantas As Integer) As List(Of producto_stk)
+        Dim prod As New producto
+        prod.FillBy(producto_id)
+        Dim ids As New List(Of Integer)
+        For i = 1 To cuantas
+            Dim u As New producto_stk With {.producto_id = producto_id, .descripcion = prod.descripcion, .cod_bar = prod.cod_bar, .marca_id = prod.marca_id, .rubro_id = prod.rubro_id, .precio = 1000, .costo = 800}
+            u.Insert(Nothing, Nothing)
+            Dim m As New movimiento With {.producto_stk_id = u.id, .movimiento_estado_id = 1, .estado = "INGRESO", .deposito_id = deposito_id, .usuario_id = 1, .fechahora = ClsMain.FechaHora.AddMinutes(-5)}
+            m.Insert(Nothing, Nothing)
+            ids.Add(u.id)
+        Next
+        Return producto_stk.FillListByIds(ids, ClsVariablesSesion.Instancia.getConn)
+    End Function
+
     Private Function Todos(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(h) {h}.Concat(Todos(h)))
     End Function
@@ -142,7 +168,7 @@ Public Class StockTests
         Sesion.Abrir()
         Dim cls = NuevoInventario(2)
         Dim dep = CuentaListada(cls.Inventario.id)
-        Dim a, b, c As Integer
+        Dim a, b As Integer
         Using f As New FrmInventarioDeposito(dep)
             f.Show()
             Application.DoEvents()
@@ -153,23 +179,22 @@ Public Class StockTests
                                Llamar(f, "txtCodigo_KeyPress", codigo, New KeyPressEventArgs(ChrW(Keys.Enter)))
                            End Sub
             Dim lineas = dep.lst_InventarioDepositoProducto.OrderBy(Function(l) l.producto_id).ToList
-            a = lineas(0).producto_id : b = lineas(1).producto_id : c = lineas(2).producto_id
+            a = lineas(0).producto_id : b = lineas(1).producto_id
             ' Two scans of one product and one of another count; an unknown code shows the warning and stays in the box.
             escanear(lineas(0).Producto.cod_bar)
             escanear(lineas(0).Producto.cod_bar)
-            escanear(lineas(1).Producto.cod_bar)
             Assert.Equal(2D, DirectCast(panel.Controls("nudFisico" & a), NumericUpDown).Value)
-            Assert.Equal(1D, DirectCast(panel.Controls("nudFisico" & b), NumericUpDown).Value)
-            Assert.Equal("3", Campo(Of Label)(f, "lblTotFisico").Text)
             escanear("0000000000000")
             Assert.True(Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
             Assert.Equal("0000000000000", codigo.Text)
-            escanear(lineas(2).Producto.cod_bar)
+            escanear(lineas(1).Producto.cod_bar)
             Assert.False(Campo(Of PictureBox)(f, "picEntontroProducto").Visible)
+            Assert.Equal(1D, DirectCast(panel.Controls("nudFisico" & b), NumericUpDown).Value)
+            Assert.Equal("3", Campo(Of Label)(f, "lblTotFisico").Text)
             Campo(Of NumericUpDown)(f, "nudRegistrado").Value = 3
 
-            ' The third product's difference is recorded in its dialog.
-            Respondiendo(Sub() DirectCast(panel.Controls("btnDiferencias" & c), Button).PerformClick(),
+            ' The second product's difference is recorded in its dialog.
+            Respondiendo(Sub() DirectCast(panel.Controls("btnDiferencias" & b), Button).PerformClick(),
                          Sub(dlg)
                              Campo(Of ComboBox)(dlg, "cbxError").SelectedValue = 1
                              Campo(Of TextBox)(dlg, "txtSituacion").Text = "Falta una unidad en la estantería"
@@ -186,9 +211,8 @@ Public Class StockTests
         Dim fisico = Function(p As Integer) CInt(Escalar("SELECT fisico FROM inventario_deposito_producto WHERE inventario_id=@p0 AND producto_id=@p1", dep.inventario_id, p))
         Assert.Equal(2, fisico(a))
         Assert.Equal(1, fisico(b))
-        Assert.Equal(1, fisico(c))
         Dim dif = EntidadBase.LeerSQL(Nothing, "SELECT * FROM inventario_diferencia WHERE inventario_id=@p0", dep.inventario_id).Single
-        Assert.Equal(c, CInt(dif("producto_id")))
+        Assert.Equal(b, CInt(dif("producto_id")))
         Assert.Equal(1, CInt(dif("error_stock_id")))
         Assert.Equal(1, CInt(dif("usuario_correccion_id")))
         Assert.Equal("Falta una unidad en la estantería", dif("situacion"))
@@ -230,13 +254,6 @@ Public Class StockTests
         Assert.DoesNotContain(difs, Function(d) lineas.Skip(2).Any(Function(l) l.producto_id = d.producto_id))
     End Sub
 
-    ''' <summary>Units in the deposit now, the oldest of each product (so that every product keeps its others there).</summary>
-    Private Shared Function Unidades(ByVal deposito_id As Integer, ByVal cuantas As Integer) As List(Of producto_stk)
-        Dim ids = EntidadBase.LeerSQL(Nothing, "SELECT MIN(sa.producto_stk_id) AS producto_stk_id FROM stock_actual sa JOIN producto_stk ps ON ps.id=sa.producto_stk_id " &
-                                      "WHERE sa.deposito_id=@p0 GROUP BY ps.producto_id ORDER BY 1 LIMIT " & cuantas, deposito_id).Select(Function(f) CInt(f("producto_stk_id"))).ToList
-        Return producto_stk.FillListByIds(ids, ClsVariablesSesion.Instancia.getConn)
-    End Function
-
     Private Shared Function Deposito(ByVal id As Integer) As deposito
         Return ClsEnumerados.Instancia.lst_Deposito.First(Function(d) d.id = id)
     End Function
@@ -244,8 +261,7 @@ Public Class StockTests
     <Fact>
     Public Sub UnaReposicionConfirmadaPasaLasUnidadesAlDestinoYMuestraSuRemito()
         Sesion.Abrir()
-        Dim lista = Unidades(2, 3)
-        Assert.Equal(3, lista.Count)
+        Dim lista = NuevasUnidades(NuevoProducto("HORNO ELECTRICO 40 L", "7790001000501", "HE-40", 150000), 2, 3)
         Dim remitoId As Integer
         Using f As New FrmReposicion
             f.Show()
@@ -258,7 +274,7 @@ Public Class StockTests
             Respondiendo(Sub() Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("Yes"), Pulsar("No"))
             Dim informe = Application.OpenForms.OfType(Of modReportes.FrmConsultaReports).Last
             Dim datos = DirectCast(informe.ReportViewer1.Report, modReportes.rptRemitoReposicion).Datos
-            Assert.Equal(lista.Select(Function(u) u.producto_id).Distinct.Count, datos.Rows.Count)
+            Assert.Equal(1, datos.Rows.Count)
             informe.Close()
             remitoId = CInt(Escalar("SELECT MAX(id) FROM remito"))
         End Using
@@ -282,9 +298,10 @@ Public Class StockTests
     Public Sub UnaReposicionConUnaUnidadQueNoEstaEnElOrigenNoGuardaNada()
         Sesion.Abrir()
         Dim remitos = CLng(Escalar("SELECT COUNT(*) FROM remito"))
-        Dim ajena = Unidades(1, 1).Single
+        Dim prod = NuevoProducto("TOSTADORA", "7790001000507", "TS-1", 20000)
+        Dim ajena = NuevasUnidades(prod, 1, 1).Single
         Dim cls As New ClsRemito
-        cls.lst_ProductoStk.AddRange(Unidades(2, 1))
+        cls.lst_ProductoStk.AddRange(NuevasUnidades(prod, 2, 1))
         cls.lst_ProductoStk.Add(ajena)
         cls.IniciarTrn()
         Dim ex = Assert.ThrowsAny(Of Exception)(Sub() cls.PersistirReposicion(Deposito(2), Deposito(3), False))
@@ -298,12 +315,14 @@ Public Class StockTests
     <Fact>
     Public Sub UnaPlanillaDePreciosActualizaLosProductosQueEncuentraYListaLosCodigosDesconocidos()
         Sesion.Abrir()
+        Dim batidora = NuevoProducto("BATIDORA 500 W", "7790001000502", "BT-500", 40000)
+        Dim licuadora = NuevoProducto("LICUADORA 1,5 L", "7790001000503", "LC-15", 35000)
         Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "precios_stock_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Using libro As New XLWorkbook
             Dim hoja = libro.Worksheets.Add("Precios")
             Dim filas = {({"Codigo_Barra", "Codigo_Proveedor", "Precio_Venta", "Mayorista"}),
-                         ({"7790001000011", "FT-300", "910000", "830000"}),
-                         ({"", "CX-2", "99000", "0"}),
+                         ({"7790001000502", "BT-500", "42000", "39000"}),
+                         ({"", "LC-15", "36000", "0"}),
                          ({"7799999999999", "", "1000", "0"})}
             For i = 0 To filas.Length - 1
                 For c = 0 To 3
@@ -313,7 +332,6 @@ Public Class StockTests
             libro.SaveAs(archivo)
         End Using
         Dim precio = Function(p As Integer, tipo As String) CDec(If(Escalar("SELECT pc.importe FROM producto_calculo pc JOIN tipo_producto_calculo t ON t.id=pc.tipo_producto_calculo_id WHERE pc.producto_id=@p0 AND t.tipo=@p1", p, tipo), 0D))
-        Dim antes = precio(1, "PRECIO VENTA")
         Dim logs = CLng(Escalar("SELECT COUNT(*) FROM log"))
 
         Using f As New FrmImportarPreciosExcel(ClsVariablesSesion.Instancia)
@@ -328,15 +346,16 @@ Public Class StockTests
         End Using
         IO.File.Delete(archivo)
 
-        ' The fridge (by barcode and supplier code) and the hob (by supplier code) get the new
-        ' prices; the fridge's old price goes to the history; a zero wholesale price is left alone.
-        Assert.Equal(910000D, precio(1, "PRECIO VENTA"))
-        Assert.Equal(830000D, precio(1, "MAYORISTA"))
-        Assert.Equal(99000D, precio(3, "PRECIO VENTA"))
-        Assert.Equal(0D, precio(3, "MAYORISTA"))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=1 AND importe=@p0", antes)))
+        ' The mixer (by barcode and supplier code) and the blender (by supplier code) get the new
+        ' prices; the old ones go to the history; a zero wholesale price is left alone.
+        Assert.Equal(42000D, precio(batidora, "PRECIO VENTA"))
+        Assert.Equal(39000D, precio(batidora, "MAYORISTA"))
+        Assert.Equal(36000D, precio(licuadora, "PRECIO VENTA"))
+        Assert.Equal(0D, precio(licuadora, "MAYORISTA"))
+        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=@p0 AND importe=40000", batidora)))
+        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=@p0 AND importe=35000", licuadora)))
         Assert.Equal(logs + 2, CLng(Escalar("SELECT COUNT(*) FROM log")))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto_calculo' AND clave='3'")))
+        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto_calculo' AND clave=@p0", CStr(licuadora))))
     End Sub
 
     <Fact>
@@ -409,34 +428,35 @@ Public Class StockTests
     <Fact>
     Public Sub FraccionarUnProductoPasaCantidadDelPadreAlDepositoDeSusHijos()
         Sesion.Abrir()
-        ' A loose glass that comes from splitting the seeded box of glasses (product 4).
-        Dim hijo As New producto With {.descripcion = "VASO DE VIDRIO SUELTO", .cod_bar = "7790001000991", .rubro_id = 4, .marca_id = 3, .padre_producto_id = 4, .baja = New Date(1900, 1, 1)}
-        hijo.Insert(Nothing, Nothing)
+        ' A box of six mugs in the central deposit, and the loose mug it is split into.
+        Dim caja = NuevoProducto("CAJA DE 6 TAZAS", "7790001000504", "TZ-6", 6000)
+        Dim taza = NuevoProducto("TAZA SUELTA", "7790001000505", "TZ-1", 1200, caja)
+        Dim cantidad As New producto_cantidad With {.producto_id = caja, .deposito_id = 2, .cantidad = 10}
+        cantidad.Insert(Nothing, Nothing)
         Dim padre As New producto
-        Assert.True(padre.FillBy(4))
-        Dim caja = EntidadBase.ListaSQL(Of producto_cantidad)(Nothing, "SELECT * FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2").Single
-        Dim antes = caja.cantidad
-        padre.lst_HijoProducto.Single(Function(h) h.id = hijo.id).v_Ingresar = 12
+        Assert.True(padre.FillBy(caja))
+        padre.lst_HijoProducto.Single(Function(h) h.id = taza).v_Ingresar = 12
 
         Dim cls As New ClsProducto
         cls.IniciarTrn()
-        cls.FraccionarProductos(padre, caja, 2, 1)
+        cls.FraccionarProductos(padre, cantidad, 2, 1)
         cls.gettrn.Commit()
 
-        Assert.Equal(antes - 2, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=4 AND deposito_id=2")))
-        Assert.Equal(12D, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=1", hijo.id)))
-        Dim movs = EntidadBase.LeerSQL(Nothing, "SELECT e.nombre, m.producto_id, m.deposito_id, m.cantidad FROM movimiento_cantidad m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE e.nombre LIKE 'FRACCIONADO%' ORDER BY e.nombre") _
+        Assert.Equal(8D, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=2", caja)))
+        Assert.Equal(12D, CDec(Escalar("SELECT cantidad FROM producto_cantidad WHERE producto_id=@p0 AND deposito_id=1", taza)))
+        Dim movs = EntidadBase.LeerSQL(Nothing, "SELECT e.nombre, m.producto_id, m.deposito_id, m.cantidad FROM movimiento_cantidad m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE m.producto_id IN (@p0) ORDER BY e.nombre", New List(Of Integer) From {caja, taza}) _
             .Select(Function(x) x("nombre") & ":" & CInt(x("producto_id")) & "@" & x("deposito_id") & "=" & CInt(x("cantidad"))).ToList
-        Assert.Equal({"FRACCIONADO EGRESO:4@2=2", "FRACCIONADO INGRESO:" & hijo.id & "@1=12"}, movs)
+        Assert.Equal({"FRACCIONADO EGRESO:" & caja & "@2=2", "FRACCIONADO INGRESO:" & taza & "@1=12"}, movs)
     End Sub
 
     <Fact>
     Public Sub LasPromocionesDeUnProductoSonLasSuyasYLasDeLosRubrosDeLosQueDesciende()
         Sesion.Abrir()
+        Dim tazon = NuevoProducto("TAZON DE CERAMICA", "7790001000506", "TZN", 900)
         Dim cls As New ClsPromocion
-        ' A new promotion with a line for the hob, saved in the caller's transaction.
-        cls.Promocion = New promocion With {.descripcion = "Semana del anafe", .empresa_id = 1, .desde = ClsMain.FechaHoy.AddDays(-1), .hasta = ClsMain.FechaHoy.AddDays(7)}
-        cls.Promocion.lstPromocionLinea.Add(New promocion_linea With {.producto_id = 3, .descripcion = "Anafe 5 %", .tipo = "PORCENTAJE", .descuento = 5})
+        ' A new promotion with a line for the bowl, saved in the caller's transaction.
+        cls.Promocion = New promocion With {.descripcion = "Semana del tazón", .empresa_id = 1, .desde = ClsMain.FechaHoy.AddDays(-1), .hasta = ClsMain.FechaHoy.AddDays(7)}
+        cls.Promocion.lstPromocionLinea.Add(New promocion_linea With {.producto_id = tazon, .descripcion = "Tazón 5 %", .tipo = "PORCENTAJE", .descuento = 5})
         cls.IniciarTrn()
         cls.PersistirPromocion()
         cls.gettrn.Commit()
@@ -448,14 +468,14 @@ Public Class StockTests
                      End Function
         ' The washing machine (rubro LAVARROPAS under ELECTRODOMESTICOS): its own wholesale line and its parent rubro's.
         Assert.Equal({"Electrodomésticos 10 %", "LAVARROPAS AUTOMATICO 8 KG"}, lineas(2))
-        ' The hob (rubro BAZAR): only the new line.
-        Assert.Equal({"Anafe 5 %"}, lineas(3))
+        ' The bowl (rubro BAZAR): only its new line.
+        Assert.Equal({"Tazón 5 %"}, lineas(tazon))
     End Sub
 
     <Fact>
     Public Sub AlElegirUnidadesNoSePuedenMarcarMasDeLasPedidas()
         Sesion.Abrir()
-        Dim lista = Unidades(2, 2)
+        Dim lista = NuevasUnidades(NuevoProducto("PAVA ELECTRICA", "7790001000508", "PV-1", 30000), 2, 2)
         Using d As New DlgProductoStkDetalle(lista, 1, False)
             d.Show()
             Application.DoEvents()
