@@ -33,7 +33,7 @@ Public Class FrmDevengamientos
             ' haber are summed, and name and document come from the group's first line. Two lines
             ' of 100 and 50 for the same key show as one row of 150. The projected property names
             ' must match the grid columns' DataPropertyName.
-            BsProceso.DataSource = Cls.lstLibroDiario.GroupBy(Function(l) New with {l.entidad_id,l.comprobante,l.cuota}, Function(a,b) new with {.entidad_id = a.entidad_id, .comprobante = a.comprobante,.cuota = a.cuota,Key .Group = b,.debe = b.Sum(function(l) l.debe),.haber = b.Sum(function(l) l.haber)}).Select(Function(a) New with{.comprobante = a.comprobante,.cuota = a.cuota, .debe = a.debe,.haber = a.haber,.entidad_id = a.entidad_id, .vEntidadAyN = a.Group.First().vEntidadAyN, .vDocumento = a.Group.First().vDocumento}).ToList
+            BsProceso.DataSource = Cls.lstLibroDiario.GroupBy(Function(l) New with {Key l.entidad_id,Key l.comprobante,Key l.cuota}, Function(a,b) new with {.entidad_id = a.entidad_id, .comprobante = a.comprobante,.cuota = a.cuota,Key .Group = b,.debe = b.Sum(function(l) l.debe),.haber = b.Sum(function(l) l.haber)}).Select(Function(a) New with{.comprobante = a.comprobante,.cuota = a.cuota, .debe = a.debe,.haber = a.haber,.entidad_id = a.entidad_id, .vEntidadAyN = a.Group.First().vEntidadAyN, .vDocumento = a.Group.First().vDocumento}).ToList
             dgvProceso.DataSource = BsProceso
             BsProceso.ResetBindings(False)
             lblTotal.Text = String.Format("Total a devengar: {0:c}", Cls.lstLibroDiario.Sum(function (l) l.debe - l.haber))

@@ -21,6 +21,7 @@ Public Class FrmProcesoEcom
     Private Sub btnSeleArchivo_Click(sender As Object, e As EventArgs) Handles btnSeleArchivo.Click
         Cls.ImportarArchivoBcoCtes(ProgressBar1, LbaDetalle)
         dgvDescEcom.DataSource = Cls.lstArchivoEcom
+        btnAceptar.Enabled = Cls.lstArchivoEcom.Count > 0
 
         If Cls.lstArchivoEcom.Count > 0 Then
             Dim ctaSoc = Cls.lstArchivoEcom.Sum(Function(l) l.cuota_soc)
@@ -48,6 +49,10 @@ Public Class FrmProcesoEcom
                 row.DefaultCellStyle.BackColor = Color.Red
             End If
         Next
+    End Sub
+
+    Private Sub btnCancelar_Click(sender As Object, e As EventArgs) Handles btnCancelar.Click
+        Me.Close()
     End Sub
 
     Private Sub btnAceptar_Click(sender As Object, e As EventArgs) Handles btnAceptar.Click
