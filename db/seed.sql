@@ -501,3 +501,257 @@ INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden
 INSERT INTO forma_pago_sucursal (forma_pago_id, sucursal_id) VALUES (60, 1), (61, 1), (62, 1);
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
  ('forma_pago', 60, 'comprobante', 'RECIBO'), ('forma_pago', 61, 'comprobante', 'RECIBO'), ('forma_pago', 62, 'comprobante', 'RECIBO');
+-- bancos
+-- Customers who owe instalments on the bank agreements, as the invoice screen leaves them: a sale
+-- paid in current-account instalments on the agreement's payment form, the first instalment due on
+-- the 10th of this month. Romero, Gómez, Aguirre and Zalazar (no bank account) pay by Bco Corrientes
+-- automatic debit, Sosa and Acosta by N.B.CH., Ojeda and Vallejos by Nación direct debit, Ramírez
+-- by Galicia, Duarte and Insaurralde by Macro. Aguirre has a credit balance on her agreement left by
+-- an earlier bank liquidation, so the files leave her out.
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+ (1201, 'Romero', 'Ana Beatriz', '27-30111222-5', 'D.N.I.', 30111222, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Av. Alberdi 401', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1202, 'Gómez', 'Luis Alberto', '20-27333444-1', 'D.N.I.', 27333444, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Santa María de Oro 402', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1203, 'Aguirre', 'Silvia Noemí', '27-31555666-5', 'D.N.I.', 31555666, 'FEMENINO', 'CASADO/A', '1980-01-01', 'French 403', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1211, 'Zalazar', 'Ricardo Hernán', '20-23111444-1', 'D.N.I.', 23111444, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Av. 25 de Mayo 411', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1204, 'Sosa', 'Ramón Esteban', '20-26777888-5', 'D.N.I.', 26777888, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Necochea 404', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1205, 'Acosta', 'Marta Elena', '27-29888990-6', 'D.N.I.', 29888990, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Pellegrini 405', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1206, 'Ojeda', 'Pedro Daniel', '20-24222333-1', 'D.N.I.', 24222333, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Av. Italia 406', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1207, 'Vallejos', 'Claudia Inés', '27-32444555-8', 'D.N.I.', 32444555, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Brown 407', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1208, 'Ramírez', 'Jorge Omar', '20-28666777-6', 'D.N.I.', 28666777, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Obligado 408', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1209, 'Duarte', 'Nora Beatriz', '27-33222111-1', 'D.N.I.', 33222111, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Av. Hernandarias 409', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1210, 'Insaurralde', 'Hugo Rubén', '20-25999001-8', 'D.N.I.', 25999001, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Don Bosco 410', 1, '', 'CONSUMIDOR FINAL', '', 0);
+INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
+ (1201, 1201, 601, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1202, 1202, 602, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1203, 1203, 603, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1211, 1211, 611, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1204, 1204, 604, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1205, 1205, 605, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1206, 1206, 606, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1207, 1207, 607, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1208, 1208, 608, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1209, 1209, 609, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1210, 1210, 610, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1);
+INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario_manana, horario_tarde) VALUES
+ (1201, 'CELULAR', '362', '4512011', '', '8 - 12', '16 - 20'),
+ (1202, 'CELULAR', '362', '4512021', '', '8 - 12', '16 - 20'),
+ (1203, 'CELULAR', '362', '4512031', '', '8 - 12', '16 - 20'),
+ (1211, 'CELULAR', '362', '4512111', '', '8 - 12', '16 - 20'),
+ (1204, 'CELULAR', '362', '4512041', '', '8 - 12', '16 - 20'),
+ (1205, 'CELULAR', '362', '4512051', '', '8 - 12', '16 - 20'),
+ (1206, 'CELULAR', '362', '4512061', '', '8 - 12', '16 - 20'),
+ (1207, 'CELULAR', '362', '4512071', '', '8 - 12', '16 - 20'),
+ (1208, 'CELULAR', '362', '4512081', '', '8 - 12', '16 - 20'),
+ (1209, 'CELULAR', '362', '4512091', '', '8 - 12', '16 - 20'),
+ (1210, 'CELULAR', '362', '4512101', '', '8 - 12', '16 - 20');
+INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1201, 2), (1202, 1), (1203, 2), (1211, 1), (1204, 2), (1205, 2), (1206, 1), (1207, 1), (1208, 1), (1209, 1), (1210, 1);
+INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES
+ (1201, '0940012200040012345670', '27-30111222-5', 'Romero Ana Beatriz', 'CAJA DE AHORRO', 'BANCO DE CORRIENTES'),
+ (1202, '0940035100040098765432', '20-27333444-1', 'Gómez Luis Alberto', 'CUENTA CORRIENTE', 'BANCO DE CORRIENTES'),
+ (1203, '0940012200040055551115', '27-31555666-5', 'Aguirre Silvia Noemí', 'CAJA DE AHORRO', 'BANCO DE CORRIENTES'),
+ (1204, '3110201800000090123456', '20-26777888-5', 'Sosa Ramón Esteban', 'CAJA DE AHORRO', 'NUEVO BANCO DEL CHACO'),
+ (1205, '3110045600000090876541', '27-29888990-6', 'Acosta Marta Elena', 'CAJA DE AHORRO', 'NUEVO BANCO DEL CHACO'),
+ (1206, '0112150600000215001232', '20-24222333-1', 'Ojeda Pedro Daniel', 'CAJA DE AHORRO', 'BANCO DE LA NACION ARGENTINA'),
+ (1207, '0112150600000215004569', '27-32444555-8', 'Vallejos Claudia Inés', 'CUENTA CORRIENTE', 'BANCO DE LA NACION ARGENTINA'),
+ (1208, '0070088700040123456780', '20-28666777-6', 'Ramírez Jorge Omar', 'CAJA DE AHORRO', 'BANCO DE GALICIA'),
+ (1209, '2850590900009400901119', '27-33222111-1', 'Duarte Nora Beatriz', 'CAJA DE AHORRO', 'BANCO MACRO'),
+ (1210, '2850590900009400902228', '20-25999001-8', 'Insaurralde Hugo Rubén', 'CUENTA CORRIENTE', 'BANCO MACRO');
+SET @vto = DATE(DATE_FORMAT(CURDATE(), '%Y-%m-10'));
+SET @fec = @vto - INTERVAL 1 MONTH;
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000101', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000101', @fec, @fec, 1201, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000101');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 50, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 20, 90000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410001, 1201, 1, 1, 30000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000101', 1, 3, 1, 0, 0),
+ (@proc, 11410001, 1201, 1, 1, 30000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000101', 2, 3, 1, 0, 0),
+ (@proc, 11410001, 1201, 1, 1, 30000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000101', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1201, 1, 1, 0, 74380.17, @fec, '0001-00000101', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1201, 1, 1, 0, 15619.83, @fec, '0001-00000101', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000102', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000102', @fec, @fec, 1202, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000102');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 30, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@fac, 0, 0, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1500, 0, 21, 0, 0, '', 'FLETE');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 20, 55500, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410001, 1202, 1, 1, 18500.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000102', 1, 3, 1, 0, 0),
+ (@proc, 11410001, 1202, 1, 1, 18500.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000102', 2, 3, 1, 0, 0),
+ (@proc, 11410001, 1202, 1, 1, 18500.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000102', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1202, 1, 1, 0, 44628.10, @fec, '0001-00000102', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1202, 1, 1, 0, 9371.90, @fec, '0001-00000102', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1202, 1, 1, 0, 1239.67, @fec, '0001-00000102', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1202, 1, 1, 0, 260.33, @fec, '0001-00000102', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000103', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000103', @fec, @fec, 1203, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000103');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 10, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@fac, 0, 0, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1500, 0, 21, 0, 0, '', 'FLETE'),
+ (@fac, 0, 0, 5, 0, 0, 0, 0, 0, 0, 1, 1, 5000, 0, 21, 0, 0, '', 'INSTALACION');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 20, 24500, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410001, 1203, 1, 1, 12250.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000103', 1, 2, 1, 0, 0),
+ (@proc, 11410001, 1203, 1, 1, 12250.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000103', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1203, 1, 1, 0, 14876.03, @fec, '0001-00000103', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1203, 1, 1, 0, 3123.97, @fec, '0001-00000103', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1203, 1, 1, 0, 1239.67, @fec, '0001-00000103', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1203, 1, 1, 0, 260.33, @fec, '0001-00000103', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1203, 1, 1, 0, 4132.23, @fec, '0001-00000103', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1203, 1, 1, 0, 867.77, @fec, '0001-00000103', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000111', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000111', @fec, @fec, 1211, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000111');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 20, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 20, 36000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410001, 1211, 1, 1, 18000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000111', 1, 2, 1, 0, 0),
+ (@proc, 11410001, 1211, 1, 1, 18000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000111', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1211, 1, 1, 0, 29752.07, @fec, '0001-00000111', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1211, 1, 1, 0, 6247.93, @fec, '0001-00000111', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000104', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000104', @fec, @fec, 1204, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000104');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 40, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@fac, 0, 0, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1500, 0, 21, 0, 0, '', 'FLETE'),
+ (@fac, 0, 0, 5, 0, 0, 0, 0, 0, 0, 1, 1, 5000, 0, 21, 0, 0, '', 'INSTALACION');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 22, 78500, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410003, 1204, 1, 1, 39250.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000104', 1, 2, 1, 0, 0),
+ (@proc, 11410003, 1204, 1, 1, 39250.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000104', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1204, 1, 1, 0, 59504.13, @fec, '0001-00000104', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1204, 1, 1, 0, 12495.87, @fec, '0001-00000104', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1204, 1, 1, 0, 1239.67, @fec, '0001-00000104', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1204, 1, 1, 0, 260.33, @fec, '0001-00000104', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1204, 1, 1, 0, 4132.23, @fec, '0001-00000104', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1204, 1, 1, 0, 867.77, @fec, '0001-00000104', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000105', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000105', @fec, @fec, 1205, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000105');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 40, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 22, 72000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410003, 1205, 1, 1, 24000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000105', 1, 3, 1, 0, 0),
+ (@proc, 11410003, 1205, 1, 1, 24000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000105', 2, 3, 1, 0, 0),
+ (@proc, 11410003, 1205, 1, 1, 24000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000105', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1205, 1, 1, 0, 59504.13, @fec, '0001-00000105', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1205, 1, 1, 0, 12495.87, @fec, '0001-00000105', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000106', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000106', @fec, @fec, 1206, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000106');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 55, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 24, 99000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410015, 1206, 1, 1, 33000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000106', 1, 3, 1, 0, 0),
+ (@proc, 11410015, 1206, 1, 1, 33000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000106', 2, 3, 1, 0, 0),
+ (@proc, 11410015, 1206, 1, 1, 33000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000106', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1206, 1, 1, 0, 81818.18, @fec, '0001-00000106', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1206, 1, 1, 0, 17181.82, @fec, '0001-00000106', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000107', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000107', @fec, @fec, 1207, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000107');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 35, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 24, 63000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 4, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410015, 1207, 1, 1, 15750.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000107', 1, 4, 1, 0, 0),
+ (@proc, 11410015, 1207, 1, 1, 15750.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000107', 2, 4, 1, 0, 0),
+ (@proc, 11410015, 1207, 1, 1, 15750.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000107', 3, 4, 1, 0, 0),
+ (@proc, 11410015, 1207, 1, 1, 15750.00, 0, @vto + INTERVAL 3 MONTH, '0001-00000107', 4, 4, 1, 0, 0),
+ (@proc, 41100003, 1207, 1, 1, 0, 52066.12, @fec, '0001-00000107', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1207, 1, 1, 0, 10933.88, @fec, '0001-00000107', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000108', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000108', @fec, @fec, 1208, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000108');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 45, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 31, 81000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410033, 1208, 1, 1, 27000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000108', 1, 3, 1, 0, 0),
+ (@proc, 11410033, 1208, 1, 1, 27000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000108', 2, 3, 1, 0, 0),
+ (@proc, 11410033, 1208, 1, 1, 27000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000108', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1208, 1, 1, 0, 66942.15, @fec, '0001-00000108', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1208, 1, 1, 0, 14057.85, @fec, '0001-00000108', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000109', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000109', @fec, @fec, 1209, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000109');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 35, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 28, 63000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410028, 1209, 1, 1, 21000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000109', 1, 3, 1, 0, 0),
+ (@proc, 11410028, 1209, 1, 1, 21000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000109', 2, 3, 1, 0, 0),
+ (@proc, 11410028, 1209, 1, 1, 21000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000109', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1209, 1, 1, 0, 52066.12, @fec, '0001-00000109', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1209, 1, 1, 0, 10933.88, @fec, '0001-00000109', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000110', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000110', @fec, @fec, 1210, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000110');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 40, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@fac, 0, 0, 4, 0, 0, 0, 0, 0, 0, 1, 1, 1500, 0, 21, 0, 0, '', 'FLETE');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 28, 73500, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410028, 1210, 1, 1, 36750.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000110', 1, 2, 1, 0, 0),
+ (@proc, 11410028, 1210, 1, 1, 36750.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000110', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1210, 1, 1, 0, 59504.13, @fec, '0001-00000110', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1210, 1, 1, 0, 12495.87, @fec, '0001-00000110', 1, 1, 1, 0, 0),
+ (@proc, 41100003, 1210, 1, 1, 0, 1239.67, @fec, '0001-00000110', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1210, 1, 1, 0, 260.33, @fec, '0001-00000110', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
+ ('LIQUIDACION BANCARIA', '', @vto - INTERVAL 20 DAY, @vto - INTERVAL 20 DAY, 'Liquidación bancaria correspondiente a la forma de pago BCO CTES DA', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410001, 1203, 1, 1, 0, 20000, @vto - INTERVAL 20 DAY, '', 0, 0, 1, 0, 0),
+ (@proc, 11210002, 0, 1, 1, 20000, 0, @vto - INTERVAL 20 DAY, '', 0, 0, 1, 0, 0);

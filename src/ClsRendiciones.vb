@@ -1393,6 +1393,7 @@ Friend Class ClsRendiciones
             ' never recorded.
             For Each cuentaConvenio As String In lstArchivoRespBco.Where(Function(l) l.Confirmado = "SI").Select(Function(l) l.CuentaConvenio).Distinct
                 FormaDePago = ClsEnumerados.Instancia.Formas_Pago.Find(Function(x) x.cuenta_id = cuentaConvenio).nombre
+                frm.Close() ' the window of the previous agreement
                 frm = FuncUtiles.FormularioProgreso(pb, lb)
                 ' The bar counts days of the month: its value is the day of the date being
                 ' processed, 1 to 31.

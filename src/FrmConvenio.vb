@@ -67,6 +67,8 @@ Public Class FrmConvenio
             ' Rebinding raises DataBindingComplete, where the totals, error counts, row colours
             ' and the Generar button are refreshed.
             bgsProceso.ResetBindings(False)
+            ' Mono's grid raises no DataBindingComplete when the binding source is reset.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then dgvProceso_DataBindingComplete(dgvProceso, Nothing)
 
             btnConfirmar.Focus()
         Catch ex As Exception

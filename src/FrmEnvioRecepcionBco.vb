@@ -37,6 +37,8 @@ Public Class FrmEnvioRecepcionBco
                 ' Raises DataBindingComplete, which recomputes the labels and the export button
                 ' state.
                 bgsComparacion.ResetBindings(False)
+                ' Mono's grid raises no DataBindingComplete when the binding source is reset.
+                If Type.GetType("Mono.Runtime") IsNot Nothing Then dgvProceso_DataBindingComplete(dgvComparacion, Nothing)
             End If
             gbxProceso.Enabled = True
         Catch ex As Exception

@@ -13,6 +13,13 @@ Namespace Global.modEntities
         Public Property sucursal_id As Integer
         Public Property conciliado As Boolean
 
+        ''' <summary>The point of sale as the lists show it: its number, then its name.</summary>
+        Public ReadOnly Property vDescripcionNro As String
+            Get
+                Return nro.ToString("0000") & " - " & nombre
+            End Get
+        End Property
+
         ''' <summary>Electronic invoices are numbered and authorised by the web service.</summary>
         Public ReadOnly Property v_FEWebService As Boolean
             Get

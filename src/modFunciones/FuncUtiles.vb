@@ -132,9 +132,12 @@ Namespace Global.modFunciones
 
         ''' <summary>
         ''' A small window holding the given bar and label, for the caller to show, advance and
-        ''' close.
+        ''' close. Callers keep their bar and label from one file to the next: those closed (so
+        ''' disposed) with an earlier window are replaced by new ones, starting from 0.
         ''' </summary>
-        Public Function FormularioProgreso(ByVal pb As ProgressBar, ByVal lbl As Label) As Form
+        Public Function FormularioProgreso(ByRef pb As ProgressBar, ByRef lbl As Label) As Form
+            If pb Is Nothing OrElse pb.IsDisposed Then pb = New ProgressBar
+            If lbl Is Nothing OrElse lbl.IsDisposed Then lbl = New Label
             Dim f As New Form
             With f
                 .Text = "Procesando..."
