@@ -447,9 +447,11 @@ Public Class ClsVendedor
 
     ''' <summary>
     ''' Keeps the rates paid as the period's commissions: each payment form and each combo gets
-    ''' the commission of that period and rate (created when there is none).
+    ''' the commission of that period and rate (created when there is none). Below the cut the
+    ''' rates paid are the fallback, not the period's, and nothing is kept.
     ''' </summary>
     Public Sub ActualizarComisiones(periodo As String)
+        If Not InfoParaMostrar.PasoCorte Then Exit Sub
         IniciarTrn()
         Try
             Dim comisiones = EntidadBase.ListaSQL(Of comision)(getConn, "SELECT * FROM comision WHERE periodo=@p0", periodo)

@@ -54,7 +54,7 @@ Partial Class FrmGestionProveedor
         Me.tlpEstadoCuenta.Name = "tlpEstadoCuenta"
         Me.tlpEstadoCuenta.RowCount = 1
         Me.tlpEstadoCuenta.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
-        Me.tlpEstadoCuenta.Size = New System.Drawing.Size(296, 25)
+        Me.tlpEstadoCuenta.Size = New System.Drawing.Size(296, 36)
         Me.tlpEstadoCuenta.TabIndex = 64
         '
         'lblCtaCte

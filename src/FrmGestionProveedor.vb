@@ -100,6 +100,7 @@ Public Class FrmGestionProveedor
     Private Sub FrmGestionProveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         modEstilos.ClsEstilo.AplicarEstilo(Me, modEntities.ClsVariablesSesion.Instancia)
         Me.Text = "Gestión del proveedor: " & Cls.Proveedor.v_ProveedorAyN
+        If maximizada Then Me.WindowState = FormWindowState.Maximized
 
         ' Hidden labels are still filled and coloured by RefrescarSaldos.
         lblCtaCte.Visible = modEntities.ClsVariablesSesion.Instancia.Usuario.vTienePermiso("VER CTA CTE GESTION PROVEEDOR")

@@ -21,6 +21,10 @@ Public Class FrmPagoComisiones
         dgvVentasCombo.AutoGenerateColumns = False
         dgvGastos.AutoGenerateColumns = False
 
+        ' Typed from the start: Mono's grid reads the columns' properties when it is bound.
+        bgsFormaPago.DataSource = GetType(PagoComsision)
+        bgsCombo.DataSource = GetType(PagoComsision)
+        bgsGasto.DataSource = GetType(factura_linea)
         dgvVentasFormasPago.DataSource = bgsFormaPago
         dgvVentasCombo.DataSource = bgsCombo
         dgvGastos.DataSource = bgsGasto
