@@ -236,7 +236,7 @@ Namespace Global.modTesoreria
         ''' <summary>
         ''' Deletes the receipt in the current transaction: the entry of its process, its cheque
         ''' movements, payments (with their card, cheque and current-account rows), lines, the
-        ''' receipt and its process.
+        ''' receipt and its process (and, when voided, the entry that reversed it).
         ''' </summary>
         Public Sub EliminarRecibo()
             Dim procesoId = Recibo.proceso_id
@@ -252,6 +252,13 @@ Namespace Global.modTesoreria
             If procesoId <> 0 Then
                 EntidadBase.EjecutarSQL(getConn, gettrn, "DELETE FROM libro_diario WHERE proceso_id=@p0", procesoId)
                 EntidadBase.EjecutarSQL(getConn, gettrn, "DELETE FROM proceso WHERE id=@p0", procesoId)
+            End If
+            If Recibo.anulado Then
+                ' A voided receipt also takes away the entry that reversed it.
+                For Each f In EntidadBase.LeerSQL(getConn, "SELECT id FROM proceso WHERE nombre='ANULACION RECIBO' AND comprobante=@p0 AND sucursal_id=@p1", Recibo.nro_recibo, Recibo.sucursal_id)
+                    EntidadBase.EjecutarSQL(getConn, gettrn, "DELETE FROM libro_diario WHERE proceso_id=@p0", f("id"))
+                    EntidadBase.EjecutarSQL(getConn, gettrn, "DELETE FROM proceso WHERE id=@p0", f("id"))
+                Next
             End If
             Recibo.Delete(getConn, gettrn)
         End Sub

@@ -13,10 +13,6 @@ Imports modVentas
 ''' </summary>
 Public Class GestionTests
 
-    Private Shared Function Escalar(ByVal sql As String, ParamArray p As Object()) As Object
-        Return EntidadBase.EscalarSQL(Nothing, Nothing, sql, p)
-    End Function
-
     Private Shared Function Cliente(ByVal id As Integer) As cliente
         Dim c As New cliente
         Assert.True(c.FillBycliente(id))
@@ -38,12 +34,12 @@ Public Class GestionTests
     End Function
 
     Private Shared Sub Seleccionar(ByVal hub As FrmGestionCliente, ByVal fac As factura)
-        Dim dgv = ClientesTests.Campo(Of DataGridView)(hub, "dgvFacturas")
+        Dim dgv = Campo(Of DataGridView)(hub, "dgvFacturas")
         Dim fila = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, factura).id = fac.id)
         dgv.ClearSelection()
         dgv.CurrentCell = fila.Cells(0)
         fila.Selected = True
-        ClientesTests.Invocar(hub, "dgvFacturas_SelectionChanged", EventArgs.Empty)
+        Llamar(hub, "dgvFacturas_SelectionChanged", hub, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -116,11 +112,11 @@ Public Class GestionTests
         Try
             Dim fac = FacturaDe(1001)
             Using f = Hub(Cliente(1001))
-                Dim eliminar = ClientesTests.Campo(Of ToolStripMenuItem)(f, "btnEliminarFactura")
+                Dim eliminar = Campo(Of ToolStripMenuItem)(f, "btnEliminarFactura")
                 Dim abrirMenu = Sub()
-                                    ClientesTests.Invocar(f, "btnBuscarCompra_Click", EventArgs.Empty)
+                                    Llamar(f, "btnBuscarCompra_Click", f, EventArgs.Empty)
                                     Seleccionar(f, fac)
-                                    ClientesTests.Invocar(f, "cmsCompras_Opening", New CancelEventArgs)
+                                    Llamar(f, "cmsCompras_Opening", f, New CancelEventArgs)
                                 End Sub
                 abrirMenu()
                 Assert.True(eliminar.Enabled)
@@ -157,10 +153,10 @@ Public Class GestionTests
         For Each id In {1001, 1002}
             Dim cli = Cliente(id)
             Using f = Hub(cli)
-                Dim tabs = ClientesTests.Campo(Of TabControl)(f, "tabGestion")
-                tabs.SelectedTab = ClientesTests.Campo(Of TabPage)(f, "tbpCuenta")
+                Dim tabs = Campo(Of TabControl)(f, "tabGestion")
+                tabs.SelectedTab = Campo(Of TabPage)(f, "tbpCuenta")
                 Application.DoEvents()
-                Dim rpt = DirectCast(ClientesTests.Campo(Of Telerik.ReportViewer.WinForms.ReportViewer)(f, "rvCuenta").Report, rptEstadoCuentaBelvitix)
+                Dim rpt = DirectCast(Campo(Of Telerik.ReportViewer.WinForms.ReportViewer)(f, "rvCuenta").Report, rptEstadoCuentaBelvitix)
                 Dim t = DirectCast(rpt.DataSource, DataTable)
                 Assert.Equal("SALDO ANTERIOR", t.Rows(0)("Operacion"))
                 Dim saldo = cli.Saldo(Date.MaxValue, True) + cli.Saldo(Date.MaxValue, False)
@@ -179,7 +175,7 @@ Public Class GestionTests
     End Sub
 
     <Fact>
-    Public Sub UnReciboDeUnaCuotaDebitaLaCajaYAcreditaEsaCuota()
+    Public Sub UnReciboDeUnaCuotaDebitaLaCajaYAcreditaEsaCuotaYAnuladoYBorradoNoDejaAsiento()
         Dim s = Sesion.Abrir()
         s.IniciarTrn()
         Try
@@ -210,15 +206,19 @@ Public Class GestionTests
             Assert.True(cob.lst_LibroDiario.Exists(Function(l) l.comprobante = "0001-00000002" AndAlso l.cuota = 2))
             Assert.Equal(24100D, cli.Saldo(Date.MaxValue, True))
             Assert.True(FacturaDe(1002).vTieneReciboAsociado)
+
+            ' Voided (its entry reversed) the instalment is owed again; deleted afterwards, no entry of it is left.
+            cob.AnularRecibo()
+            Assert.Equal(48200D, cli.Saldo(Date.MaxValue, True))
+            Assert.False(FacturaDe(1002).vTieneReciboAsociado)
+            cob.EliminarRecibo()
+            Assert.Equal(48200D, cli.Saldo(Date.MaxValue, True))
+            Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id WHERE p.comprobante=@p0 AND p.nombre LIKE '%RECIBO%'", cob.Recibo.nro_recibo)))
+            Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM recibo WHERE id=@p0", cob.Recibo.id)))
         Finally
             s.getTrn.Rollback()
         End Try
     End Sub
-
-    ''' <summary>The note form's own ClsFacturaVta (Protected), to save as its Guardar does past the confirmation.</summary>
-    Private Shared Function ClsDe(ByVal f As FrmNotaCD) As modVentas.ClsFacturaVta
-        Return CType(GetType(FrmNotaCD).GetField("Cls", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), modVentas.ClsFacturaVta)
-    End Function
 
     <Fact>
     Public Sub UnaNotaDeCreditoPorConceptoTomaElTipoDelClienteYElNumeroSiguienteDeLasNotas()
@@ -231,19 +231,20 @@ Public Class GestionTests
                 Using f As New FrmNotaCD("CREDITO", CType(fac.Clone, factura), fac.conciliado, s, False)
                     f.Show()
                     Application.DoEvents()
-                    Dim tipo = ClientesTests.Campo(Of ComboBox)(f, "cbxTipo").Text
-                    Dim nro = ClientesTests.Campo(Of TextBox)(f, "txtNroFact").Text
-                    Dim pto = CType(ClientesTests.Campo(Of ComboBox)(f, "cbxPtoVta").SelectedItem, pto_vta)
+                    Dim tipo = Campo(Of ComboBox)(f, "cbxTipo").Text
+                    Dim nro = Campo(Of TextBox)(f, "txtNroFact").Text
+                    Dim pto = CType(Campo(Of ComboBox)(f, "cbxPtoVta").SelectedItem, pto_vta)
                     ' A consumer under a registered company gets B; the notes count apart from the invoices (FC B 1 exists).
                     Assert.Equal("B", tipo)
                     Assert.Equal(esperado.ToString.PadLeft(8, "0"c), nro)
 
-                    Dim cls = ClsDe(f)
+                    ' The form's own ClsFacturaVta, saved as its Guardar does past the confirmation.
+                    Dim cls = Campo(Of modVentas.ClsFacturaVta)(f, "Cls")
                     Dim serv As New servicio
                     Assert.True(serv.FillBy(4))
                     cls.Factura.lst_FacturaLinea.Add(New factura_linea With {.EstadoFila = "N", .Servicio = serv, .servicio_id = 4, .descripcion = serv.descripcion,
                                                                             .cantidad = 1, .moneda_id = 1, .precio = -1500D, .iva = serv.iva, .Factura = cls.Factura})
-                    GetType(FrmNotaCD).GetMethod("ActualizarTotales", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+                    Llamar(f, "ActualizarTotales")
                     With cls.Factura
                         .fecha = ClsMain.FechaHoy : .vencimiento = .fecha : .tipo = tipo : .pto_vta_id = pto.id
                         .nro_factura = pto.nro.ToString.PadLeft(4, "0"c) & "-" & nro
