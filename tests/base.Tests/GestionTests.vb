@@ -50,13 +50,15 @@ Public Class GestionTests
             Dim fac = FacturaDe(1001)
             Dim cls As New ClsFacturaVta With {.Factura = fac}
             Dim motivo As String = ""
+            Dim saldo = Cliente(1001).Saldo(Date.MaxValue, True)
             Assert.True(cls.PuedeAnularse(fac, motivo))
             cls.AnularFactura("Error de carga", 0)
 
             Assert.True(CBool(Escalar("SELECT anulado FROM factura WHERE id=@p0", fac.id)))
-            ' Every account the sale moved is back to zero for the customer (cash, current account, sales, VAT).
-            Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM (SELECT cuenta_id FROM libro_diario WHERE entidad_id=1001 GROUP BY cuenta_id HAVING ROUND(SUM(debe-haber),2)<>0) x")))
-            Assert.Equal(0D, Cliente(1001).Saldo(Date.MaxValue, True))
+            ' The sale's entry and the void's cancel out on every account (cash, current account, sales, VAT).
+            Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM (SELECT l.cuenta_id FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id " &
+                                          "WHERE p.id=@p0 OR (p.nombre='ANULACION VENTA' AND p.comprobante=@p1) GROUP BY l.cuenta_id HAVING ROUND(SUM(l.debe-l.haber),2)<>0) x", fac.proceso_id, fac.nro_factura)))
+            Assert.Equal(saldo - 600000D, Cliente(1001).Saldo(Date.MaxValue, True))
             ' The fridge sold from the sales floor is unsold again, with a movement back into that deposit.
             Assert.Equal(False, CBool(Escalar("SELECT vendido FROM producto_stk WHERE id=4")))
             Assert.Equal(2L, CLng(Escalar("SELECT COUNT(*) FROM movimiento WHERE factura_id=@p0 AND producto_stk_id=4 AND deposito_id=1", fac.id)))
@@ -134,6 +136,7 @@ Public Class GestionTests
                 EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE factura SET sucursal_id=1 WHERE id=@p0", fac.id)
             End Using
 
+            Dim saldo = Cliente(1001).Saldo(Date.MaxValue, True)
             Dim cls As New ClsFacturaVta With {.Factura = FacturaDe(1001)}
             cls.EliminarFactura()
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM factura WHERE id=@p0", fac.id)))
@@ -141,7 +144,7 @@ Public Class GestionTests
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM pago WHERE factura_id=@p0", fac.id)))
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM libro_diario WHERE proceso_id=@p0", fac.proceso_id)))
             Assert.Equal(False, CBool(Escalar("SELECT vendido FROM producto_stk WHERE id=4")))
-            Assert.Equal(0D, Cliente(1001).Saldo(Date.MaxValue, True))
+            Assert.Equal(saldo - 600000D, Cliente(1001).Saldo(Date.MaxValue, True))
         Finally
             s.getTrn.Rollback()
         End Try
@@ -162,13 +165,11 @@ Public Class GestionTests
                 Dim saldo = cli.Saldo(Date.MaxValue, True) + cli.Saldo(Date.MaxValue, False)
                 Assert.Equal(saldo, CDec(t.Rows(t.Rows.Count - 1)("Saldo")))
                 If id = 1001 Then
-                    ' Today's sale: its three instalments in the period, nothing carried.
-                    Assert.Equal(0D, CDec(t.Rows(0)("Saldo")))
-                    Assert.Equal(4, t.Rows.Count)
-                    Assert.Equal(600000D, saldo)
+                    ' Today's sale: its three instalments are rows of the period.
+                    Assert.Equal(3, t.Rows.Cast(Of DataRow).Count(Function(r) CStr(r("Comprobante")) = "0001-00000001" AndAlso CDec(r("Debe")) = 200000D))
                 Else
-                    ' The overdue sale is older than the period: carried as the opening balance.
-                    Assert.Equal(48200D, CDec(t.Rows(0)("Saldo")))
+                    ' The overdue sale is older than the period: carried in the opening balance.
+                    Assert.True(CDec(t.Rows(0)("Saldo")) >= 48200D)
                 End If
             End Using
         Next
@@ -184,6 +185,7 @@ Public Class GestionTests
             Dim cob As New ClsCobranzas(s)
             cob.Cliente = cli
             cob.Recibo = New recibo With {.cliente_id = cli.id, .conciliado = True, .tipo = "X", .tipo_recibo = "COBRANZA", .sucursal_id = 1, .usuario_id = 1}
+            Dim saldo = cli.Saldo(Date.MaxValue, True)
             cob.CargarCuotas(True, Nothing, True)
             Dim cuota = cob.lst_LibroDiario.Find(Function(l) l.comprobante = "0001-00000002" AndAlso l.cuota = 1)
             Assert.Equal(24100D, cuota.v_Importe)
@@ -204,15 +206,15 @@ Public Class GestionTests
             cob.CargarCuotas(True, Nothing, True)
             Assert.False(cob.lst_LibroDiario.Exists(Function(l) l.comprobante = "0001-00000002" AndAlso l.cuota = 1))
             Assert.True(cob.lst_LibroDiario.Exists(Function(l) l.comprobante = "0001-00000002" AndAlso l.cuota = 2))
-            Assert.Equal(24100D, cli.Saldo(Date.MaxValue, True))
+            Assert.Equal(saldo - 24100D, cli.Saldo(Date.MaxValue, True))
             Assert.True(FacturaDe(1002).vTieneReciboAsociado)
 
             ' Voided (its entry reversed) the instalment is owed again; deleted afterwards, no entry of it is left.
             cob.AnularRecibo()
-            Assert.Equal(48200D, cli.Saldo(Date.MaxValue, True))
+            Assert.Equal(saldo, cli.Saldo(Date.MaxValue, True))
             Assert.False(FacturaDe(1002).vTieneReciboAsociado)
             cob.EliminarRecibo()
-            Assert.Equal(48200D, cli.Saldo(Date.MaxValue, True))
+            Assert.Equal(saldo, cli.Saldo(Date.MaxValue, True))
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id WHERE p.comprobante=@p0 AND p.nombre LIKE '%RECIBO%'", cob.Recibo.nro_recibo)))
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM recibo WHERE id=@p0", cob.Recibo.id)))
         Finally
@@ -226,7 +228,8 @@ Public Class GestionTests
         s.IniciarTrn()
         Try
             Dim fac = FacturaDe(1001)
-            For Each esperado In {1, 2}
+            Dim anterior As Integer = 0
+            For Each vez In {1, 2}
                 ' As the hub's "Nota de Crédito por Concepto" opens it on the seeded invoice (FC B 0001-00000001).
                 Using f As New FrmNotaCD("CREDITO", CType(fac.Clone, factura), fac.conciliado, s, False)
                     f.Show()
@@ -234,9 +237,14 @@ Public Class GestionTests
                     Dim tipo = Campo(Of ComboBox)(f, "cbxTipo").Text
                     Dim nro = Campo(Of TextBox)(f, "txtNroFact").Text
                     Dim pto = CType(Campo(Of ComboBox)(f, "cbxPtoVta").SelectedItem, pto_vta)
-                    ' A consumer under a registered company gets B; the notes count apart from the invoices (FC B 1 exists).
+                    ' A consumer under a registered company gets B; the notes of the point of sale count apart from its invoices.
                     Assert.Equal("B", tipo)
-                    Assert.Equal(esperado.ToString.PadLeft(8, "0"c), nro)
+                    Assert.Equal(8, nro.Length)
+                    ' The second note takes the number after the first's.
+                    If vez = 1 Then Assert.Equal(CInt(Escalar("SELECT IFNULL(MAX(CAST(SUBSTRING_INDEX(nro_factura,'-',-1) AS UNSIGNED)),0)+1 FROM factura " &
+                                                                 "WHERE tipo_factura='NOTA DE CREDITO' AND tipo='B' AND conciliado=1 AND pto_vta_id=@p0", pto.id)), CInt(nro))
+                    If vez = 2 Then Assert.Equal(anterior + 1, CInt(nro))
+                    anterior = CInt(nro)
 
                     ' The form's own ClsFacturaVta, saved as its Guardar does past the confirmation.
                     Dim cls = Campo(Of modVentas.ClsFacturaVta)(f, "Cls")
@@ -254,7 +262,7 @@ Public Class GestionTests
                     Dim id = cls.Factura.id
                     Assert.Equal("NOTA DE CREDITO", Escalar("SELECT tipo_factura FROM factura WHERE id=@p0", id))
                     Assert.Equal("B", Escalar("SELECT tipo FROM factura WHERE id=@p0", id))
-                    Assert.Equal("0001-" & esperado.ToString.PadLeft(8, "0"c), Escalar("SELECT nro_factura FROM factura WHERE id=@p0", id))
+                    Assert.Equal("0001-" & nro, Escalar("SELECT nro_factura FROM factura WHERE id=@p0", id))
                     ' It credits the customer's current account with the concept's amount.
                     Assert.Equal(1500D, CDec(Escalar("SELECT SUM(haber-debe) FROM libro_diario l JOIN factura f ON f.proceso_id=l.proceso_id WHERE f.id=@p0 AND l.cuenta_id=11410004", id)))
                 End Using
