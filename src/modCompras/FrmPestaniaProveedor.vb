@@ -57,10 +57,6 @@ Namespace Global.modCompras
             RaiseEvent RefreshNeeded(Me)
         End Sub
 
-        Protected Sub NotificarCambios()
-            RaiseEvent RefreshNeeded(Me)
-        End Sub
-
         ''' <summary>The rows of the list between the two dates.</summary>
         Protected Overridable Function Cargar(ByVal desde As Date, ByVal hasta As Date) As Object
             Return Nothing

@@ -47,10 +47,6 @@ Namespace Global.modEntities
             Return If(n Is Nothing, 0, CInt(n)) + 1
         End Function
 
-        Public Function FillByorden_pago(ByVal id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return FillBy(id, conn)
-        End Function
-
         ''' <summary>The supplier's orders dated between the two dates, newest first.</summary>
         Public Shared Function FillListByProveedor(ByVal proveedor_id As Integer, ByVal desde As Date, ByVal hasta As Date,
                                                    Optional ByVal conn As MySqlConnection = Nothing) As List(Of orden_pago)
