@@ -15,7 +15,7 @@ Public Class ClientesTests
         Dim cls As New ClsCliente
         With cls.Cliente
             .EstadoFila_cliente = "N"
-            .apellido = "QUIROGA" : .nombre = "ELENA" : .tipo_documento = "D.N.I." : .nro_documento = 31555666
+            .apellido = "QUIROGA" : .nombre = "ELENA" : .tipo_documento = "D.N.I." : .nro_documento = 30999111
             .localidad_id = 1 : .sucursal_id = 1 : .profesion_id = 1 : .ocupacion_id = 1 : .domicilio = "Mitre 120"
             .lst_Telefono.Add(New telefono With {.cod_area = "362", .numero = "4100001", .tipo = "PARTICULAR", .EstadoFila = "N"})
             .lst_Telefono.Add(New telefono With {.cod_area = "362", .numero = "154100002", .tipo = "CELULAR", .EstadoFila = "N"})
@@ -64,7 +64,7 @@ Public Class ClientesTests
         cli.lstMail.Add(New mail With {.email = "equiroga@trabajo.com.ar", .tipo = "LABORAL"})
         Assert.True(cls2.SaveCliente(tabs, tabAsociado, tabDatosComple))
         Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM cliente WHERE entidad_id=@p0", id)))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM entidad WHERE nro_documento=31555666")))
+        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM entidad WHERE nro_documento=30999111")))
         Assert.Equal("Mitre 240", Escalar("SELECT domicilio FROM entidad WHERE id=@p0", id))
         Assert.Equal("154100002", Escalar("SELECT GROUP_CONCAT(numero) FROM telefono WHERE entidad_id=@p0", id))
         Assert.Equal(2L, CLng(Escalar("SELECT COUNT(*) FROM mail WHERE entidad_id=@p0", id)))

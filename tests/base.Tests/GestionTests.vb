@@ -38,12 +38,12 @@ Public Class GestionTests
     End Function
 
     Private Shared Sub Seleccionar(ByVal hub As FrmGestionCliente, ByVal fac As factura)
-        Dim dgv = ClientesTests.Campo(Of DataGridView)(hub, "dgvFacturas")
+        Dim dgv = Campo(Of DataGridView)(hub, "dgvFacturas")
         Dim fila = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, factura).id = fac.id)
         dgv.ClearSelection()
         dgv.CurrentCell = fila.Cells(0)
         fila.Selected = True
-        ClientesTests.Invocar(hub, "dgvFacturas_SelectionChanged", EventArgs.Empty)
+        Llamar(hub, "dgvFacturas_SelectionChanged", hub, EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -113,11 +113,11 @@ Public Class GestionTests
         Try
             Dim fac = FacturaDe(1001)
             Using f = Hub(Cliente(1001))
-                Dim eliminar = ClientesTests.Campo(Of ToolStripMenuItem)(f, "btnEliminarFactura")
+                Dim eliminar = Campo(Of ToolStripMenuItem)(f, "btnEliminarFactura")
                 Dim abrirMenu = Sub()
-                                    ClientesTests.Invocar(f, "btnBuscarCompra_Click", EventArgs.Empty)
+                                    Llamar(f, "btnBuscarCompra_Click", f, EventArgs.Empty)
                                     Seleccionar(f, fac)
-                                    ClientesTests.Invocar(f, "cmsCompras_Opening", New CancelEventArgs)
+                                    Llamar(f, "cmsCompras_Opening", f, New CancelEventArgs)
                                 End Sub
                 abrirMenu()
                 Assert.True(eliminar.Enabled)
@@ -154,10 +154,10 @@ Public Class GestionTests
         For Each id In {1001, 1002}
             Dim cli = Cliente(id)
             Using f = Hub(cli)
-                Dim tabs = ClientesTests.Campo(Of TabControl)(f, "tabGestion")
-                tabs.SelectedTab = ClientesTests.Campo(Of TabPage)(f, "tbpCuenta")
+                Dim tabs = Campo(Of TabControl)(f, "tabGestion")
+                tabs.SelectedTab = Campo(Of TabPage)(f, "tbpCuenta")
                 Application.DoEvents()
-                Dim rpt = DirectCast(ClientesTests.Campo(Of Telerik.ReportViewer.WinForms.ReportViewer)(f, "rvCuenta").Report, rptEstadoCuentaBelvitix)
+                Dim rpt = DirectCast(Campo(Of Telerik.ReportViewer.WinForms.ReportViewer)(f, "rvCuenta").Report, rptEstadoCuentaBelvitix)
                 Dim t = DirectCast(rpt.DataSource, DataTable)
                 Assert.Equal("SALDO ANTERIOR", t.Rows(0)("Operacion"))
                 Dim saldo = cli.Saldo(Date.MaxValue, True) + cli.Saldo(Date.MaxValue, False)
@@ -228,9 +228,9 @@ Public Class GestionTests
                 Using f As New FrmNotaCD("CREDITO", CType(fac.Clone, factura), fac.conciliado, s, False)
                     f.Show()
                     Application.DoEvents()
-                    Dim tipo = ClientesTests.Campo(Of ComboBox)(f, "cbxTipo").Text
-                    Dim nro = ClientesTests.Campo(Of TextBox)(f, "txtNroFact").Text
-                    Dim pto = CType(ClientesTests.Campo(Of ComboBox)(f, "cbxPtoVta").SelectedItem, pto_vta)
+                    Dim tipo = Campo(Of ComboBox)(f, "cbxTipo").Text
+                    Dim nro = Campo(Of TextBox)(f, "txtNroFact").Text
+                    Dim pto = CType(Campo(Of ComboBox)(f, "cbxPtoVta").SelectedItem, pto_vta)
                     ' A consumer under a registered company gets B; the notes count apart from the invoices (FC B 1 exists).
                     Assert.Equal("B", tipo)
                     Assert.Equal(esperado.ToString.PadLeft(8, "0"c), nro)
