@@ -117,7 +117,9 @@ Public Class DevengamientosTests
         ' The older debt is on 11410001, last in ORDEN_PRIORIDAD_COBRO; the newer on 11410004, first.
         Deuda(socio, 11410001, 1000D, ClsMain.FechaHoy.AddDays(-20), "T-ECOM-1")
         Deuda(socio, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-4")
-        Using f = Importar(LineaBcoCtes(41000002, "PRUEBA SOCIO", 1500D), LineaBcoCtes(25111222, "BENITEZ CARLOS ALBERTO", 100D),
+        Dim otro = NuevoSocio(41000004)
+        Deuda(otro, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-O")
+        Using f = Importar(LineaBcoCtes(41000002, "PRUEBA SOCIO", 1500D), LineaBcoCtes(41000004, "PRUEBA OTRO", 100D),
                            LineaBcoCtes(99999991, "DESCONOCIDO", 50D))
             Dim grilla = Campo(Of DataGridView)(f, "dgvDescEcom")
             Assert.Equal(3, grilla.Rows.Count)
@@ -131,7 +133,7 @@ Public Class DevengamientosTests
         Dim p = UltimoProceso("DESCUENTO ECOM")
         Assert.Equal(1000D, Haber(p, "T-ECOM-4"))
         Assert.Equal(500D, Haber(p, "T-ECOM-1"))
-        Assert.Equal(100D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0 AND entidad_id=1002", p)))
+        Assert.Equal(100D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0 AND entidad_id=@p1", p, otro)))
         ' One debit on CUENTA_DESCUENTO_ECOM balances the credits.
         Assert.Equal(1600D, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11430201", p)))
         Assert.Equal(1600D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0", p)))
