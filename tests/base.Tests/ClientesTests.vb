@@ -4,20 +4,6 @@ Imports base
 ''' <summary>The customer record (FrmAsociado) and its save (ClsCliente.SaveCliente).</summary>
 Public Class ClientesTests
 
-    ''' <summary>A control or component the form declares (Friend, so read through reflection).</summary>
-    Friend Shared Function Campo(Of T)(ByVal f As Object, ByVal nombre As String) As T
-        Return CType(f.GetType.GetProperty(nombre, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(f, Nothing), T)
-    End Function
-
-    ''' <summary>Calls a private handler of the form.</summary>
-    Friend Shared Sub Invocar(ByVal f As Object, ByVal metodo As String, ByVal e As EventArgs)
-        f.GetType.GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {f, e})
-    End Sub
-
-    Friend Shared Function Escalar(ByVal sql As String, ParamArray p As Object()) As Object
-        Return EntidadBase.EscalarSQL(Nothing, Nothing, sql, p)
-    End Function
-
     <Fact>
     Public Sub SaveClienteGuardaElClienteNuevoConSusFilasYAlReabrirloGuardaSusCambios()
         Sesion.Abrir()
@@ -29,7 +15,7 @@ Public Class ClientesTests
         Dim cls As New ClsCliente
         With cls.Cliente
             .EstadoFila_cliente = "N"
-            .apellido = "QUIROGA" : .nombre = "ELENA" : .tipo_documento = "D.N.I." : .nro_documento = 31555666
+            .apellido = "QUIROGA" : .nombre = "ELENA" : .tipo_documento = "D.N.I." : .nro_documento = 30999111
             .localidad_id = 1 : .sucursal_id = 1 : .profesion_id = 1 : .ocupacion_id = 1 : .domicilio = "Mitre 120"
             .lst_Telefono.Add(New telefono With {.cod_area = "362", .numero = "4100001", .tipo = "PARTICULAR", .EstadoFila = "N"})
             .lst_Telefono.Add(New telefono With {.cod_area = "362", .numero = "154100002", .tipo = "CELULAR", .EstadoFila = "N"})
@@ -78,7 +64,7 @@ Public Class ClientesTests
         cli.lstMail.Add(New mail With {.email = "equiroga@trabajo.com.ar", .tipo = "LABORAL"})
         Assert.True(cls2.SaveCliente(tabs, tabAsociado, tabDatosComple))
         Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM cliente WHERE entidad_id=@p0", id)))
-        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM entidad WHERE nro_documento=31555666")))
+        Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM entidad WHERE nro_documento=30999111")))
         Assert.Equal("Mitre 240", Escalar("SELECT domicilio FROM entidad WHERE id=@p0", id))
         Assert.Equal("154100002", Escalar("SELECT GROUP_CONCAT(numero) FROM telefono WHERE entidad_id=@p0", id))
         Assert.Equal(2L, CLng(Escalar("SELECT COUNT(*) FROM mail WHERE entidad_id=@p0", id)))
@@ -124,9 +110,9 @@ Public Class ClientesTests
 
             ' The document takes digits only; Enter moves on.
             Dim letra As New KeyPressEventArgs("a"c), digito As New KeyPressEventArgs("5"c), enter As New KeyPressEventArgs(ChrW(13))
-            Invocar(f, "txtDocumento_KeyPress", letra)
-            Invocar(f, "txtDocumento_KeyPress", digito)
-            Invocar(f, "txtDocumento_KeyPress", enter)
+            Llamar(f, "txtDocumento_KeyPress", f, letra)
+            Llamar(f, "txtDocumento_KeyPress", f, digito)
+            Llamar(f, "txtDocumento_KeyPress", f, enter)
             Assert.True(letra.Handled)
             Assert.False(digito.Handled)
             Assert.True(enter.Handled)
