@@ -2,9 +2,9 @@ Imports System.Reflection
 Imports base
 
 Public Class VentasTests
-    Private Shared Function Cliente() As cliente
+    Private Shared Function Cliente(Optional id As Integer = 1001) As cliente
         Dim c As New cliente
-        c.FillBycliente(1001, ClsVariablesSesion.Instancia.getConn)
+        c.FillBycliente(id, ClsVariablesSesion.Instancia.getConn)
         Return c
     End Function
 
@@ -13,8 +13,8 @@ Public Class VentasTests
     ''' services given put on lines as the screen puts them and the automatic current-account
     ''' payment taken away.
     ''' </summary>
-    Private Shared Function NuevaVenta(stk As Integer(), servicios As Integer()) As FrmFacturaCliente
-        Dim frm As New FrmFacturaCliente(Cliente(), True, Nothing)
+    Private Shared Function NuevaVenta(stk As Integer(), servicios As Integer(), Optional cliente_id As Integer = 1001) As FrmFacturaCliente
+        Dim frm As New FrmFacturaCliente(Cliente(cliente_id), True, Nothing)
         frm.Show()
         Application.DoEvents()
         Dim cls = DirectCast(Campo(frm, "Cls"), base.ClsFacturaVta)
@@ -329,33 +329,52 @@ Public Class VentasTests
     <Fact>
     Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
         Sesion.Abrir()
-        Dim frm = NuevaVenta({}, {})
+        ' A customer of its own (other tests read the seeded ones' accounts) buys on account in three
+        ' instalments (with the 10 % of the three-instalment plan: 550 each).
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO entidad (apellido, nombre, cuil, tipo_documento, nro_documento, domicilio, localidad_id, iva, baja) VALUES ('Refinancia', 'Cliente', '20-30111222-3', 'D.N.I.', 30111222, 'Mitre 10', 1, 'CONSUMIDOR FINAL', 0)")
+        Dim cli = CInt(Escalar("SELECT LAST_INSERT_ID()"))
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente (id, entidad_id, sucursal_id, estado_id) VALUES (@p0, @p0, 1, 1)", cli)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (@p0, 1)", cli)
+        Dim venta = NuevaVenta({}, {4}, cli)
+        Dim cls = DirectCast(Campo(venta, "Cls"), base.ClsFacturaVta)
+        cls.Factura.lst_FacturaLinea.Single.precio = 1500D
+        Using d As New Dialogos(venta)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p)
+                                                     Control(Of NumericUpDown)(p, "nudCuotasCtaCte").Value = 3
+                                                     AceptarPago(p, 2, 1500D)
+                                                 End Sub)
+            Llamar(venta, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim cuentas = Guardar(venta)
+        Dim nro = CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", cuentas))
+        ' A new sale refinances its second instalment.
+        Dim frm = NuevaVenta({}, {}, cli)
         Using d As New Dialogos(frm)
-            ' The second instalment of the customer's seeded invoice on account.
             d.Responder(Of modTesoreria.DlgCuotasCliente)(Sub(c)
                                                              Dim g = Control(Of DataGridView)(c, "dgvCuotas")
                                                              Dim col = g.Columns.OfType(Of DataGridViewCheckBoxColumn).First
                                                              For Each fila As DataGridViewRow In g.Rows
-                                                                 If CType(fila.DataBoundItem, libro_diario).cuota = 2 Then fila.Cells(col.Index).Value = True
+                                                                 Dim ld = CType(fila.DataBoundItem, libro_diario)
+                                                                 If ld.comprobante = nro AndAlso ld.cuota = 2 Then fila.Cells(col.Index).Value = True
                                                              Next
                                                              Control(Of Button)(c, "btnAceptar").PerformClick()
                                                          End Sub)
             Llamar(frm, "btnRefinanciacion_Click", Nothing, EventArgs.Empty)
         End Using
         Dim tot = Total(frm)
-        Assert.Equal(200000D, tot)
+        Assert.Equal(550D, tot)
         Using d As New Dialogos(frm)
             d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
             Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
         End Using
         Dim id = Guardar(frm)
         Assert.NotEqual(0, id)
-        Assert.Equal("REFINANCIACION. Comprobante 0001-00000001", Escalar("SELECT descripcion FROM factura_linea WHERE factura_id=@p0", id))
+        Assert.Equal("REFINANCIACION. Comprobante " & nro, Escalar("SELECT descripcion FROM factura_linea WHERE factura_id=@p0", id))
         ' The note credits the refinanced amount on the old invoice, and nothing else.
-        Dim nc = Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=1001")
+        Dim nc = Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=@p0", cli)
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM factura_linea WHERE factura_id=@p0", nc))
-        Assert.Equal(-200000D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
-        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=1001"))
+        Assert.Equal(-550D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=@p0", cli))
     End Sub
 End Class
 
