@@ -126,7 +126,7 @@ Public Class DevengamientosTests
             Assert.Equal(Color.Red, grilla.Rows(2).DefaultCellStyle.BackColor)
             Assert.NotEqual(Color.Red, grilla.Rows(0).DefaultCellStyle.BackColor)
             Assert.Equal("No se encontraron 1 Asociados", Campo(Of Label)(f, "lblError").Text)
-            Assert.Contains("1,650.00", Campo(Of Label)(f, "lblTotalServicios").Text)
+            Assert.Contains("1.650,00", Campo(Of Label)(f, "lblTotalServicios").Text)
 
             Respondiendo(Sub() Campo(Of Button)(f, "btnAceptar").PerformClick(), Pulsar("Yes"))
         End Using
