@@ -97,7 +97,6 @@ Partial Class FrmPrincipal
         Me.MainMenuStrip = Me.mnuPrincipal
         Me.Name = "FrmPrincipal"
         Me.Text = "Gestión"
-        Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.mnuPrincipal.ResumeLayout(False)
         Me.mnuPrincipal.PerformLayout()
         Me.stsPrincipal.ResumeLayout(False)

@@ -7,6 +7,8 @@ Imports modEntities
 Public Class FrmPrincipal
 
     Private Sub FrmPrincipal_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The whole screen (a maximized window where no window manager maximizes it).
+        Me.Bounds = Screen.PrimaryScreen.WorkingArea
         Dim s = ClsVariablesSesion.Instancia
         Me.Text = "Gestión - " & s.Empresa.razonsocial & " - " & s.Sucursal.nombre & " - " & s.Usuario.ApeyNom
         lblUsuario.Text = "Usuario: " & s.Usuario.usuario
