@@ -293,9 +293,13 @@ Namespace Global.modEntities
         End Sub
 #End Region
 
-        ''' <summary>A related row, loaded on first use and again when its id changes.</summary>
+        ''' <summary>
+        ''' A related row, loaded on first use and again when its id changes. A row the caller set
+        ''' stays while the id is 0: a row linked before it was saved is still the one linked once
+        ''' it gets its id.
+        ''' </summary>
         Protected Shared Function FilaRelacionada(Of T As {EntidadBase, New})(ByRef cache As T, ByVal id As Integer) As T
-            If cache Is Nothing OrElse cache.IdFila <> id Then
+            If cache Is Nothing OrElse (id <> 0 AndAlso cache.IdFila <> id) Then
                 cache = New T
                 If id <> 0 Then cache.FillBy(id)
             End If

@@ -35,7 +35,7 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                Return FilaVinculada(_Entidad, entidad_id)
+                Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value
@@ -67,7 +67,7 @@ Namespace Global.modEntities
         Private _Sucursal As sucursal
         Public Property Sucursal As sucursal
             Get
-                Return FilaVinculada(_Sucursal, sucursal_id)
+                Return FilaRelacionada(_Sucursal, sucursal_id)
             End Get
             Set(value As sucursal)
                 _Sucursal = value
@@ -78,7 +78,7 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                Return FilaVinculada(_Usuario, usuario_id)
+                Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
                 _Usuario = value
@@ -89,7 +89,7 @@ Namespace Global.modEntities
         Private _Pto_vta As pto_vta
         Public Property Pto_vta As pto_vta
             Get
-                Return FilaVinculada(_Pto_vta, pto_vta_id)
+                Return FilaRelacionada(_Pto_vta, pto_vta_id)
             End Get
             Set(value As pto_vta)
                 _Pto_vta = value
@@ -100,7 +100,7 @@ Namespace Global.modEntities
         Private _Proceso As proceso
         Public Property Proceso As proceso
             Get
-                Return FilaVinculada(_Proceso, proceso_id)
+                Return FilaRelacionada(_Proceso, proceso_id)
             End Get
             Set(value As proceso)
                 _Proceso = value
@@ -111,7 +111,7 @@ Namespace Global.modEntities
         Private _Prefactura As prefactura
         Public Property Prefactura As prefactura
             Get
-                Return FilaVinculada(_Prefactura, prefactura_id)
+                Return FilaRelacionada(_Prefactura, prefactura_id)
             End Get
             Set(value As prefactura)
                 _Prefactura = value
@@ -122,7 +122,7 @@ Namespace Global.modEntities
         Private _Comunicacion_linea As comunicacion_linea
         Public Property Comunicacion_linea As comunicacion_linea
             Get
-                Return FilaVinculada(_Comunicacion_linea, comunicacion_linea_id)
+                Return FilaRelacionada(_Comunicacion_linea, comunicacion_linea_id)
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value

@@ -41,7 +41,7 @@ Namespace Global.modEntities
         Private _Factura As factura
         Public Property Factura As factura
             Get
-                Return FilaVinculada(_Factura, factura_id)
+                Return FilaRelacionada(_Factura, factura_id)
             End Get
             Set(value As factura)
                 _Factura = value
@@ -53,7 +53,7 @@ Namespace Global.modEntities
         Public Property Producto As producto
             Get
                 Dim pid = If(producto_id = 0 AndAlso producto_stk_id > 0, Producto_stk.producto_id, producto_id)
-                Return FilaVinculada(_Producto, pid)
+                Return FilaRelacionada(_Producto, pid)
             End Get
             Set(value As producto)
                 _Producto = value
@@ -64,7 +64,7 @@ Namespace Global.modEntities
         Private _Producto_stk As producto_stk
         Public Property Producto_stk As producto_stk
             Get
-                Return FilaVinculada(_Producto_stk, producto_stk_id)
+                Return FilaRelacionada(_Producto_stk, producto_stk_id)
             End Get
             Set(value As producto_stk)
                 _Producto_stk = value
@@ -75,7 +75,7 @@ Namespace Global.modEntities
         Private _Servicio As servicio
         Public Property Servicio As servicio
             Get
-                Return FilaVinculada(_Servicio, servicio_id)
+                Return FilaRelacionada(_Servicio, servicio_id)
             End Get
             Set(value As servicio)
                 _Servicio = value
@@ -86,7 +86,7 @@ Namespace Global.modEntities
         Private _Orden As orden
         Public Property Orden As orden
             Get
-                Return FilaVinculada(_Orden, orden_id)
+                Return FilaRelacionada(_Orden, orden_id)
             End Get
             Set(value As orden)
                 _Orden = value
@@ -97,7 +97,7 @@ Namespace Global.modEntities
         Private _Promocion_linea As promocion_linea
         Public Property Promocion_linea As promocion_linea
             Get
-                Return FilaVinculada(_Promocion_linea, promocion_linea_id)
+                Return FilaRelacionada(_Promocion_linea, promocion_linea_id)
             End Get
             Set(value As promocion_linea)
                 _Promocion_linea = value
@@ -108,7 +108,7 @@ Namespace Global.modEntities
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaVinculada(_Deposito, deposito_id)
+                Return FilaRelacionada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value

@@ -73,7 +73,7 @@ Namespace Global.modEntities
         Private _Comunicacion_Linea As comunicacion_linea
         Public Property Comunicacion_Linea As comunicacion_linea
             Get
-                Return FilaVinculada(_Comunicacion_Linea, comunicacion_linea_id)
+                Return FilaRelacionada(_Comunicacion_Linea, comunicacion_linea_id)
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_Linea = value

@@ -24,7 +24,7 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                Return FilaVinculada(_Entidad, entidad_id)
+                Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value
@@ -35,7 +35,7 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                Return FilaVinculada(_Usuario, usuario_id)
+                Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
                 _Usuario = value

@@ -21,7 +21,7 @@ Namespace Global.modEntities
         Private _Orden_entrega As orden_entrega
         Public Property Orden_entrega As orden_entrega
             Get
-                Return FilaVinculada(_Orden_entrega, orden_entrega_id)
+                Return FilaRelacionada(_Orden_entrega, orden_entrega_id)
             End Get
             Set(value As orden_entrega)
                 _Orden_entrega = value
@@ -32,7 +32,7 @@ Namespace Global.modEntities
         Private _Factura_linea As factura_linea
         Public Property Factura_linea As factura_linea
             Get
-                Return FilaVinculada(_Factura_linea, factura_linea_id)
+                Return FilaRelacionada(_Factura_linea, factura_linea_id)
             End Get
             Set(value As factura_linea)
                 _Factura_linea = value
@@ -43,7 +43,7 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                Return FilaVinculada(_Producto, producto_id)
+                Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)
                 _Producto = value
@@ -54,7 +54,7 @@ Namespace Global.modEntities
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaVinculada(_Deposito, deposito_id)
+                Return FilaRelacionada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value

@@ -24,7 +24,7 @@ Namespace Global.modEntities
         Private _Factura As factura
         Public Property Factura As factura
             Get
-                Return FilaVinculada(_Factura, factura_id)
+                Return FilaRelacionada(_Factura, factura_id)
             End Get
             Set(value As factura)
                 _Factura = value
@@ -35,7 +35,7 @@ Namespace Global.modEntities
         Private _Forma_pago As forma_pago
         Public Property Forma_pago As forma_pago
             Get
-                Return FilaVinculada(_Forma_pago, forma_pago_id)
+                Return FilaRelacionada(_Forma_pago, forma_pago_id)
             End Get
             Set(value As forma_pago)
                 _Forma_pago = value

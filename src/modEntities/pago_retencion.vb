@@ -12,7 +12,7 @@ Namespace Global.modEntities
         Private _Retencion As retencion
         Public Property Retencion As retencion
             Get
-                Return FilaVinculada(_Retencion, retencion_id)
+                Return FilaRelacionada(_Retencion, retencion_id)
             End Get
             Set(value As retencion)
                 _Retencion = value

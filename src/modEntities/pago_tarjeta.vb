@@ -30,7 +30,7 @@ Namespace Global.modEntities
         Private _Pago As pago
         Public Property Pago As pago
             Get
-                Return FilaVinculada(_Pago, pago_id)
+                Return FilaRelacionada(_Pago, pago_id)
             End Get
             Set(value As pago)
                 _Pago = value
@@ -65,7 +65,7 @@ Namespace Global.modEntities
         ''' <summary>The coupon this one voids (empty when it voids none).</summary>
         Public Property Pago_Tarjeta As pago_tarjeta
             Get
-                Return FilaVinculada(_Pago_Tarjeta, pago_tarjeta_id)
+                Return FilaRelacionada(_Pago_Tarjeta, pago_tarjeta_id)
             End Get
             Set(value As pago_tarjeta)
                 _Pago_Tarjeta = value

@@ -29,7 +29,7 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                Return FilaVinculada(_Entidad, entidad_id)
+                Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value
@@ -51,7 +51,7 @@ Namespace Global.modEntities
         Private _Sucursal As sucursal
         Public Property Sucursal As sucursal
             Get
-                Return FilaVinculada(_Sucursal, sucursal_id)
+                Return FilaRelacionada(_Sucursal, sucursal_id)
             End Get
             Set(value As sucursal)
                 _Sucursal = value
@@ -63,7 +63,7 @@ Namespace Global.modEntities
         ''' <summary>The seller.</summary>
         Public Property Usuario As usuario
             Get
-                Return FilaVinculada(_Usuario, usuario_id)
+                Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)
                 _Usuario = value
@@ -75,7 +75,7 @@ Namespace Global.modEntities
         ''' <summary>Who entered it.</summary>
         Public Property Usuario_registra As usuario
             Get
-                Return FilaVinculada(_Usuario_registra, usuario_registra_id)
+                Return FilaRelacionada(_Usuario_registra, usuario_registra_id)
             End Get
             Set(value As usuario)
                 _Usuario_registra = value
@@ -86,7 +86,7 @@ Namespace Global.modEntities
         Private _Comunicacion_linea As comunicacion_linea
         Public Property Comunicacion_linea As comunicacion_linea
             Get
-                Return FilaVinculada(_Comunicacion_linea, comunicacion_linea_id)
+                Return FilaRelacionada(_Comunicacion_linea, comunicacion_linea_id)
             End Get
             Set(value As comunicacion_linea)
                 _Comunicacion_linea = value

@@ -24,7 +24,7 @@ Namespace Global.modEntities
         Public Property Producto As producto
             Get
                 Dim pid = If(producto_id = 0 AndAlso producto_stk_id > 0, Producto_stk.producto_id, producto_id)
-                Return FilaVinculada(_Producto, pid)
+                Return FilaRelacionada(_Producto, pid)
             End Get
             Set(value As producto)
                 _Producto = value
@@ -35,7 +35,7 @@ Namespace Global.modEntities
         Private _Producto_stk As producto_stk
         Public Property Producto_stk As producto_stk
             Get
-                Return FilaVinculada(_Producto_stk, producto_stk_id)
+                Return FilaRelacionada(_Producto_stk, producto_stk_id)
             End Get
             Set(value As producto_stk)
                 _Producto_stk = value
@@ -46,7 +46,7 @@ Namespace Global.modEntities
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaVinculada(_Deposito, deposito_id)
+                Return FilaRelacionada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value
@@ -57,7 +57,7 @@ Namespace Global.modEntities
         Private _Promocion_linea As promocion_linea
         Public Property Promocion_linea As promocion_linea
             Get
-                Return FilaVinculada(_Promocion_linea, promocion_linea_id)
+                Return FilaRelacionada(_Promocion_linea, promocion_linea_id)
             End Get
             Set(value As promocion_linea)
                 _Promocion_linea = value

@@ -12,7 +12,7 @@ Namespace Global.modEntities
         Private _Forma_pago As forma_pago
         Public Property Forma_pago As forma_pago
             Get
-                Return FilaVinculada(_Forma_pago, forma_pago_id)
+                Return FilaRelacionada(_Forma_pago, forma_pago_id)
             End Get
             Set(value As forma_pago)
                 _Forma_pago = value

@@ -15,7 +15,7 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                Return FilaVinculada(_Producto, producto_id)
+                Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)
                 _Producto = value
@@ -26,7 +26,7 @@ Namespace Global.modEntities
         Private _Deposito As deposito
         Public Property Deposito As deposito
             Get
-                Return FilaVinculada(_Deposito, deposito_id)
+                Return FilaRelacionada(_Deposito, deposito_id)
             End Get
             Set(value As deposito)
                 _Deposito = value

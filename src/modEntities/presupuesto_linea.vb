@@ -14,7 +14,7 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                Return FilaVinculada(_Producto, producto_id)
+                Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)
                 _Producto = value
