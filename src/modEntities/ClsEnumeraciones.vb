@@ -6,7 +6,6 @@ Namespace Global.modEntities
             Public Const Nuevo As String = "N"
             Public Const Modificado As String = "U"
             Public Const Eliminado As String = "D"
-            Public Const SinCambios As String = ""
         End Class
     End Class
 End Namespace
