@@ -72,14 +72,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        ''' <summary>The date of the last line (of the communication itself when it has none).</summary>
-        Public ReadOnly Property vUltimaFecha As Date
-            Get
-                If lst_ComunicacionLinea.Count = 0 Then Return fecha_hora
-                Return lst_ComunicacionLinea.Max(Function(l) l.fechahora)
-            End Get
-        End Property
-
         ''' <summary>
         ''' The communications of an entity with a line between the dates, optionally of one
         ''' category (0 all) and whose lines contain the text; newest first.

@@ -21,14 +21,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Private _Cred_deb_linea As factura_linea
-        ''' <summary>The note's line.</summary>
-        Public ReadOnly Property Cred_deb_linea As factura_linea
-            Get
-                Return FilaRelacionada(_Cred_deb_linea, cred_deb_linea_id)
-            End Get
-        End Property
-
         ''' <summary>Loads the link of a note's line; False when it has none.</summary>
         Public Function FillByCredDebLinea(ByVal cred_deb_linea_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
             Return CargarSQL(conn, "SELECT * FROM cred_deb WHERE cred_deb_linea_id=@p0 ORDER BY id LIMIT 1", cred_deb_linea_id)

@@ -9,13 +9,8 @@ Namespace Global.modEntities
         Public Property id As Integer
         Public Property table_name As String = ""
         Public Property column_name As String = ""
-        Public Property data_type As String = ""
-        Public Property column_type As String = ""
         Public Property character_maximum_length As Long
         Public Property numeric_precision As Long
-        Public Property numeric_scale As Long
-        Public Property column_default As String = ""
-        Public Property is_nullable As String = ""
 
         ''' <summary>The column of the table in the session's database; Nothing when there is none.</summary>
         Public Shared Function FillByTablaColumna(ByVal tabla As String, ByVal columna As String) As dbCOLUMNS

@@ -315,9 +315,5 @@ Namespace Global.modEntities
         Public Shared Function FillListByFacturaIDS(ByVal ids As List(Of Integer), Optional ByVal conn As MySqlConnection = Nothing) As List(Of factura_linea)
             Return ListaSQL(Of factura_linea)(conn, "SELECT * FROM factura_linea WHERE factura_id IN (@p0) ORDER BY factura_id, id", ids)
         End Function
-
-        Public Function FillByfactura_linea(ByVal id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return FillBy(id, conn)
-        End Function
     End Class
 End Namespace

@@ -205,10 +205,5 @@ Namespace Global.modEntities
             Return ListaSQL(Of pago)(conn, "SELECT * FROM pago WHERE factura_id IN (@p0) ORDER BY factura_id, id", ids)
         End Function
 
-        Public Function FillBypago(ByVal id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            _Factura = Nothing : _Forma_pago = Nothing : _PagoTarjeta = Nothing : _PagoCtaCte = Nothing : _Cheque = Nothing
-            _ChequeMovimiento = Nothing : _PagoCuenta = Nothing : _PagoRetencion = Nothing : _v_lst_Billete = Nothing
-            Return FillBy(id, conn)
-        End Function
     End Class
 End Namespace

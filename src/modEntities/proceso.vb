@@ -63,10 +63,6 @@ Namespace Global.modEntities
             MyBase.Update(conn, trn)
         End Sub
 
-        Public Function FillByproceso(ByVal id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return FillBy(id, conn)
-        End Function
-
         Public Shared Function FillListByProcesoIds(ByVal ids As List(Of Integer), Optional ByVal conn As MySqlConnection = Nothing) As List(Of proceso)
             Return ListaSQL(Of proceso)(conn, "SELECT * FROM proceso WHERE id IN (@p0)", ids)
         End Function

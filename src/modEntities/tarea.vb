@@ -66,13 +66,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Private _UsuarioResponsable As usuario
-        Public ReadOnly Property UsuarioResponsable As usuario
-            Get
-                Return FilaRelacionada(_UsuarioResponsable, usuario_id_responsable)
-            End Get
-        End Property
-
         Private _vSucursal As sucursal
         ''' <summary>The branch where the task's communication line was written.</summary>
         Public ReadOnly Property vSucursal As sucursal

@@ -7,10 +7,6 @@ Namespace Global.modGeografia
     Public Class ClsGeografia
         Inherits ClsMain
 
-        Public Function getPaises(Optional ByVal conn As MySqlConnection = Nothing) As List(Of pais)
-            Return pais.FillList(conn)
-        End Function
-
         ''' <summary>The provinces of a country, by name.</summary>
         Public Function getProvincias(ByVal pais_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of provincia)
             Return provincia.FillListByPais(pais_id, conn)
