@@ -755,3 +755,10 @@ SET @proc = LAST_INSERT_ID();
 INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
  (@proc, 11410001, 1203, 1, 1, 0, 20000, @vto - INTERVAL 20 DAY, '', 0, 0, 1, 0, 0),
  (@proc, 11210002, 0, 1, 1, 20000, 0, @vto - INTERVAL 20 DAY, '', 0, 0, 1, 0, 0);
+-- The card agreements: CABAL's debits go out on the credit-card sheet (the new CABAL design is
+-- off), under the company's merchant number; what the finance company settles goes to its account.
+INSERT INTO cuenta (id, descripcion, madre_id, moneda_id, acobrar, ingreso) VALUES (11210031, 'COMPAÑIA FINANCIERA A RENDIR', 11210000, 1, 0, 0);
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
+ ('FORMAS PAGO ARCHIVO TRAJETA CREDITO', 'CABAL CREDITO DEBITO', 'Formas de pago cuyo archivo de débito es la planilla de tarjeta de crédito', 0, 1, 'TESORERIA'),
+ ('NRO_COMERCIO_CONVENIO', '0012345678', 'Número de comercio de la empresa en el convenio de débito con tarjeta', 0, 1, 'TESORERIA'),
+ ('CTA_CREDITO_COMPANIA_FINANCIERA', '11210031', 'Cuenta crédito donde se depositan las rendiciones de la compañía financiera', 0, 1, 'TESORERIA');
