@@ -202,4 +202,295 @@ Public Class BancosTests
         CerrarVentanas()
     End Sub
 #End Region
+
+#Region "Formatos de los archivos"
+    ''' <summary>Gives the customer of the debt a second account, before or after the one it has.</summary>
+    Private Shared Sub OtraCuenta(ld As libro_diario, cbu As String, primero As Boolean)
+        Dim c As New entidad_cuenta With {.id = 9000, .entidad_id = ld.entidad_id, .cbu = cbu, .tipo = "CAJA DE AHORRO"}
+        If primero Then ld.Entidad.lstEntidadCuenta.Insert(0, c) Else ld.Entidad.lstEntidadCuenta.Add(c)
+    End Sub
+
+    Private Const CbuNacion = "0110599520000012345670"
+
+    Private Shared Sub Parametro(nombre As String, valor As String)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "DELETE FROM parametro WHERE nombre=@p0", nombre)
+        If valor IsNot Nothing Then EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES (@p0, @p1, '', 0, 0, '')", nombre, valor)
+    End Sub
+
+    ''' <summary>
+    ''' Bco Corrientes automatic debit: among several accounts the bank's own (094) is taken; a
+    ''' later instalment whose last collection is months old goes in chunks with numbered
+    ''' references; a customer without an account stays out as an error; the trailer counts the
+    ''' lines written and adds them.
+    ''' </summary>
+    <Fact>
+    Public Sub BcoCorrientesDebitoAutomatico()
+        Dim c = Deudas(BcoCtesDA)
+        OtraCuenta(Deuda(c, "Romero"), CbuNacion, True)
+        Dim gomez = Deuda(c, "Gómez")
+        gomez.cuota = 2
+        GetType(libro_diario).GetField("_vUltCobro", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(gomez, Date.Today.AddMonths(-6))
+        Parametro("IMPORTE CUOTA DIVIDIDO", "10000")
+        Dim n = 0, errores = 0, msj = ""
+        Dim l As String()
+        Try
+            l = Generar(Sub() n = c.ArchBancoCtesDA(New Date(2027, 3, 15), errores, msj))
+        Finally
+            Parametro("IMPORTE CUOTA DIVIDIDO", Nothing)
+        End Try
+        Assert.Equal(4, n)
+        Assert.Equal(1, errores)
+        Assert.Equal("Zalazar", c.lstLibroDiarioErrores.Single.Entidad.apellido)
+        Assert.Equal(5, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(250, x.Length))
+        Assert.Equal("D30712345671001COMERCIOEJ15032027" & "09400122" & "000" & "00040012345670", l(0).Substring(0, 58))
+        Assert.Equal(Deuda(c, "Romero").Proceso.Factura.id.ToString.PadLeft(22, "0"c), l(0).Substring(58, 22))
+        Assert.Equal({"COMERCIOEJEMPLO" & Centavos(30000, 10), "COMERCIOEJEMP01" & Centavos(10000, 10), "COMERCIOEJEMP02" & Centavos(8500, 10), "COMERCIOEJEMPLO" & Centavos(12250, 10)},
+                     l.Take(4).Select(Function(x) x.Substring(88, 25)))
+        Assert.Equal("T00000000040000004", l(4).Substring(0, 18))
+        Assert.Equal(Centavos(60750, 10), l(4).Substring(103, 10))
+    End Sub
+
+    ''' <summary>
+    ''' Bco Corrientes direct debit: each debt is due on its own day of the month after the
+    ''' generation, a Saturday moved to Monday; the reference is the customer's name.
+    ''' </summary>
+    <Fact>
+    Public Sub BcoCorrientesDebitoDirecto()
+        Dim c = Deudas(BcoCtesDA)
+        Dim n = 0, errores = 0, msj = ""
+        ' The instalments fall on the 10th: 10 April 2027 is a Saturday.
+        Dim l = Generar(Sub() n = c.ArchBancoCtesDD(New Date(2027, 3, 5), errores, msj))
+        Assert.Equal(3, n)
+        Assert.Equal(1, errores)
+        Assert.Equal(4, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(250, x.Length))
+        Assert.Equal("D30712345671001VENTALIBRO12042027", l(0).Substring(0, 33))
+        Assert.Equal("ROMEROANABEATRI" & Centavos(30000, 10), l(0).Substring(88, 25))
+        Assert.Equal("T00000000030000003", l(3).Substring(0, 18))
+        Assert.Equal(Centavos(60750, 10), l(3).Substring(103, 10))
+    End Sub
+
+    ''' <summary>
+    ''' Nación direct debit: header, a detail per customer with an account (the Nación one, 011,
+    ''' preferred), the trailer with count and total; every record 200 wide, ending in the lot.
+    ''' </summary>
+    <Fact>
+    Public Sub BancoNacionDirecto()
+        Dim c = Deudas(BcoCtesDA)
+        OtraCuenta(Deuda(c, "Romero"), CbuNacion, False)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.ArchBcoNacionDirecto(New Date(2027, 3, 15), errores, "3"))
+        Assert.Equal(1, errores)
+        Assert.Equal(5, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(200, x.Length))
+        Assert.All(l, Sub(x) Assert.EndsWith("DEMO00003", x))
+        Assert.Equal("1D0000000001130712345671" & Date.Today.ToString("yyMMdd"), l(0).Substring(0, 30))
+        Assert.Equal("270315", l(0).Substring(79, 6))
+        Assert.Equal("6000011" & "0599" & "1" & "0000" & "2000001234567", l(1).Substring(0, 29))
+        Assert.Equal(Centavos(30000, 10) & "000000100000101" & "30111222".PadLeft(22, "0"c) & "   " & "270315270315", l(1).Substring(29, 62))
+        Assert.Equal("9000003" & Centavos(60750, 12), l(4).Substring(0, 19))
+    End Sub
+
+    ''' <summary>Nación "inteligente": 128-wide records, the sequence after the month, the footer's count and total.</summary>
+    <Fact>
+    Public Sub BancoNacionInteligente()
+        Dim c = Deudas(BcoCtesDA)
+        OtraCuenta(Deuda(c, "Romero"), CbuNacion, False)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.ArchBcoNacionInteligente(New Date(2027, 3, 15), errores, "5"))
+        Assert.Equal(1, errores)
+        Assert.Equal(5, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(128, x.Length))
+        Assert.Equal("11630102210092315PE030520270315REE", l(0).Substring(0, 34))
+        Assert.Equal("20599CA00001234567" & Centavos(30000, 15) & "00000000" & "0", l(1).Substring(0, 42))
+        Assert.Equal(Deuda(c, "Romero").Proceso.Factura.id.ToString.PadLeft(10, "0"c), l(1).Substring(72, 10))
+        Assert.Equal("3" & Centavos(60750, 15) & "000003", l(4).Substring(0, 22))
+    End Sub
+
+    ''' <summary>
+    ''' N.B.CH. (new format): only customers with an account at the bank (311) go in, by branch,
+    ''' account and CUIL; the others are listed apart; the trailer counts and adds.
+    ''' </summary>
+    <Fact>
+    Public Sub NuevoBancoDelChaco()
+        Dim c = Deudas(NBCH)
+        c.lstLibroDiario.Add(Deuda(Deudas(BcoCtesDA), "Romero"))
+        Dim sinCbu As New List(Of cliente)
+        Dim n = 0
+        Dim l = Generar(Sub() n = c.ArchNBCHDA_NuevoFormato(New Date(2027, 3, 15), ClsConvenios.CategoriaNBCH.SC, "000081", sinCbu))
+        Assert.Equal(2, n)
+        Assert.Equal({1201}, sinCbu.Select(Function(x) x.id))
+        Assert.Equal(3, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(83, x.Length))
+        Assert.Equal("000081RCAC0020100009012345SC9999990000000202703001000020267778885001" & Centavos(39250, 15), l(0))
+        Assert.Equal("000081RCAC0004500009087654SC9999990000000202703001000027298889906001" & Centavos(24000, 15), l(1))
+        Assert.Equal("000081RC  0000000000000000  0000000000002202703000000000000000000999" & Centavos(63250, 15), l(2))
+    End Sub
+
+    ''' <summary>Banco Río direct debit: the header counts and adds the details, which carry document, CBU and invoice.</summary>
+    <Fact>
+    Public Sub BancoRio()
+        Dim c = Deudas(BcoCtesDA)
+        OtraCuenta(Deuda(c, "Romero"), CbuNacion, False)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.ArchivoBcoRioDebitoDirecto(New Date(2027, 3, 15), errores, "1"))
+        Assert.Equal(1, errores)
+        Assert.Equal(4, l.Length)
+        Assert.Equal("10" & Date.Today.ToString("yyyyMMdd") & "00003" & Centavos(60750, 19), l(0))
+        Assert.All(l.Skip(1), Sub(x) Assert.Equal(176, x.Length))
+        Dim f = Deuda(c, "Romero").Proceso.Factura.id.ToString
+        Assert.Equal("11CUOTA     " & "30111222".PadRight(22) & CbuNacion & "20270315" & Centavos(30000, 16) & f.PadLeft(15) & "Romero Ana Beatriz".PadLeft(30) & " ", l(1).Substring(0, 126))
+        Assert.Equal("0001-00000101", l(1).Substring(126).Trim)
+    End Sub
+
+    ''' <summary>Entre Ríos: a header with the company and the dates, then one 94-wide record per customer with an account.</summary>
+    <Fact>
+    Public Sub BancoEntreRios()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.ArchivoBcoEntreRios(New Date(2027, 3, 15), errores, "1"))
+        Assert.Equal(1, errores)
+        Assert.Equal(4, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(94, x.Length))
+        Assert.Equal("5200DISNOR" & Space(30) & "3071234567PPDVENTA     " & "270315270325" & "000" & "1" & "00000000" & "0270315", l(0))
+        Dim romero = Deuda(c, "Romero")
+        Assert.Equal("637" & "0940012200040012345670" & Centavos(30000, 14) & romero.Proceso.Factura.id.ToString.PadRight(15) & "1201".PadRight(22) & New String("0"c, 18), l(1))
+    End Sub
+
+    ''' <summary>Macro: the header carries the total; each 220-wide detail the account, the customer's CUIT and the invoice.</summary>
+    <Fact>
+    Public Sub BancoMacro()
+        Dim c = Deudas(Macro)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.GenerarArchivoMacro(New Date(2027, 3, 15), errores, "1"))
+        Assert.Equal(0, errores)
+        Assert.Equal(3, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(220, x.Length))
+        Assert.Equal("102833" & Space(10) & "00000" & Date.Today.ToString("yyyyMMdd") & Centavos(57750, 18) & "08001", l(0).Substring(0, 52))
+        Dim duarte = Deuda(c, "Duarte")
+        Assert.Equal("002833" & Space(10) & "00000" & "2850590" & "4" & "000000940090111" & "27332221111".PadLeft(22) & duarte.Proceso.Factura.id.ToString.PadLeft(15) & Space(6) & "20270315080" & Centavos(21000, 13),
+                     l(1).Substring(0, 111))
+        Assert.Equal("3", l(2).Substring(28, 1))
+    End Sub
+
+    ''' <summary>Galicia: header and trailer (350 wide) carry the same count and total; each detail the CUIT, CBU and invoice.</summary>
+    <Fact>
+    Public Sub BancoGalicia()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0
+        Dim l = Generar(Sub() c.GenerarArchivoGalicia(New Date(2027, 3, 15), errores, "7"))
+        Assert.Equal(1, errores)
+        Assert.Equal(5, l.Length)
+        Dim pie = "020002C" & Date.Today.ToString("yyyyMMdd") & "7EMPRESA" & Centavos(60750, 14) & "0000003"
+        Assert.Equal("00" & pie & Space(304), l(0))
+        Assert.Equal("99" & pie & Space(304), l(4))
+        Dim romero = Deuda(c, "Romero")
+        Assert.Equal("0370" & "27301112225".PadRight(22) & "0940012200040012345670" & romero.Proceso.Factura.id.ToString.PadLeft(15) & "20270315" & Centavos(30000, 14), l(1).Substring(0, 85))
+    End Sub
+
+    ''' <summary>Naranja: only debts whose payment carries the card number go; the trailer counts them and adds them.</summary>
+    <Fact>
+    Public Sub TarjetaNaranja()
+        Dim c = Deudas(BcoCtesDA)
+        Deuda(c, "Romero").Proceso.Factura.lst_Pago.First.PagoCtaCte.comprobante = "5895620000001234"
+        Deuda(c, "Gómez").Proceso.Factura.lst_Pago.First.PagoCtaCte.comprobante = "5895620000005678"
+        Dim errores = 0
+        Dim l = Generar(Sub() c.ArchivoNarajna(New Date(2027, 3, 15), errores, "1"))
+        Assert.Equal(2, errores)
+        Assert.Equal(4, l.Length)
+        Assert.All(l, Sub(x) Assert.Equal(115, x.Length))
+        Assert.Equal("C000000000" & Space(97) & Date.Today.ToString("yyyyMMdd"), l(0))
+        Dim romero = Deuda(c, "Romero")
+        Dim f = romero.Proceso.Factura
+        Assert.Equal("D5895620000001234" & Centavos(30000, 12) & f.fecha.ToString("yyyyMMdd") & f.id.ToString.PadRight(30) & romero.vencimiento.ToString("yyyyMMdd") & "01" & "00000101" & romero.vencimiento.Year & f.id.ToString.PadLeft(23) & "   ", l(1))
+        Assert.Equal("P000002" & Space(88) & Centavos(48500, 12) & Space(8), l(3))
+    End Sub
+
+    ''' <summary>Patagonia: a debt above the parametro's amount goes in several numbered lines; the footer counts the lines.</summary>
+    <Fact>
+    Public Sub BancoPatagonia()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0
+        Dim l As String()
+        Parametro("PATAGONIA IMPORTE CUOTA DIVIDIDO", "20000")
+        Try
+            l = Generar(Sub() c.ArchivoBcoPatagonia(New Date(2027, 3, 15), errores, 2))
+        Finally
+            Parametro("PATAGONIA IMPORTE CUOTA DIVIDIDO", Nothing)
+        End Try
+        Assert.Equal(1, errores)
+        Assert.Equal(6, l.Length)
+        Assert.Equal("H30712345671CUOTA VTA 246" & Date.Today.ToString("ddMMyyyy") & Space(12) & "DISTRIBUIDORADELNORTES.A.".PadRight(35), l(0).Substring(0, 80))
+        Dim f = CStr(Deuda(c, "Romero").Proceso.Factura.id)
+        Assert.Contains("01-" & f & Centavos(20000, 10) & "P", l(1))
+        Assert.Contains("02-" & f & Centavos(10000, 10) & "P", l(2))
+        Assert.Equal("T0000004" & Centavos(60750, 15), l(5).Substring(0, 23))
+    End Sub
+
+    ''' <summary>
+    ''' The card files: CABAL's text file and the credit-card and finance-company sheets list the
+    ''' debts with their invoice and card number; Comafi's CSV the customers' data.
+    ''' </summary>
+    <Fact>
+    Public Sub TarjetasCompaniaFinancieraYComafi()
+        Dim c = Deudas(BcoCtesDA)
+        Dim romero = Deuda(c, "Romero")
+        romero.Proceso.Factura.lst_Pago.First.PagoCtaCte.comprobante = "6042010000001234"
+        Dim errores = 0, msj = ""
+        Dim grilla As New DataGridView
+        Using f As New Form
+            f.Controls.Add(grilla)
+            f.Show()
+            Dim cabal = Generar(Sub() c.GenerarArchivoCABAL(New Date(2027, 3, 15), errores, msj, grilla))
+            Assert.Equal(5, cabal.Length)
+            Assert.Equal(romero.Proceso.Factura.id.ToString.PadLeft(9, "0"c) & "6042010000001234", cabal(1).Substring(0, 25))
+            Assert.Equal("0012345678", c.lstArchivoCABAL.First.NroComercio)
+
+            Dim dir = Carpeta()
+            Using b As New Bandeja(Path.Combine(dir, "tarjeta.xlsx"), Path.Combine(dir, "financiera.xlsx"))
+                c.GenerarArchivoTarjetaCredito(New Date(2027, 3, 15), errores, msj, grilla)
+                c.GenerarExcelCompaniaFinanciera(New Date(2027, 3, 15), errores, msj, grilla)
+            End Using
+            Dim tarjeta = FuncUtiles.LeerExcel(Path.Combine(dir, "tarjeta.xlsx")).Tables(0)
+            Assert.Equal(4, tarjeta.Rows.Count)
+            Assert.Equal("6042010000001234", CStr(tarjeta.Rows(0)("Nro Tarjeta")))
+            Assert.Equal(romero.Proceso.Factura.id.ToString, CStr(tarjeta.Rows(0)("ID User")))
+            Dim financiera = FuncUtiles.LeerExcel(Path.Combine(dir, "financiera.xlsx")).Tables(0)
+            Assert.Equal(4, financiera.Rows.Count)
+            Assert.Equal({"27301112225", "Romero Ana Beatriz", "30111222"}, {"CUIL", "NOMBRE APELLIDO", "NUMERO DOCUMENTO"}.Select(Function(k) CStr(financiera.Rows(0)(k))))
+        End Using
+        Dim comafi = Generar(Sub() c.GenerarArchivoComafi(New Date(2027, 3, 15), errores, "1"))
+        Assert.Equal("first_name;last_name;email;external_id;tax_id;address_line_1;country;city;state;zip_code;phone", comafi(0))
+        Assert.Equal(5, comafi.Length)
+        Assert.StartsWith("Romero;Ana Beatriz;;" & romero.Proceso.Factura.id & ";" & romero.Proceso.Factura.id & ";Av. Alberdi 401;ARG;Resistencia;Chaco;3500;", comafi(1))
+    End Sub
+#End Region
+
+#Region "Sin llamador"
+    ''' <summary>ArchivoSuperville lays a debit out as the Bco Corrientes records: a 250-wide detail and trailer.</summary>
+    <Fact>
+    Public Sub ArchivoSupervilleArmaElDetalleYElTotal()
+        Sesion.Abrir()
+        Dim a As New ArchivoSuperville With {.fechaPresentacionDate = New Date(2027, 3, 1), .FechaVtoDate = New Date(2027, 2, 27),
+            .cbuBloque1 = "02701234", .cbuBloque2 = "00012345678901", .identificadorCliente_EntidadID = "Romero, Ana B", .referenciaDebito_FacturaId = "0001-00000101",
+            .importeDecimal = 1234.565D, .cantidadRegistrosTotales = "2", .cantidadRegistrosMontearios = "2", .sumaImportesRegistrosDecimal = 2469.13D}
+        Dim detalle = a.tipoNovedadDetalle & a.cuitEmpresa & a.sectorYprestacion & a.fechaVto & a.cbuBloque1 & a.camposFijos & a.cbuBloque2 &
+                      a.identificadorCliente_EntidadID & a.vtoDebitoOriginal & a.referenciaDebito_FacturaId & a.importe & a.moneda & a.fechaSegundoVto &
+                      a.importeSegundoVto & a.fechaImporteTercerVto & a.identificadorPagadorNuevo & a.codigoRechazo & a.nroOrden & a.nroMovimiento & a.fillerDetalle
+        Assert.Equal(250, detalle.Length)
+        Assert.Equal("D30712345671001CUOTA     27022027" & "02701234000" & "00012345678901" & "ROMEROANAB".PadRight(22) & "00000000" & "000001-00000101" & "0000123456" & "80" & "04032027" & "0000123456", detalle.Substring(0, 133))
+        Dim total = a.totalesTipoNovedad & a.cantidadRegistrosTotales & a.cantidadRegistrosMontearios & a.cantidadRegistrosNoMontearios & a.fechaProceso & a.fillerTotal1 & a.sumaImportesRegistros & a.fillerTotal2
+        Assert.Equal(250, total.Length)
+        Assert.Equal("T00000000020000002000000001032027" & Space(70) & "0000246913", total.Substring(0, 113))
+    End Sub
+
+    ''' <summary>ArchivoBanco.GetDescripcionRechazo names the bank's rejection codes; an unknown one says so.</summary>
+    <Fact>
+    Public Sub GetDescripcionRechazoNombraElCodigo()
+        Assert.Equal("FONDOS INSUFICIENTES", ArchivoBanco.GetDescripcionRechazo("R10"))
+        Assert.Equal("CUENTA INEXISTENTE", ArchivoBanco.GetDescripcionRechazo("R03"))
+        Assert.Equal("NO SE ENCONTRO EL CODIGO DE ERROR", ArchivoBanco.GetDescripcionRechazo("ACE"))
+    End Sub
+#End Region
 End Class
