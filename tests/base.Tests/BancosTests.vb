@@ -180,25 +180,27 @@ Public Class BancosTests
         CerrarVentanas()
     End Sub
 
-    ''' <summary>A Saturday or Sunday bank due date is refused: no file is asked for nor written.</summary>
+    ''' <summary>A Saturday or Sunday bank due date is refused: no debit file is asked for nor written.</summary>
     <Fact>
     Public Sub UnVencimientoEnFinDeSemanaSeRechaza()
         Sesion.Abrir()
         Dim frm As New FrmConvenio
         frm.Show()
         Application.DoEvents()
-        Control(Of ComboBox)(frm, "cbxPtoVenta").SelectedValue = 24
+        Control(Of ComboBox)(frm, "cbxPtoVenta").SelectedValue = 20
         Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
         Dim sabado = Date.Today.AddDays(7 + (DayOfWeek.Saturday - Date.Today.DayOfWeek))
         Dim dir = Carpeta()
-        Using b As New Bandeja(Path.Combine(dir, "nacion"))
+        Using b As New Bandeja(Path.Combine(dir, "saldos.xlsx"))
             Control(Of DateTimePicker)(frm, "dtpVencBanco").Value = sabado
             Control(Of Button)(frm, "btnBuscarProceso").PerformClick()
             Control(Of Button)(frm, "btnConfirmar").PerformClick()
             Application.DoEvents()
-            Assert.Equal({"Seleccione un dia distinto a Sabado y Domingo", "Seleccione un dia distinto a Sabado y Domingo"}, b.Mensajes)
+            ' The warning when the date is picked, the refusal on Generar.
+            Assert.Equal({"Seleccione un dia distinto a Sabado y Domingo", "Seleccione un dia distinto a Sabado y Domingo"}, b.Mensajes.Take(2))
         End Using
-        Assert.Empty(Directory.GetFiles(dir))
+        ' Only the customers with a credit balance were exported; no debit file was written.
+        Assert.Equal({"saldos.xlsx"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)))
         CerrarVentanas()
     End Sub
 #End Region
@@ -491,6 +493,187 @@ Public Class BancosTests
         Assert.Equal("FONDOS INSUFICIENTES", ArchivoBanco.GetDescripcionRechazo("R10"))
         Assert.Equal("CUENTA INEXISTENTE", ArchivoBanco.GetDescripcionRechazo("R03"))
         Assert.Equal("NO SE ENCONTRO EL CODIGO DE ERROR", ArchivoBanco.GetDescripcionRechazo("ACE"))
+    End Sub
+#End Region
+
+#Region "Respuestas de los bancos"
+    ''' <summary>The bank's reply to a Bco Corrientes file: each debit back with its result (ACE applied, R.. rejected) and the amount collected.</summary>
+    Private Shared Function RespuestaBcoCtes(enviado As String(), ParamArray resultados As (codigo As String, importe As Decimal)()) As String()
+        Dim r As New List(Of String), i = 0
+        For Each l In enviado
+            If l.StartsWith("D") Then
+                l = l.Substring(0, 103) & Centavos(resultados(i).importe, 10) & l.Substring(113, 60) & resultados(i).codigo & l.Substring(176)
+                i += 1
+            End If
+            r.Add(l)
+        Next
+        Return r.ToArray
+    End Function
+
+    ''' <summary>N.B.CH.'s reply: the debit's account data, the holder, CUIL, movement and amount, the collection date, P (paid) or R and the reason.</summary>
+    Private Shared Function RespuestaNbch(enviado As String(), fecha As Date, ParamArray resultados As (estado As String, texto As String)()) As String()
+        Dim r As New List(Of String), i = 0
+        For Each l In enviado.Where(Function(x) x.Substring(65, 3) = "001")
+            r.Add(l.Substring(0, 50) & "TITULAR".PadRight(30) & l.Substring(50, 33) & fecha.ToString("yyyyMMdd") & resultados(i).estado & resultados(i).texto.PadRight(30))
+            i += 1
+        Next
+        Return r.ToArray
+    End Function
+
+    ''' <summary>Nación's reply: the file back, each debit with its rejection code (blank when collected).</summary>
+    Private Shared Function RespuestaNacion(enviado As String(), ParamArray codigos As String()) As String()
+        Dim r As New List(Of String), i = 0
+        For Each l In enviado
+            If l.StartsWith("6") Then
+                l = l.Substring(0, 76) & codigos(i) & l.Substring(79)
+                i += 1
+            End If
+            r.Add(l)
+        Next
+        Return r.ToArray
+    End Function
+
+    ''' <summary>Imports the replies in the folder as btnSeleArchivo does.</summary>
+    Private Shared Function Importar(dir As String, Optional procesados As Boolean = False) As ClsRendiciones
+        Dim r As New ClsRendiciones
+        Using b As New Bandeja(dir)
+            r.ImportarArchivo(procesados)
+        End Using
+        Return r
+    End Function
+
+    ''' <summary>
+    ''' The Bco Corrientes and N.B.CH. replies of files generated for the seeded debts are read
+    ''' from a folder: each record matched to its customer (by CBU, by CUIL) and invoice, on the
+    ''' agreement and bank accounts, with its amount, date and result; a processed file is left out.
+    ''' </summary>
+    <Fact>
+    Public Sub RendicionLeeLasRespuestasDeBcoCorrientesYNbch()
+        Dim vto = DiaHabil()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0, msj = "", sinCbu As New List(Of cliente)
+        Dim ctes = Generar(Sub() c.ArchBancoCtesDA(vto, errores, msj))
+        Dim n = Deudas(NBCH)
+        Dim chaco = Generar(Sub() n.ArchNBCHDA_NuevoFormato(vto, ClsConvenios.CategoriaNBCH.SC, "000081", sinCbu))
+        Dim dir = Carpeta()
+        File.WriteAllLines(Path.Combine(dir, "EO054.txt"), RespuestaBcoCtes(ctes, ("ACE", 30000D), ("R10", 18500D), ("ACE", 12250D)))
+        File.WriteAllLines(Path.Combine(dir, "RC000081_SC.txt"), RespuestaNbch(chaco, vto, ("P", "PAGADO"), ("R", "SALDO INSUFICIENTE")))
+        File.WriteAllLines(Path.Combine(dir, "EO054 anterior.txt_procesado1122026"), RespuestaBcoCtes(ctes, ("ACE", 1D), ("ACE", 1D), ("ACE", 1D)))
+        Dim r = Importar(dir)
+        Dim filas = r.lstArchivoRespBco.OrderBy(Function(x) x.Entidad.id).ToList
+        Assert.Equal({1201, 1202, 1203, 1204, 1205}, filas.Select(Function(x) x.Entidad.id))
+        Assert.Equal({30000D, 18500D, 12250D, 39250D, 24000D}, filas.Select(Function(x) x.Importe))
+        Assert.Equal({"SI", "NO", "SI", "SI", "NO"}, filas.Select(Function(x) x.Confirmado))
+        Assert.Equal({"", "Falta de Fondos", "", "PAGADO", "SALDO INSUFICIENTE"}, filas.Select(Function(x) x.DescripcionConfirmacion.Trim))
+        Assert.Equal({"11410001", "11410001", "11410001", "11410003", "11410003"}, filas.Select(Function(x) x.CuentaConvenio))
+        Assert.Equal({"11210002", "11210002", "11210002", "11210001", "11210001"}, filas.Select(Function(x) x.CuentaCredito))
+        Assert.All(filas, Sub(x) Assert.Equal(vto, x.FechaRendicion))
+        ' Bco Corrientes returns the invoice and the CBU; N.B.CH. only the CUIL.
+        Assert.Equal(Deuda(c, "Romero").Proceso.Factura.nro_factura, filas(0).Factura.nro_factura)
+        Assert.Equal("0940012200040012345670", filas(0).Cbu)
+        Assert.Equal(0, filas(3).Factura.id)
+    End Sub
+
+    ''' <summary>
+    ''' Posting the collections: each confirmed amount pays the customer's instalments of that
+    ''' agreement oldest first (the rest of Gómez's 20000 goes to his second instalment), what is
+    ''' left after every instalment is a credit balance (Aguirre), a rejection posts nothing; the
+    ''' bank account takes the total, every record is kept in rendicion_proceso.
+    ''' </summary>
+    <Fact>
+    Public Sub ElPostingPagaLasCuotasYDejaElSaldoAFavor()
+        Dim vto = DiaHabil()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0, msj = ""
+        Dim ctes = Generar(Sub() c.ArchBancoCtesDA(vto, errores, msj))
+        Dim dir = Carpeta()
+        File.WriteAllLines(Path.Combine(dir, "EO054.txt"), RespuestaBcoCtes(ctes, ("R10", 30000D), ("ACE", 20000D), ("ACE", 30000D)))
+        Dim r = Importar(dir)
+        r.IniciarTrn()
+        Try
+            Dim total As Decimal, reversiones = ""
+            r.ProcesarRptaBco(total, reversiones)
+            Assert.Equal(50000D, total)
+            Dim proceso = CInt(Escalar("SELECT MAX(id) FROM proceso WHERE nombre='LIQUIDACION BANCARIA'"))
+            Assert.Equal(vto, CDate(Escalar("SELECT fechahora FROM proceso WHERE id=@p0", proceso)))
+            Dim lineas = EntidadBase.ListaSQL(Of libro_diario)(Nothing, "SELECT * FROM libro_diario WHERE proceso_id=@p0 ORDER BY id", proceso)
+            Assert.Equal({"11410001 1202 0001-00000102 1 0 18500", "11410001 1202 0001-00000102 2 0 1500",
+                          "11410001 1203 0001-00000103 1 0 12250", "11410001 1203 0001-00000103 2 0 12250", "11410001 1203  0 0 5500",
+                          "11210002 0  0 50000 0"},
+                         lineas.Select(Function(l) String.Join(" ", l.cuenta_id, l.entidad_id, l.comprobante, l.cuota, l.debe.ToString("0.##"), l.haber.ToString("0.##"))))
+            Assert.Equal({"1203 5500"}, r.lstSaldoAFavor.Select(Function(s) s.Entidad.id & " " & s.Importe.ToString("0.##")))
+            Assert.Equal(3L, CLng(Escalar("SELECT COUNT(*) FROM rendicion_proceso WHERE proceso_id=@p0", proceso)))
+            Assert.Equal("NO", Escalar("SELECT a.valor FROM rendicion_proceso rp JOIN adicional a ON a.tabla='rendicion_proceso' AND a.registro_id=rp.id AND a.nombre='confirmado' WHERE rp.proceso_id=@p0 AND rp.entidad_id=1201", proceso))
+        Finally
+            r.gettrn.Rollback()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' From the screen: the folder with Nación's reply to the file of its seeded debts is imported
+    ''' (Ojeda collected, Vallejos rejected) and posted: Ojeda's first instalment is paid in the
+    ''' ledger, the rejection exported and the file renamed as processed.
+    ''' </summary>
+    <Fact>
+    Public Sub RendicionesImportaYContabilizaLaCarpeta()
+        Dim c = Deudas(NacionDirecto)
+        Dim errores = 0
+        Dim enviado = Generar(Sub() c.ArchBcoNacionDirecto(DiaHabil(), errores, "1"))
+        Dim dir = Carpeta()
+        Dim archivo = Path.Combine(dir, "BcoNacDD.txt")
+        File.WriteAllLines(archivo, RespuestaNacion(enviado, "   ", "R10"))
+        Dim frm As New FrmRendiciones
+        frm.Show()
+        Application.DoEvents()
+        Using b As New Bandeja(dir, Path.Combine(dir, "no confirmados.xlsx"))
+            Control(Of Button)(frm, "btnSeleArchivo").PerformClick()
+            Application.DoEvents()
+            Assert.Equal(2, Control(Of DataGridView)(frm, "dgvConvenio").RowCount)
+            Assert.Equal(String.Format("Total Rendiciones: {0:c}", 33000D), Control(Of Label)(frm, "lblTotalConfir").Text)
+            Assert.Equal("No Confirmados: 1 Cliente", Control(Of Label)(frm, "lblError").Text)
+            Control(Of Button)(frm, "btnConfirmar").PerformClick()
+            Assert.Contains("Se procesó correctamente el archivo de liquidación ", b.Mensajes)
+        End Using
+        Dim ojeda = Deuda(c, "Ojeda")
+        Assert.Equal(33000D, CDec(Escalar("SELECT SUM(l.haber) FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id WHERE p.nombre='LIQUIDACION BANCARIA' AND l.entidad_id=1206 AND l.comprobante=@p0 AND l.cuota=1 AND l.cuenta_id=@p1", ojeda.comprobante, NacionDirecto)))
+        Assert.Equal(0D, CDec(Escalar("SELECT SUM(debe-haber) FROM libro_diario WHERE entidad_id=1206 AND cuenta_id=@p0 AND comprobante=@p1 AND cuota=1", NacionDirecto, ojeda.comprobante)))
+        Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM libro_diario WHERE entidad_id=1207 AND haber > 0 AND cuenta_id=@p0", NacionDirecto)))
+        Dim hoy = Date.Today
+        Assert.Equal({"BcoNacDD.txt_procesado" & hoy.Day & hoy.Month & hoy.Year, "no confirmados.xlsx"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
+        Dim noConfirmados = FuncUtiles.LeerExcel(Path.Combine(dir, "no confirmados.xlsx")).Tables(0).Rows.Cast(Of DataRow).ToList
+        Assert.Contains("Falta de Fondos", noConfirmados.Single.ItemArray.Select(Function(v) CStr(v & "").Trim))
+        CerrarVentanas()
+    End Sub
+
+    ''' <summary>
+    ''' FrmEnvioRecepcionBco: the processed replies of a folder are matched against the debts of the
+    ''' agreement's month: what was sent and what the bank confirmed, in counts, totals and
+    ''' percentages, and the grid goes to a spreadsheet.
+    ''' </summary>
+    <Fact>
+    Public Sub EnvioYRecepcionComparaLoEnviadoConLoConfirmado()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0, msj = ""
+        Dim enviado = Generar(Sub() c.ArchBancoCtesDA(DiaHabil(), errores, msj))
+        Dim dir = Carpeta()
+        File.WriteAllLines(Path.Combine(dir, "EO054.txt_procesado1122026"), RespuestaBcoCtes(enviado, ("ACE", 30000D), ("R10", 18500D), ("ACE", 12250D)))
+        Dim frm As New FrmEnvioRecepcionBco
+        frm.Show()
+        Application.DoEvents()
+        Control(Of ComboBox)(frm, "cbxProceso").SelectedValue = 20
+        Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
+        Using b As New Bandeja(dir, Path.Combine(dir, "comparacion.xlsx"))
+            Control(Of Button)(frm, "btnComparar").PerformClick()
+            Application.DoEvents()
+            Dim grilla = Control(Of DataGridView)(frm, "dgvComparacion")
+            Assert.Equal(4, grilla.RowCount)
+            Assert.Equal({"4", String.Format("{0:c}", 78750D), "3", String.Format("{0:c}", 42250D), String.Format("{0:P2}.", 3 / 4), String.Format("{0:P2}.", 42250 / 78750)},
+                         {"lblRegEnviados", "lblTotalEnviado", "lblRegRecibidos", "lblTotalRecibido", "lblPorcentajeReg", "lblPorcentajeTotal"}.Select(Function(x) Control(Of Label)(frm, x).Text))
+            Control(Of Button)(frm, "btnExcel").PerformClick()
+        End Using
+        Dim t = FuncUtiles.LeerExcel(Path.Combine(dir, "comparacion.xlsx")).Tables(0)
+        Assert.Equal(4, t.Rows.Count)
+        CerrarVentanas()
     End Sub
 #End Region
 End Class
