@@ -511,7 +511,7 @@ INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES
 INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
  (1201, 'Romero', 'Ana Beatriz', '27-30111222-5', 'D.N.I.', 30111222, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Av. Alberdi 401', 1, '', 'CONSUMIDOR FINAL', '', 0),
  (1202, 'Gómez', 'Luis Alberto', '20-27333444-1', 'D.N.I.', 27333444, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Santa María de Oro 402', 1, '', 'CONSUMIDOR FINAL', '', 0),
- (1203, 'Aguirre', 'Silvia Noemí', '27-31555666-5', 'D.N.I.', 31555666, 'FEMENINO', 'CASADO/A', '1980-01-01', 'French 403', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1203, 'Aguirre', 'Silvia Noemí', '27-31555668-1', 'D.N.I.', 31555668, 'FEMENINO', 'CASADO/A', '1980-01-01', 'French 403', 1, '', 'CONSUMIDOR FINAL', '', 0),
  (1211, 'Zalazar', 'Ricardo Hernán', '20-23111444-1', 'D.N.I.', 23111444, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Av. 25 de Mayo 411', 1, '', 'CONSUMIDOR FINAL', '', 0),
  (1204, 'Sosa', 'Ramón Esteban', '20-26777888-5', 'D.N.I.', 26777888, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Necochea 404', 1, '', 'CONSUMIDOR FINAL', '', 0),
  (1205, 'Acosta', 'Marta Elena', '27-29888990-6', 'D.N.I.', 29888990, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Pellegrini 405', 1, '', 'CONSUMIDOR FINAL', '', 0),
@@ -548,7 +548,7 @@ INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1201,
 INSERT INTO entidad_cuenta (entidad_id, cbu, cuit, titular, tipo, descripcion) VALUES
  (1201, '0940012200040012345670', '27-30111222-5', 'Romero Ana Beatriz', 'CAJA DE AHORRO', 'BANCO DE CORRIENTES'),
  (1202, '0940035100040098765432', '20-27333444-1', 'Gómez Luis Alberto', 'CUENTA CORRIENTE', 'BANCO DE CORRIENTES'),
- (1203, '0940012200040055551115', '27-31555666-5', 'Aguirre Silvia Noemí', 'CAJA DE AHORRO', 'BANCO DE CORRIENTES'),
+ (1203, '0940012200040055551115', '27-31555668-1', 'Aguirre Silvia Noemí', 'CAJA DE AHORRO', 'BANCO DE CORRIENTES'),
  (1204, '3110201800000090123456', '20-26777888-5', 'Sosa Ramón Esteban', 'CAJA DE AHORRO', 'NUEVO BANCO DEL CHACO'),
  (1205, '3110045600000090876541', '27-29888990-6', 'Acosta Marta Elena', 'CAJA DE AHORRO', 'NUEVO BANCO DEL CHACO'),
  (1206, '0112150600000215001232', '20-24222333-1', 'Ojeda Pedro Daniel', 'CAJA DE AHORRO', 'BANCO DE LA NACION ARGENTINA'),

@@ -173,7 +173,9 @@ Public Class BancosTests
         Assert.Equal(Centavos(48500, 10), lineas(2).Substring(103, 10))
         ' The credit balance went to the spreadsheet; the error count to the screen.
         Dim saldos = FuncUtiles.LeerExcel(Path.Combine(dir, "saldos.xlsx")).Tables(0)
-        Assert.Contains(saldos.Rows.Cast(Of DataRow), Function(r) r.ItemArray.Contains("Aguirre Silvia Noemí") OrElse r.ItemArray.Any(Function(v) CStr(v & "").Contains("31555666")))
+        Dim celdas = saldos.Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) CStr(v & ""))).ToList
+        Assert.Contains("Aguirre Silvia Noemí", celdas)
+        Assert.DoesNotContain("Romero Ana Beatriz", celdas)
         Assert.Equal("Cantidad de Errores: 1", Control(Of Label)(frm, "LblError2").Text)
         ' The ledger report of the file opened beside the screen.
         Assert.Contains(Application.OpenForms.Cast(Of Form), Function(f) TypeOf f Is modReportes.FrmConsultaReports)
