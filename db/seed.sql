@@ -765,3 +765,51 @@ INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categori
  ('FORMAS PAGO ARCHIVO TRAJETA CREDITO', 'CABAL CREDITO DEBITO', 'Formas de pago cuyo archivo de débito es la planilla de tarjeta de crédito', 0, 1, 'TESORERIA'),
  ('NRO_COMERCIO_CONVENIO', '0012345678', 'Número de comercio de la empresa en el convenio de débito con tarjeta', 0, 1, 'TESORERIA'),
  ('CTA_CREDITO_COMPANIA_FINANCIERA', '11210031', 'Cuenta crédito donde se depositan las rendiciones de la compañía financiera', 0, 1, 'TESORERIA');
+-- Two customers pay by Naranja card debit: Cabrera's sale carries her card number, Godoy's lacks it (the
+-- screen marks it and lets it be entered).
+INSERT INTO entidad (id, apellido, nombre, cuil, tipo_documento, nro_documento, sexo, estado_civil, fecha_nacimiento, domicilio, localidad_id, mail, iva, observacion, baja) VALUES
+ (1212, 'Cabrera', 'Lucía Inés', '27-34111222-8', 'D.N.I.', 34111222, 'FEMENINO', 'CASADO/A', '1980-01-01', 'Av. Sarmiento 412', 1, '', 'CONSUMIDOR FINAL', '', 0),
+ (1213, 'Godoy', 'Mario César', '20-22333444-0', 'D.N.I.', 22333444, 'MASCULINO', 'CASADO/A', '1980-01-01', 'Av. Laprida 413', 1, '', 'CONSUMIDOR FINAL', '', 0);
+INSERT INTO cliente (id, entidad_id, legajo, cupo, fecha_casamiento, tieneanio, exdomicilio, domicilio_laboral, sucursal_id, profesion_id, ocupacion_id, usuario_id, tienemail, tienetelefono, estado_id) VALUES
+ (1212, 1212, 612, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1),
+ (1213, 1213, 613, 200000, '1900-01-01', 0, '', '', 1, 1, 1, 0, 0, 1, 1);
+INSERT INTO telefono (entidad_id, tipo, cod_area, numero, observaciones, horario_manana, horario_tarde) VALUES
+ (1212, 'CELULAR', '362', '4512121', '', '8 - 12', '16 - 20'),
+ (1213, 'CELULAR', '362', '4512131', '', '8 - 12', '16 - 20');
+INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (1212, 1), (1213, 1);
+SET @vto = DATE(DATE_FORMAT(CURDATE(), '%Y-%m-10'));
+SET @fec = @vto - INTERVAL 1 MONTH;
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000112', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000112', @fec, @fec, 1212, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000112');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 30, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 10, 54000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 3, 0, @vto, '5895620000001111');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410029, 1212, 1, 1, 18000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000112', 1, 3, 1, 0, 0),
+ (@proc, 11410029, 1212, 1, 1, 18000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000112', 2, 3, 1, 0, 0),
+ (@proc, 11410029, 1212, 1, 1, 18000.00, 0, @vto + INTERVAL 2 MONTH, '0001-00000112', 3, 3, 1, 0, 0),
+ (@proc, 41100003, 1212, 1, 1, 0, 44628.10, @fec, '0001-00000112', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1212, 1, 1, 0, 9371.90, @fec, '0001-00000112', 1, 1, 1, 0, 0);
+INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000113', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
+SET @proc = LAST_INSERT_ID();
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000113', @fec, @fec, 1213, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+SET @fac = LAST_INSERT_ID();
+INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000113');
+INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
+ (@fac, 4, 0, 0, 0, 0, 0, 0, 0, 1, 1, 20, 1800, 0, 21, 0, 0, '7790001000042', 'VASO DE VIDRIO 300 CC');
+INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) VALUES (@fac, 0, @proc, 10, 36000, 0, 0, @fec + INTERVAL 10 HOUR);
+INSERT INTO pago_ctacte (pago_id, cuotas, interes, vencimiento, comprobante) VALUES (LAST_INSERT_ID(), 2, 0, @vto, '');
+INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado, reg_real, factura_origen_sub_id) VALUES
+ (@proc, 11410029, 1213, 1, 1, 18000.00, 0, @vto + INTERVAL 0 MONTH, '0001-00000113', 1, 2, 1, 0, 0),
+ (@proc, 11410029, 1213, 1, 1, 18000.00, 0, @vto + INTERVAL 1 MONTH, '0001-00000113', 2, 2, 1, 0, 0),
+ (@proc, 41100003, 1213, 1, 1, 0, 29752.07, @fec, '0001-00000113', 1, 1, 1, 0, 0),
+ (@proc, 21310001, 1213, 1, 1, 0, 6247.93, @fec, '0001-00000113', 1, 1, 1, 0, 0);
+-- The Naranja agreement is a card debit: the screens ask for the card number of the payment forms
+-- named so.
+UPDATE forma_pago SET nombre = 'NARANJA DEBITO' WHERE id = 10;

@@ -205,6 +205,48 @@ Public Class BancosTests
         Assert.Equal({"saldos.xlsx"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)))
         CerrarVentanas()
     End Sub
+    ''' <summary>
+    ''' From the screen, on the Naranja card agreement: the debt whose sale lacks the card number is
+    ''' marked, the number is entered from the grid's menu and stored on the sale's payment; the grid
+    ''' goes to a spreadsheet.
+    ''' </summary>
+    <Fact>
+    Public Sub ConvenioNaranjaPideElNumeroDeTarjetaQueFalta()
+        Sesion.Abrir()
+        Dim frm As New FrmConvenio
+        frm.Show()
+        Application.DoEvents()
+        Control(Of ComboBox)(frm, "cbxPtoVenta").SelectedValue = 36
+        Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
+        Control(Of Button)(frm, "btnBuscarProceso").PerformClick()
+        Dim grilla = Control(Of DataGridView)(frm, "dgvProceso")
+        Assert.Equal("Clientes sin Nro. Tarjeta: 1", Control(Of Label)(frm, "LblError2").Text)
+        Dim godoy = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) CType(r.DataBoundItem, libro_diario).entidad_id = 1213)
+        Assert.Equal(Drawing.Color.Red, godoy.DefaultCellStyle.BackColor)
+        grilla.CurrentCell = godoy.Cells(0)
+        godoy.Selected = True
+        Dim menu = Campo(Of ContextMenuStrip)(frm, "cmsModificarCliente")
+        menu.Show(grilla, New Drawing.Point(20, 40))
+        Application.DoEvents()
+        Assert.True(Campo(Of ToolStripMenuItem)(frm, "btnModificarNroTarjeta").Visible)
+        menu.Close()
+        Using d As New Dialogos(frm)
+            d.Responder(Of modFunciones.FrmIngresar)(Sub(f)
+                                                         f.txtValor.Text = "5895620000002222"
+                                                         f.btnAceptar.PerformClick()
+                                                     End Sub)
+            Llamar(frm, "btnModificarNroTarjeta_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal("5895620000002222", Escalar("SELECT pc.comprobante FROM pago_ctacte pc JOIN pago p ON p.id=pc.pago_id JOIN factura f ON f.id=p.factura_id WHERE f.entidad_id=1213"))
+        Dim dir = Carpeta()
+        Using b As New Bandeja(Path.Combine(dir, "convenio.xlsx"))
+            Llamar(frm, "ExcelToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim celdas = FuncUtiles.LeerExcel(Path.Combine(dir, "convenio.xlsx")).Tables(0).Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) CStr(v & ""))).ToList
+        Assert.Contains("5895620000002222", celdas)
+        Assert.Contains("5895620000001111", celdas)
+        CerrarVentanas()
+    End Sub
 #End Region
 
 #Region "Formatos de los archivos"
@@ -644,6 +686,34 @@ Public Class BancosTests
         Assert.Equal({"BcoNacDD.txt_procesado" & hoy.Day & hoy.Month & hoy.Year, "no confirmados.xlsx"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f))
         Dim noConfirmados = FuncUtiles.LeerExcel(Path.Combine(dir, "no confirmados.xlsx")).Tables(0).Rows.Cast(Of DataRow).ToList
         Assert.Contains("Falta de Fondos", noConfirmados.Single.ItemArray.Select(Function(v) CStr(v & "").Trim))
+        CerrarVentanas()
+    End Sub
+
+    ''' <summary>
+    ''' A reply read twice (the same file under two names) is found by btnBuscarDuplicado: one copy
+    ''' of each customer and amount leaves the import, the summary goes to the clipboard.
+    ''' </summary>
+    <Fact>
+    Public Sub RendicionesQuitaLosDuplicados()
+        Dim c = Deudas(BcoCtesDA)
+        Dim errores = 0, msj = ""
+        Dim enviado = Generar(Sub() c.ArchBancoCtesDA(DiaHabil(), errores, msj))
+        Dim dir = Carpeta()
+        Dim respuesta = RespuestaBcoCtes(enviado, ("ACE", 30000D), ("R10", 18500D), ("ACE", 12250D))
+        File.WriteAllLines(Path.Combine(dir, "EO054.txt"), respuesta)
+        File.WriteAllLines(Path.Combine(dir, "EO054 copia.txt"), respuesta)
+        Dim frm As New FrmRendiciones
+        frm.Show()
+        Application.DoEvents()
+        Using b As New Bandeja(dir)
+            Control(Of Button)(frm, "btnSeleArchivo").PerformClick()
+            Assert.Equal("Cantidad de Registros: 6", Control(Of Label)(frm, "lblRegistros").Text)
+            Control(Of Button)(frm, "btnBuscarDuplicado").PerformClick()
+            Assert.StartsWith("Atencion, existen 3 Clientes duplicados", b.Mensajes.First)
+        End Using
+        Assert.Equal("Cantidad de Registros: 3", Control(Of Label)(frm, "lblRegistros").Text)
+        Assert.Equal(3, Campo(Of ClsRendiciones)(frm, "Cls").lstArchivoRespBco.Select(Function(x) x.Entidad.id).Distinct.Count)
+        Assert.Contains("DNI: 30111222 Importe: 30000", Clipboard.GetText)
         CerrarVentanas()
     End Sub
 
