@@ -2,9 +2,9 @@ Imports System.Reflection
 Imports base
 
 Public Class VentasTests
-    Private Shared Function Cliente() As cliente
+    Private Shared Function Cliente(Optional id As Integer = 1001) As cliente
         Dim c As New cliente
-        c.FillBycliente(1001, ClsVariablesSesion.Instancia.getConn)
+        c.FillBycliente(id, ClsVariablesSesion.Instancia.getConn)
         Return c
     End Function
 
@@ -13,8 +13,8 @@ Public Class VentasTests
     ''' services given put on lines as the screen puts them and the automatic current-account
     ''' payment taken away.
     ''' </summary>
-    Private Shared Function NuevaVenta(stk As Integer(), servicios As Integer()) As FrmFacturaCliente
-        Dim frm As New FrmFacturaCliente(Cliente(), True, Nothing)
+    Private Shared Function NuevaVenta(stk As Integer(), servicios As Integer(), Optional cliente_id As Integer = 1001) As FrmFacturaCliente
+        Dim frm As New FrmFacturaCliente(Cliente(cliente_id), True, Nothing)
         frm.Show()
         Application.DoEvents()
         Dim cls = DirectCast(Campo(frm, "Cls"), base.ClsFacturaVta)
@@ -157,6 +157,224 @@ Public Class VentasTests
         Assert.NotNull(oe)
         Assert.Equal(6D, CDec(Escalar("SELECT cantidad FROM orden_entrega_linea WHERE orden_entrega_id=@p0 AND producto_id=4", oe)))
         Assert.Equal(CLng(Escalar("SELECT id FROM factura_linea WHERE factura_id=@p0", id)), CLng(Escalar("SELECT factura_linea_id FROM orden_entrega_linea WHERE orden_entrega_id=@p0", oe)))
+    End Sub
+
+    Private Shared Sub Parametro(nombre As String, valor As String)
+        If CLng(Escalar("SELECT COUNT(*) FROM parametro WHERE nombre=@p0", nombre)) = 0 Then
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES (@p0,@p1,'',0,0,'')", nombre, valor)
+        Else
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE parametro SET valor=@p1 WHERE nombre=@p0", nombre, valor)
+        End If
+    End Sub
+
+    <Fact>
+    Public Sub LaNotaDeCreditoDevuelveLasUnidadesConTotalesPagosEImpuestosNegativos()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({6, 9}, {5})
+        Dim tot = Total(frm)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = Guardar(frm)
+        Dim fac As New factura
+        fac.FillByfactura(id, ClsVariablesSesion.Instancia.getConn)
+        Parametro("INDICAR_MOTIVO_DEVOLUCION_NOTA_DE_CREDITO", "SI")
+        Try
+            ' As FrmGestionCliente opens it: the note takes back the units, not the installation service.
+            Dim nc As New FrmFacturaCliente(fac.Clone, fac.conciliado)
+            nc.Show()
+            Application.DoEvents()
+            Dim cls = DirectCast(Campo(nc, "Cls"), base.ClsFacturaVta)
+            Assert.Equal(2, cls.Factura.lst_FacturaLinea.Count)
+            Assert.Equal(-(620000D + 95000D), cls.Factura.v_TotalFactura)
+            Assert.Equal(-(620000D + 95000D), cls.Factura.lst_Pago.Sum(Function(p) p.importe))
+            Dim salon = ClsEnumerados.Instancia.lst_DepositoSucursal.Find(Function(x) x.id = 1)
+            Using d As New Dialogos(nc)
+                d.Responder(Of modFunciones.FrmIngresar)(Sub(i)
+                                                            i.Tag = salon
+                                                            i.DialogResult = DialogResult.OK
+                                                        End Sub)
+                For k = 1 To 2
+                    d.Responder(Of modVentas.FrmMotivoNC)(Sub(m)
+                                                             Control(Of ComboBox)(m, "cbxMotivo").Text = "Falla"
+                                                             Control(Of Button)(m, "btnAceptar").PerformClick()
+                                                         End Sub)
+                Next
+                Llamar(nc, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+            End Using
+        Finally
+            Parametro("INDICAR_MOTIVO_DEVOLUCION_NOTA_DE_CREDITO", "NO")
+        End Try
+        Dim ncId = CInt(Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO'"))
+        Assert.True(ncId > id)
+        Assert.Equal(-715000D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", ncId)))
+        Assert.Equal(-715000D, CDec(Escalar("SELECT SUM(importe) FROM pago WHERE factura_id=@p0", ncId)))
+        ' VAT given back: the 21 % inside the returned amount.
+        Assert.Equal(-124090.91D, CDec(Escalar("SELECT SUM(importe) FROM factura_impuesto WHERE factura_id=@p0", ncId)))
+        ' Each returned line is tied to the invoice's line, with the reason asked.
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM cred_deb cd JOIN factura_linea l ON l.id=cd.factura_linea_id WHERE l.factura_id=@p0 AND cd.observaciones='Falla'", id))
+        ' The units come back to the deposit picked and can be sold again.
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM movimiento WHERE factura_id=@p0 AND deposito_id=1 AND producto_stk_id IN (6,9)", ncId))
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM producto_stk WHERE id IN (6,9) AND vendido=1"))
+        ' The entry reverses the sale: balanced, the cash on the credit side.
+        Dim proceso = Escalar("SELECT proceso_id FROM factura WHERE id=@p0", ncId)
+        Assert.Equal(715000D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0", proceso)))
+        Assert.Equal(715000D, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0", proceso)))
+        Assert.Equal(715000D, CDec(Escalar("SELECT haber FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11110001", proceso)))
+    End Sub
+
+    <Fact>
+    Public Sub LaPrefacturaGuardadaReservaSusUnidadesYAlFacturarseSeCierra()
+        Sesion.Abrir()
+        Dim pre As New FrmPrefacturaCliente(Cliente())
+        pre.Show()
+        Application.DoEvents()
+        Dim cls = DirectCast(Campo(pre, "Cls"), base.ClsFacturaVta)
+        Dim stk As New producto_stk
+        stk.FillBy(7, ClsVariablesSesion.Instancia.getConn)
+        ' The unit is in the sales floor, the deposit the line is taken from.
+        Control(Of ComboBox)(pre, "cbxDeposito").SelectedValue = 1
+        cls.lst_Producto_stk = Nothing
+        cls.lst_Producto_stk.Add(stk)
+        Llamar(pre, "AgregarProductoStkEnLinea")
+        cls.Factura.lst_Pago.Clear()
+        DirectCast(Campo(pre, "bgsPagos"), BindingSource).ResetBindings(False)
+        Using d As New Dialogos(pre)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, 620000D))
+            Llamar(pre, "btnAddPago_Click", Nothing, EventArgs.Empty)
+            Llamar(pre, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = CInt(Escalar("SELECT MAX(id) FROM prefactura WHERE entidad_id=1001"))
+        Assert.Matches("^[0-9]{4}-[0-9]{8}$", CStr(Escalar("SELECT nro_prefactura FROM prefactura WHERE id=@p0", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT precio FROM prefactura_linea WHERE prefactura_id=@p0 AND producto_stk_id=7", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT importe FROM prefactura_pago WHERE prefactura_id=@p0 AND forma_pago_id=1", id)))
+        ' The unit leaves its deposit for the reserved one while the pre-invoice waits.
+        Assert.Equal(3L, CLng(Escalar("SELECT deposito_id FROM movimiento WHERE prefactura_id=@p0 ORDER BY fechahora DESC, id DESC LIMIT 1", id)))
+        ' Its notice on the customer's agenda, with a task.
+        Dim linea = Escalar("SELECT comunicacion_linea_id FROM prefactura WHERE id=@p0", id)
+        Assert.Contains("Pre Venta", CStr(Escalar("SELECT observaciones FROM comunicacion_linea WHERE id=@p0", linea)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM tarea WHERE comunicacion_linea_id=@p0 AND estado<>'FINALIZADA'", linea))
+
+        ' Invoiced from the customer's hub: the invoice takes its lines and payments and closes it.
+        Dim pf As New prefactura
+        pf.FillBy(id, ClsVariablesSesion.Instancia.getConn)
+        Dim frm As New FrmFacturaCliente(pf, True)
+        frm.Show()
+        Application.DoEvents()
+        Dim facId = Guardar(frm)
+        Assert.NotEqual(0, facId)
+        Assert.Equal(CLng(id), CLng(Escalar("SELECT prefactura_id FROM factura WHERE id=@p0", facId)))
+        Assert.Equal(CLng(facId), CLng(Escalar("SELECT factura_id FROM prefactura WHERE id=@p0", id)))
+        Assert.Equal(620000D, CDec(Escalar("SELECT SUM(importe) FROM pago WHERE factura_id=@p0", facId)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM movimiento WHERE factura_id=@p0 AND producto_stk_id=7 AND deposito_id=3", facId))
+        Assert.Equal(0L, Escalar("SELECT COUNT(*) FROM tarea WHERE comunicacion_linea_id=@p0 AND estado<>'FINALIZADA'", linea))
+        Assert.Contains("Facturación de la Prefactura", CStr(Escalar("SELECT observaciones FROM comunicacion_linea WHERE id=@p0", linea)))
+    End Sub
+
+    <Fact>
+    Public Sub CambiarElPrecioDeUnaLineaPideElPermisoYSinElNoCambia()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({10}, {})
+        Dim cls = DirectCast(Campo(frm, "Cls"), base.ClsFacturaVta)
+        Dim grilla = Control(Of DataGridView)(frm, "dgvLineas")
+        grilla.Rows(0).Selected = True
+        Dim permiso = Escalar("SELECT id FROM permiso WHERE nombre='MODIFICAR_PRECIO_FACTURA'")
+        Dim roles = EntidadBase.LeerSQL(Nothing, "SELECT rol_id FROM rol_permiso WHERE permiso_id=@p0", permiso).Select(Function(r) r("rol_id")).ToList
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "DELETE FROM rol_permiso WHERE permiso_id=@p0", permiso)
+        Try
+            ' Without it another user's authorisation is asked; refusing leaves the price.
+            Using d As New Dialogos(frm)
+                d.Responder(Of modPermisos.FrmAutorizar)(Sub(a) a.DialogResult = DialogResult.Cancel)
+                Llamar(frm, "btnModificarPrecio_Click", Nothing, EventArgs.Empty)
+            End Using
+            Assert.Equal(95000D, cls.Factura.lst_FacturaLinea.Single.precio)
+        Finally
+            For Each r In roles
+                EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO rol_permiso (rol_id, permiso_id) VALUES (@p0,@p1)", r, permiso)
+            Next
+        End Try
+        Using d As New Dialogos(frm)
+            d.Responder(Of modFunciones.FrmIngresar)(Sub(i)
+                                                        i.Tag = 90000D
+                                                        i.DialogResult = DialogResult.OK
+                                                    End Sub)
+            Llamar(frm, "btnModificarPrecio_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal(90000D, cls.Factura.lst_FacturaLinea.Single.precio)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub UnPagoPorQRQueLaPasarelaNoApruebaNoGuardaLaVenta()
+        Sesion.Abrir()
+        Dim frm = NuevaVenta({}, {4})
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 6, 1500D))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim antes = Escalar("SELECT COUNT(*) FROM factura")
+        Dim mensajes As List(Of String)
+        Using d As New Dialogos(frm)
+            Llamar(frm, "tsbGuardar_Click", Nothing, EventArgs.Empty)
+            mensajes = d.Mensajes
+        End Using
+        Assert.Equal(antes, Escalar("SELECT COUNT(*) FROM factura"))
+        Assert.Equal({"Confirmar Venta", "Atención"}, mensajes.ToArray)
+        Assert.Equal("rejected", modWebServices.mp_pago.Historial.Last.Status)
+        Assert.True(frm.Visible)
+        frm.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
+        Sesion.Abrir()
+        ' A customer of its own (other tests read the seeded ones' accounts) buys on account in three
+        ' instalments (with the 10 % of the three-instalment plan: 550 each).
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO entidad (apellido, nombre, cuil, tipo_documento, nro_documento, domicilio, localidad_id, iva, baja) VALUES ('Refinancia', 'Cliente', '20-30111222-3', 'D.N.I.', 30111222, 'Mitre 10', 1, 'CONSUMIDOR FINAL', 0)")
+        Dim cli = CInt(Escalar("SELECT LAST_INSERT_ID()"))
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente (id, entidad_id, sucursal_id, estado_id) VALUES (@p0, @p0, 1, 1)", cli)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (@p0, 1)", cli)
+        Dim venta = NuevaVenta({}, {4}, cli)
+        Dim cls = DirectCast(Campo(venta, "Cls"), base.ClsFacturaVta)
+        cls.Factura.lst_FacturaLinea.Single.precio = 1500D
+        Using d As New Dialogos(venta)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p)
+                                                     Control(Of NumericUpDown)(p, "nudCuotasCtaCte").Value = 3
+                                                     AceptarPago(p, 2, 1500D)
+                                                 End Sub)
+            Llamar(venta, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim cuentas = Guardar(venta)
+        Dim nro = CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", cuentas))
+        ' A new sale refinances its second instalment.
+        Dim frm = NuevaVenta({}, {}, cli)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.DlgCuotasCliente)(Sub(c)
+                                                             Dim g = Control(Of DataGridView)(c, "dgvCuotas")
+                                                             Dim col = g.Columns.OfType(Of DataGridViewCheckBoxColumn).First
+                                                             For Each fila As DataGridViewRow In g.Rows
+                                                                 Dim ld = CType(fila.DataBoundItem, libro_diario)
+                                                                 If ld.comprobante = nro AndAlso ld.cuota = 2 Then fila.Cells(col.Index).Value = True
+                                                             Next
+                                                             Control(Of Button)(c, "btnAceptar").PerformClick()
+                                                         End Sub)
+            Llamar(frm, "btnRefinanciacion_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim tot = Total(frm)
+        Assert.Equal(550D, tot)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = Guardar(frm)
+        Assert.NotEqual(0, id)
+        Assert.Equal("REFINANCIACION. Comprobante " & nro, Escalar("SELECT descripcion FROM factura_linea WHERE factura_id=@p0", id))
+        ' The note credits the refinanced amount on the old invoice, and nothing else.
+        Dim nc = Escalar("SELECT MAX(id) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=@p0", cli)
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM factura_linea WHERE factura_id=@p0", nc))
+        Assert.Equal(-550D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=@p0", cli))
     End Sub
 End Class
 
