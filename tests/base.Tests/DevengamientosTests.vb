@@ -114,8 +114,9 @@ Public Class DevengamientosTests
     Public Sub ElArchivoDeDescuentosMarcaAlDesconocidoYCobraCadaDeudaEnElOrdenDePrioridad()
         Sesion.Abrir()
         Dim socio = NuevoSocio(41000002)
-        ' The older debt is on 11410001, last in ORDEN_PRIORIDAD_COBRO; the newer on 11410004, first.
-        Deuda(socio, 11410001, 1000D, ClsMain.FechaHoy.AddDays(-20), "T-ECOM-1")
+        ' The older debt is on 11410005, after 11410004 in ORDEN_PRIORIDAD_COBRO; the newer on 11410004, first.
+        ' (Not on a bank agreement's account: those debts come from sales, which the debit files read.)
+        Deuda(socio, 11410005, 1000D, ClsMain.FechaHoy.AddDays(-20), "T-ECOM-1")
         Deuda(socio, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-4")
         Dim otro = NuevoSocio(41000004)
         Deuda(otro, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-O")
