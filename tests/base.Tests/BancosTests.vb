@@ -4,66 +4,6 @@ Imports base
 Imports modFunciones
 
 ''' <summary>
-''' Answers the dialogs the bank screens open while a test drives them, as a user would: a message
-''' box with its first button (Yes, OK), a save or folder dialog with the next path given (Cancel
-''' when none is left).
-''' </summary>
-Friend Class Bandeja
-    Implements IDisposable
-
-    Private Const Flags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
-    Private ReadOnly rutas As New Queue(Of String)
-    Private ReadOnly vistos As New HashSet(Of Form)
-    Private WithEvents reloj As New Timer With {.Interval = 50}
-    ''' <summary>The texts of the message boxes answered, in order.</summary>
-    Public ReadOnly Mensajes As New List(Of String)
-
-    Public Sub New(ParamArray rutas As String())
-        For Each f In Application.OpenForms.Cast(Of Form).ToList
-            vistos.Add(f)
-        Next
-        For Each r In rutas
-            Me.rutas.Enqueue(r)
-        Next
-        reloj.Start()
-    End Sub
-
-    Private Shared Function Campo(obj As Object, tipo As Type, nombre As String) As Object
-        Return tipo.GetField(nombre, Flags).GetValue(obj)
-    End Function
-
-    Private Sub reloj_Tick(sender As Object, e As EventArgs) Handles reloj.Tick
-        For Each f In Application.OpenForms.Cast(Of Form).ToList
-            If vistos.Contains(f) OrElse Not f.Visible Then Continue For
-            Select Case f.GetType.Name
-                Case "MessageBoxForm"
-                    vistos.Add(f)
-                    Mensajes.Add(CStr(Campo(f, f.GetType, "msgbox_text")))
-                    f.Controls.OfType(Of Button).First.PerformClick()
-                Case "DialogForm"
-                    ' Mono's file and folder dialogs show this form; its owner is the dialog.
-                    vistos.Add(f)
-                    Dim dlg = Campo(f, f.GetType, "owner")
-                    If rutas.Count = 0 Then
-                        f.DialogResult = DialogResult.Cancel
-                    ElseIf TypeOf dlg Is FolderBrowserDialog Then
-                        GetType(FolderBrowserDialog).GetField("selectedPath", Flags).SetValue(dlg, rutas.Dequeue)
-                        f.DialogResult = DialogResult.OK
-                    Else
-                        DirectCast(Campo(dlg, GetType(FileDialog), "fileNameComboBox"), ComboBox).Text = rutas.Dequeue
-                        DirectCast(Campo(dlg, GetType(FileDialog), "openSaveButton"), Button).PerformClick()
-                    End If
-            End Select
-        Next
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        reloj.Stop()
-        reloj.Dispose()
-    End Sub
-End Class
-
-''' <summary>
 ''' Bank and card debit agreements: the files FrmConvenio generates from the customers' debts, the
 ''' replies FrmRendiciones imports and posts, and FrmEnvioRecepcionBco's comparison. The seed has
 ''' customers owing instalments (the first due on the 10th of this month) on the agreements: on Bco
@@ -110,7 +50,7 @@ Public Class BancosTests
     ''' <summary>Runs a generator, answering its save dialog with a new folder; the lines of the one file it wrote.</summary>
     Private Shared Function Generar(generador As Action, Optional nombre As String = "archivo") As String()
         Dim dir = Carpeta()
-        Using b As New Bandeja(Path.Combine(dir, nombre))
+        Using b As New Dialogos(Path.Combine(dir, nombre))
             generador()
         End Using
         Dim archivos = Directory.GetFiles(dir)
@@ -149,7 +89,7 @@ Public Class BancosTests
         Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
         Dim vto = DiaHabil()
         Dim dir = Carpeta()
-        Using b As New Bandeja(Path.Combine(dir, "EO054"), Path.Combine(dir, "saldos.xlsx"))
+        Using b As New Dialogos(Path.Combine(dir, "EO054"), Path.Combine(dir, "saldos.xlsx"))
             Control(Of DateTimePicker)(frm, "dtpVencBanco").Value = vto
             Control(Of Button)(frm, "btnBuscarProceso").PerformClick()
             Application.DoEvents()
@@ -161,7 +101,7 @@ Public Class BancosTests
             Assert.True(Control(Of Button)(frm, "btnConfirmar").Enabled)
 
             Control(Of Button)(frm, "btnConfirmar").PerformClick()
-            Assert.Contains("Son 2 registros", b.Mensajes.First(Function(m) m.StartsWith("Son")))
+            Assert.Contains("Son 2 registros", b.Textos.First(Function(m) m.StartsWith("Son")))
         End Using
         Dim lineas = File.ReadAllLines(Path.Combine(dir, "EO054.txt"))
         Assert.Equal(3, lineas.Length)
@@ -193,13 +133,13 @@ Public Class BancosTests
         Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
         Dim sabado = Date.Today.AddDays(7 + (DayOfWeek.Saturday - Date.Today.DayOfWeek))
         Dim dir = Carpeta()
-        Using b As New Bandeja(Path.Combine(dir, "saldos.xlsx"))
+        Using b As New Dialogos(Path.Combine(dir, "saldos.xlsx"))
             Control(Of DateTimePicker)(frm, "dtpVencBanco").Value = sabado
             Control(Of Button)(frm, "btnBuscarProceso").PerformClick()
             Control(Of Button)(frm, "btnConfirmar").PerformClick()
             Application.DoEvents()
             ' The warning when the date is picked, the refusal on Generar.
-            Assert.Equal({"Seleccione un dia distinto a Sabado y Domingo", "Seleccione un dia distinto a Sabado y Domingo"}, b.Mensajes.Take(2))
+            Assert.Equal({"Seleccione un dia distinto a Sabado y Domingo", "Seleccione un dia distinto a Sabado y Domingo"}, b.Textos.Take(2))
         End Using
         ' Only the customers with a credit balance were exported; no debit file was written.
         Assert.Equal({"saldos.xlsx"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)))
@@ -239,7 +179,7 @@ Public Class BancosTests
         End Using
         Assert.Equal("5895620000002222", Escalar("SELECT pc.comprobante FROM pago_ctacte pc JOIN pago p ON p.id=pc.pago_id JOIN factura f ON f.id=p.factura_id WHERE f.entidad_id=1213"))
         Dim dir = Carpeta()
-        Using b As New Bandeja(Path.Combine(dir, "convenio.xlsx"))
+        Using b As New Dialogos(Path.Combine(dir, "convenio.xlsx"))
             Llamar(frm, "ExcelToolStripMenuItem_Click", Nothing, EventArgs.Empty)
         End Using
         Dim celdas = FuncUtiles.LeerExcel(Path.Combine(dir, "convenio.xlsx")).Tables(0).Rows.Cast(Of DataRow).SelectMany(Function(r) r.ItemArray.Select(Function(v) CStr(v & ""))).ToList
@@ -494,7 +434,7 @@ Public Class BancosTests
             Assert.Equal("0012345678", c.lstArchivoCABAL.First.NroComercio)
 
             Dim dir = Carpeta()
-            Using b As New Bandeja(Path.Combine(dir, "tarjeta.xlsx"), Path.Combine(dir, "financiera.xlsx"))
+            Using b As New Dialogos(Path.Combine(dir, "tarjeta.xlsx"), Path.Combine(dir, "financiera.xlsx"))
                 c.GenerarArchivoTarjetaCredito(New Date(2027, 3, 15), errores, msj, grilla)
                 c.GenerarExcelCompaniaFinanciera(New Date(2027, 3, 15), errores, msj, grilla)
             End Using
@@ -580,7 +520,7 @@ Public Class BancosTests
     ''' <summary>Imports the replies in the folder as btnSeleArchivo does.</summary>
     Private Shared Function Importar(dir As String, Optional procesados As Boolean = False) As ClsRendiciones
         Dim r As New ClsRendiciones
-        Using b As New Bandeja(dir)
+        Using b As New Dialogos(dir)
             r.ImportarArchivo(procesados)
         End Using
         Return r
@@ -669,14 +609,14 @@ Public Class BancosTests
         Dim frm As New FrmRendiciones
         frm.Show()
         Application.DoEvents()
-        Using b As New Bandeja(dir, Path.Combine(dir, "no confirmados.xlsx"))
+        Using b As New Dialogos(dir, Path.Combine(dir, "no confirmados.xlsx"))
             Control(Of Button)(frm, "btnSeleArchivo").PerformClick()
             Application.DoEvents()
             Assert.Equal(2, Control(Of DataGridView)(frm, "dgvConvenio").RowCount)
             Assert.Equal(String.Format("Total Rendiciones: {0:c}", 33000D), Control(Of Label)(frm, "lblTotalConfir").Text)
             Assert.Equal("No Confirmados: 1 Cliente", Control(Of Label)(frm, "lblError").Text)
             Control(Of Button)(frm, "btnConfirmar").PerformClick()
-            Assert.Contains("Se procesó correctamente el archivo de liquidación ", b.Mensajes)
+            Assert.Contains("Se procesó correctamente el archivo de liquidación ", b.Textos)
         End Using
         Dim ojeda = Deuda(c, "Ojeda")
         Assert.Equal(33000D, CDec(Escalar("SELECT SUM(l.haber) FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id WHERE p.nombre='LIQUIDACION BANCARIA' AND l.entidad_id=1206 AND l.comprobante=@p0 AND l.cuota=1 AND l.cuenta_id=@p1", ojeda.comprobante, NacionDirecto)))
@@ -705,11 +645,11 @@ Public Class BancosTests
         Dim frm As New FrmRendiciones
         frm.Show()
         Application.DoEvents()
-        Using b As New Bandeja(dir)
+        Using b As New Dialogos(dir)
             Control(Of Button)(frm, "btnSeleArchivo").PerformClick()
             Assert.Equal("Cantidad de Registros: 6", Control(Of Label)(frm, "lblRegistros").Text)
             Control(Of Button)(frm, "btnBuscarDuplicado").PerformClick()
-            Assert.StartsWith("Atencion, existen 3 Clientes duplicados", b.Mensajes.First)
+            Assert.StartsWith("Atencion, existen 3 Clientes duplicados", b.Textos.First)
         End Using
         Assert.Equal("Cantidad de Registros: 3", Control(Of Label)(frm, "lblRegistros").Text)
         Assert.Equal(3, Campo(Of ClsRendiciones)(frm, "Cls").lstArchivoRespBco.Select(Function(x) x.Entidad.id).Distinct.Count)
@@ -734,7 +674,7 @@ Public Class BancosTests
         Application.DoEvents()
         Control(Of ComboBox)(frm, "cbxProceso").SelectedValue = 20
         Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
-        Using b As New Bandeja(dir, Path.Combine(dir, "comparacion.xlsx"))
+        Using b As New Dialogos(dir, Path.Combine(dir, "comparacion.xlsx"))
             Control(Of Button)(frm, "btnComparar").PerformClick()
             Application.DoEvents()
             Dim grilla = Control(Of DataGridView)(frm, "dgvComparacion")

@@ -2,20 +2,35 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the modal dialogs a screen opens while a test drives it, as a user would: a timer
-''' looks at the open forms and hands each new one to the answers given, in order.
+''' looks at the open forms and hands each new one to the answers given, in order. A message box
+''' gets its first button (Yes, OK); a save, open or folder dialog gets the next path given
+''' (Cancel when none is left).
 ''' </summary>
 Friend Class Dialogos
     Implements IDisposable
 
+    Private Const Flags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
     Private ReadOnly respuestas As New List(Of Func(Of Form, Boolean))
     Private ReadOnly vistos As New HashSet(Of Form)
-    Private WithEvents reloj As New Timer With {.Interval = 100}
+    Private ReadOnly rutas As New Queue(Of String)
+    Private WithEvents reloj As New Timer With {.Interval = 50}
     ''' <summary>The titles of the message boxes answered, in order.</summary>
     Public ReadOnly Mensajes As New List(Of String)
+    ''' <summary>Their texts.</summary>
+    Public ReadOnly Textos As New List(Of String)
 
+    ''' <summary>The forms given (the screen under test) are left alone.</summary>
     Public Sub New(ParamArray yaAbiertos As Form())
         For Each f In yaAbiertos
             vistos.Add(f)
+        Next
+        reloj.Start()
+    End Sub
+
+    ''' <summary>The file and folder dialogs get these paths, in order.</summary>
+    Public Sub New(ParamArray rutas As String())
+        For Each r In rutas
+            Me.rutas.Enqueue(r)
         Next
         reloj.Start()
     End Sub
@@ -36,8 +51,23 @@ Friend Class Dialogos
             If f.GetType.Name = "MessageBoxForm" Then
                 ' A message box: its first button, Yes where it asks, OK otherwise.
                 Mensajes.Add(f.Text)
+                Textos.Add(CStr(f.GetType.GetField("msgbox_text", Flags).GetValue(f)))
                 Dim b = f.Controls.OfType(Of Button).FirstOrDefault
                 If b IsNot Nothing Then b.PerformClick() Else f.Close()
+                Continue For
+            End If
+            If f.GetType.Name = "DialogForm" Then
+                ' Mono's file and folder dialogs show this form; its owner is the dialog.
+                Dim dlg = f.GetType.GetField("owner", Flags).GetValue(f)
+                If rutas.Count = 0 Then
+                    f.DialogResult = DialogResult.Cancel
+                ElseIf TypeOf dlg Is FolderBrowserDialog Then
+                    GetType(FolderBrowserDialog).GetField("selectedPath", Flags).SetValue(dlg, rutas.Dequeue)
+                    f.DialogResult = DialogResult.OK
+                Else
+                    DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = rutas.Dequeue
+                    DirectCast(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
+                End If
                 Continue For
             End If
             Dim r = respuestas.FirstOrDefault(Function(x) x(f))
