@@ -191,8 +191,8 @@ INSERT INTO servicio (id, descripcion, detalle, tipo, importe, iva, cuenta_id, o
  (5, 'INSTALACION', 'Instalación en domicilio', '', 5000, 21, 41100003, '', 1, 1),
  (9, 'REDONDEO', 'Ajuste por redondeo', 'AJUSTE', 0, 0, 41100003, '', 1, 1);
 INSERT INTO planes_financiacion (empresa_id, nombre, cuota, interes) VALUES (1, '1 CUOTA', 1, 0), (1, '3 CUOTAS', 3, 10), (1, '6 CUOTAS', 6, 20), (1, '12 CUOTAS', 12, 45);
-INSERT INTO contrato (entidad_id, producto_id, nro_contrato, descripcion, fecha_inicio, fecha_fin, importe_mensual, baja, observaciones) VALUES
- (1001, 0, 'CT-0001', 'Plataforma de compras online', '2024-01-01', NULL, 2500, 0, '');
+INSERT INTO contrato (entidad_id, producto_id, nro_contrato, descripcion, fecha_inicio, fecha_fin, importe_mensual, baja) VALUES
+ (1001, 0, 'CT-0001', 'Plataforma de compras online', '2024-01-01', NULL, 2500, 0);
 INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES
  ('CUENTA VENTAS', '41100003', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
  ('CUENTA IVA VENTAS', '21310001', 'Cuenta contable (id de cuenta) para los asientos de venta', 0, 1, 'CONTABLE'),
@@ -443,8 +443,8 @@ INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso WHERE nom
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
  ('FACTURACION VENTA', 'Fc B 0001-00000001', NOW(), CURDATE(), '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000001', CURDATE(), CURDATE(), 1001, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000001', CURDATE(), CURDATE(), 1001, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000001');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -468,8 +468,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
  ('FACTURACION VENTA', 'Fc B 0001-00000002', NOW() - INTERVAL 150 DAY, CURDATE() - INTERVAL 150 DAY, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000002', CURDATE() - INTERVAL 150 DAY, CURDATE() - INTERVAL 150 DAY, 1002, 1, 1101, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000002', CURDATE() - INTERVAL 150 DAY, CURDATE() - INTERVAL 150 DAY, 1002, 1, 1101, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000002');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -563,8 +563,8 @@ SET @vto = DATE(DATE_FORMAT(CURDATE(), '%Y-%m-10'));
 SET @fec = @vto - INTERVAL 1 MONTH;
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000101', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000101', @fec, @fec, 1201, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000101', @fec, @fec, 1201, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000101');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -579,8 +579,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1201, 1, 1, 0, 15619.83, @fec, '0001-00000101', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000102', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000102', @fec, @fec, 1202, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000102', @fec, @fec, 1202, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000102');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -598,8 +598,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1202, 1, 1, 0, 260.33, @fec, '0001-00000102', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000103', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000103', @fec, @fec, 1203, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000103', @fec, @fec, 1203, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000103');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -619,8 +619,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1203, 1, 1, 0, 867.77, @fec, '0001-00000103', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000111', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000111', @fec, @fec, 1211, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000111', @fec, @fec, 1211, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000111');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -634,8 +634,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1211, 1, 1, 0, 6247.93, @fec, '0001-00000111', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000104', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000104', @fec, @fec, 1204, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000104', @fec, @fec, 1204, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000104');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -655,8 +655,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1204, 1, 1, 0, 867.77, @fec, '0001-00000104', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000105', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000105', @fec, @fec, 1205, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000105', @fec, @fec, 1205, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000105');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -671,8 +671,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1205, 1, 1, 0, 12495.87, @fec, '0001-00000105', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000106', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000106', @fec, @fec, 1206, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000106', @fec, @fec, 1206, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000106');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -687,8 +687,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1206, 1, 1, 0, 17181.82, @fec, '0001-00000106', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000107', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000107', @fec, @fec, 1207, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000107', @fec, @fec, 1207, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000107');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -704,8 +704,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1207, 1, 1, 0, 10933.88, @fec, '0001-00000107', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000108', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000108', @fec, @fec, 1208, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000108', @fec, @fec, 1208, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000108');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -720,8 +720,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1208, 1, 1, 0, 14057.85, @fec, '0001-00000108', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000109', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000109', @fec, @fec, 1209, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000109', @fec, @fec, 1209, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000109');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -736,8 +736,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1209, 1, 1, 0, 10933.88, @fec, '0001-00000109', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000110', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000110', @fec, @fec, 1210, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000110', @fec, @fec, 1210, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000110');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -781,8 +781,8 @@ SET @vto = DATE(DATE_FORMAT(CURDATE(), '%Y-%m-10'));
 SET @fec = @vto - INTERVAL 1 MONTH;
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000112', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000112', @fec, @fec, 1212, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000112', @fec, @fec, 1212, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000112');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES
@@ -797,8 +797,8 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 21310001, 1212, 1, 1, 0, 9371.90, @fec, '0001-00000112', 1, 1, 1, 0, 0);
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES ('FACTURACION VENTA', 'Fc B 0001-00000113', @fec + INTERVAL 10 HOUR, @fec, '', 1, 1);
 SET @proc = LAST_INSERT_ID();
-INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, fiscal_lote_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
- ('VENTA', 'B', '0001-00000113', @fec, @fec, 1213, 1, 1, 3, @proc, 0, 0, 0, 1, 0, '', '', '', '');
+INSERT INTO factura (tipo_factura, tipo, nro_factura, fecha, vencimiento, entidad_id, sucursal_id, usuario_id, pto_vta_id, proceso_id, prefactura_id, comunicacion_linea_id, conciliado, anulado, observacion, ticket_proforma, fe_request, fe_response) VALUES
+ ('VENTA', 'B', '0001-00000113', @fec, @fec, 1213, 1, 1, 3, @proc, 0, 0, 1, 0, '', '', '', '');
 SET @fac = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('factura', @fac, 'nro_factura_remito', '0001-00000113');
 INSERT INTO factura_linea (factura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, prefactura_linea_id, gasto_tipo_id, combo_id, deposito_id, moneda_id, cantidad, precio, bonificacion, iva, interes, suntuario, cod_bar, descripcion) VALUES

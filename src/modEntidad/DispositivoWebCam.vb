@@ -5,11 +5,6 @@
 Namespace Global.modEntidad
     ''' <summary>Stand-in for the webcam device: opens, closes and hands out generated frames.</summary>
     Public Class DispositivoWebCam
-        Public ReadOnly Property Abierto As Boolean
-            Get
-                Return _abierto
-            End Get
-        End Property
         Private _abierto As Boolean
         Private _cuadro As Integer
 

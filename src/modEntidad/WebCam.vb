@@ -6,12 +6,6 @@ Namespace Global.modEntidad
     Public Class WebCam
         Private ReadOnly _dispositivo As New DispositivoWebCam
 
-        Public ReadOnly Property Activa As Boolean
-            Get
-                Return _dispositivo.Abierto
-            End Get
-        End Property
-
         ''' <summary>Opens the device and starts the timer that refreshes the picture.</summary>
         Public Sub Iniciar(ByVal tmr As Timer, ByVal owner As Form)
             If Not _dispositivo.Abrir Then

@@ -121,10 +121,6 @@ Namespace Global.modEntities
             EstadoFila = ""
         End Sub
 
-        Public Sub Update(ByVal trn As MySqlTransaction)
-            Update(Nothing, trn)
-        End Sub
-
         ''' <summary>Deletes this level's row; a parent row (the entidad of a cliente) stays.</summary>
         Public Overridable Sub Delete(ByVal conn As MySqlConnection, ByVal trn As MySqlTransaction)
             EjecutarSQL(conn, trn, "DELETE FROM `" & Me.GetType.Name & "` WHERE id=@p0", IdFila)

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' A customer category, in a tree (padre_id 0 at the top). Two categories are equal when
@@ -62,8 +60,5 @@ Namespace Global.modEntities
             Return categoria
         End Function
 
-        Public Shared Function FillList(Optional ByVal conn As MySqlConnection = Nothing) As List(Of cliente_categoria)
-            Return ListaSQL(Of cliente_categoria)(conn, "SELECT * FROM cliente_categoria ORDER BY categoria")
-        End Function
     End Class
 End Namespace

@@ -7,10 +7,6 @@ Namespace Global.modEntities
 
         Public Property id As Integer
         Public Property cliente_nutricional_id As Integer
-        Public Property peso As Decimal
-        Public Property estatura As Decimal
-        Public Property imc As Decimal
-        Public Property observaciones As String = ""
 
         Public Function FillByCliente(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
             Return CargarSQL(conn, "SELECT * FROM cliente_nutricional WHERE cliente_nutricional_id=@p0 ORDER BY id DESC LIMIT 1", entidad_id)

@@ -31,20 +31,6 @@ Namespace Global.modEntities
             End Set
         End Property
 
-        Private _Zona As zona
-        Public ReadOnly Property Zona As zona
-            Get
-                Return FilaRelacionada(_Zona, zona_id)
-            End Get
-        End Property
-
-        Private _Localidad As localidad
-        Public ReadOnly Property Localidad As localidad
-            Get
-                Return FilaRelacionada(_Localidad, localidad_id)
-            End Get
-        End Property
-
         ''' <summary>Writes a new map point first, then the branch.</summary>
         Public Overrides Function Insert(ByVal conn As MySqlConnection, ByVal trn As MySqlTransaction) As Integer
             GuardarPunto(conn, trn)

@@ -17,14 +17,6 @@ Namespace Global.modEntities
         Public Property fecha_fin As Date
         Public Property importe_mensual As Decimal
         Public Property baja As Boolean
-        Public Property observaciones As String = ""
-
-        Private _Producto As producto
-        Public ReadOnly Property Producto As producto
-            Get
-                Return FilaRelacionada(_Producto, producto_id)
-            End Get
-        End Property
 
         ''' <summary>True when it is not ended and today is within its dates.</summary>
         Public ReadOnly Property v_Activo As Boolean

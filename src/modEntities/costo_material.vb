@@ -10,13 +10,6 @@ Namespace Global.modEntities
         Public Property material_id As Integer
         Public Property costo As Decimal
 
-        Private _Material As material
-        Public ReadOnly Property Material As material
-            Get
-                Return FilaRelacionada(_Material, material_id)
-            End Get
-        End Property
-
         ''' <summary>The material costs of the stock units with those ids.</summary>
         Public Shared Function FillListByIds(ByVal productoStkIds As List(Of Integer), Optional ByVal conn As MySqlConnection = Nothing) As List(Of costo_material)
             Return ListaSQL(Of costo_material)(conn, "SELECT * FROM costo_material WHERE producto_stk_id IN (@p0) ORDER BY id", productoStkIds)

@@ -7,8 +7,6 @@ Namespace Global.modEntities
         Inherits EntidadBase
 
         Public Property id As Integer
-        Public Property table_name As String = ""
-        Public Property column_name As String = ""
         Public Property character_maximum_length As Long
         Public Property numeric_precision As Long
 

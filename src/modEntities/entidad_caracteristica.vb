@@ -6,7 +6,6 @@ Namespace Global.modEntities
         Public Property id As Integer
         Public Property entidad_id As Integer
         Public Property caracteristica_id As Integer
-        Public Property observacion As String = ""
 
         Private _Caracteristica As caracteristica
         Public Property Caracteristica As caracteristica

@@ -23,7 +23,6 @@ Namespace Global.modEntities
         Public Property proceso_id As Integer
         Public Property prefactura_id As Integer
         Public Property comunicacion_linea_id As Integer
-        Public Property fiscal_lote_id As Integer
         Public Property conciliado As Boolean
         Public Property anulado As Boolean
         Public Property observacion As String = ""

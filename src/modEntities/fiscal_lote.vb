@@ -7,6 +7,5 @@ Namespace Global.modEntities
         Public Property usuario_id As Integer
         Public Property sucursal_id As Integer
         Public Property fechahora As Date
-        Public Property cerrado As Boolean
     End Class
 End Namespace

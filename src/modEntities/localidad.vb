@@ -38,17 +38,6 @@ Namespace Global.modEntities
         Public Property nombre As String = ""
         Public Property pais_id As Integer
 
-        Private _Pais As pais
-        Public Property Pais As pais
-            Get
-                Return FilaRelacionada(_Pais, pais_id)
-            End Get
-            Set(ByVal value As pais)
-                _Pais = value
-                If value IsNot Nothing Then pais_id = value.id
-            End Set
-        End Property
-
         Public Overrides Function ToString() As String
             Return nombre
         End Function
@@ -69,8 +58,5 @@ Namespace Global.modEntities
             Return nombre
         End Function
 
-        Public Shared Function FillList(Optional ByVal conn As MySqlConnection = Nothing) As List(Of pais)
-            Return ListaSQL(Of pais)(conn, "SELECT * FROM pais ORDER BY nombre")
-        End Function
     End Class
 End Namespace

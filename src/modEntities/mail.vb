@@ -9,7 +9,6 @@ Namespace Global.modEntities
         Public Property entidad_id As Integer
         Public Property email As String = ""
         Public Property tipo As String = ""
-        Public Property observaciones As String = ""
 
         Public ReadOnly Property v_email As String
             Get

@@ -5,6 +5,5 @@ Namespace Global.modEntities
 
         Public Property id As Integer
         Public Property material_id As Integer
-        Public Property utilidad As Decimal
     End Class
 End Namespace

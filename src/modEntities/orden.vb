@@ -14,7 +14,6 @@ Namespace Global.modEntities
         Public Property recibo_id As Integer
         Public Property facturada As Boolean
         Public Property estado As String = ""
-        Public Property observaciones As String = ""
 
         Private _Cliente As cliente
         Public Property Cliente As cliente

@@ -19,7 +19,6 @@ Namespace Global.modEntities
         Public Property estado As String = ""
         Public Property cerrada As Boolean
         Public Property anulada As Date
-        Public Property observaciones As String = ""
 
         Private _Entidad As entidad
         Public Property Entidad As entidad

@@ -9,7 +9,6 @@ Namespace Global.modEntities
         Public Property orden_entrega_linea_id As Integer
         Public Property deposito_id As Integer
         Public Property usuario_id As Integer
-        Public Property remito_id As Integer
         Public Property cantidad As Decimal
         Public Property fechahora As Date
         Public Property anulada As Date

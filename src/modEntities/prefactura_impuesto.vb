@@ -5,9 +5,5 @@ Namespace Global.modEntities
 
         Public Property id As Integer
         Public Property prefactura_id As Integer
-        Public Property nombre As String = ""
-        Public Property alicuota As Decimal
-        Public Property base_imponible As Decimal
-        Public Property importe As Decimal
     End Class
 End Namespace

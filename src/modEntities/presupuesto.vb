@@ -4,9 +4,7 @@ Namespace Global.modEntities
         Inherits EntidadBase
 
         Public Property id As Integer
-        Public Property nro_presupuesto As String = ""
         Public Property fecha As Date
-        Public Property vencimiento As Date
         Public Property entidad_id As Integer
         Public Property sucursal_id As Integer
         Public Property usuario_id As Integer
@@ -31,12 +29,6 @@ Namespace Global.modEntities
             Set(value As List(Of presupuesto_linea))
                 _lstPresupuestoLinea = value
             End Set
-        End Property
-
-        Public ReadOnly Property v_Total As Decimal
-            Get
-                Return lstPresupuestoLinea.Sum(Function(l) l.v_Subtotal)
-            End Get
         End Property
 
         ''' <summary>Quotes between two dates, of a seller and an entity (0 for any).</summary>

@@ -29,10 +29,5 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Public ReadOnly Property v_Subtotal As Decimal
-            Get
-                Return cantidad * precio * (1 - descuento / 100)
-            End Get
-        End Property
     End Class
 End Namespace

@@ -8,11 +8,5 @@ Namespace Global.modEntities
         Public Property deposito_id As Integer
         Public Property cantidad As Decimal
 
-        Private _Deposito As deposito
-        Public ReadOnly Property Deposito As deposito
-            Get
-                Return FilaRelacionada(_Deposito, deposito_id)
-            End Get
-        End Property
     End Class
 End Namespace

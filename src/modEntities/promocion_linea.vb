@@ -29,13 +29,6 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Private _Producto As producto
-        Public ReadOnly Property Producto As producto
-            Get
-                Return FilaRelacionada(_Producto, producto_id)
-            End Get
-        End Property
-
         Public ReadOnly Property descPromo As String
             Get
                 Return Promocion.descripcion

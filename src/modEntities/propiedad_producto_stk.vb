@@ -9,11 +9,5 @@ Namespace Global.modEntities
         Public Property valor As String = ""
         Public Property fecha_hora As Date
 
-        Private _Propiedad As propiedad
-        Public ReadOnly Property Propiedad As propiedad
-            Get
-                Return FilaRelacionada(_Propiedad, propiedad_id)
-            End Get
-        End Property
     End Class
 End Namespace

@@ -7,18 +7,6 @@ Namespace Global.modEntities
         Public Property entidad_id_Origen As Integer
         Public Property entidad_id_Destino As Integer
         Public Property relacion As String = ""
-        Public Property observaciones As String = ""
-
-        Private _Entidad_Origen As entidad
-        Public Property Entidad_Origen As entidad
-            Get
-                Return FilaRelacionada(_Entidad_Origen, entidad_id_Origen)
-            End Get
-            Set(ByVal value As entidad)
-                _Entidad_Origen = value
-                If value IsNot Nothing Then entidad_id_Origen = value.id
-            End Set
-        End Property
 
         Private _Entidad_Destino As entidad
         Public Property Entidad_Destino As entidad

@@ -11,10 +11,8 @@ Namespace Global.modEntities
         Public Property id As Integer
         Public Property entidad_id As Integer
         Public Property username As String = ""
-        Public Property algorithm As String = "sha1"
         Public Property salt As String = ""
         Public Property password As String = ""
-        Public Property is_active As Boolean = True
 
         Public Function FillByCliente(ByVal cliente_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
             Return CargarSQL(conn, "SELECT * FROM sf_guard_user WHERE entidad_id=@p0 ORDER BY id DESC LIMIT 1", cliente_id)

@@ -48,17 +48,6 @@ Namespace Global.modEntities
             End Set
         End Property
 
-        Private _Tarea_categoria As tarea_categoria
-        Public Property Tarea_categoria As tarea_categoria
-            Get
-                Return FilaRelacionada(_Tarea_categoria, tarea_categoria_id)
-            End Get
-            Set(ByVal value As tarea_categoria)
-                _Tarea_categoria = value
-                If value IsNot Nothing Then tarea_categoria_id = value.id
-            End Set
-        End Property
-
         Private _UsuarioRegistro As usuario
         Public ReadOnly Property UsuarioRegistro As usuario
             Get
@@ -83,12 +72,6 @@ Namespace Global.modEntities
         Public ReadOnly Property vEntidadAyN As String
             Get
                 Return If(entidad_id = 0, "", Entidad.AyN)
-            End Get
-        End Property
-
-        Public ReadOnly Property vCategoria As String
-            Get
-                Return If(tarea_categoria_id = 0, "", Tarea_categoria.descripcion)
             End Get
         End Property
 
@@ -130,8 +113,5 @@ Namespace Global.modEntities
                                       estados, desde, hasta, entidad_id, usuario_id, tarea_categoria_id)
         End Function
 
-        Public Shared Function FillListByEntidad(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of tarea)
-            Return ListaSQL(Of tarea)(conn, "SELECT * FROM tarea WHERE entidad_id=@p0 ORDER BY fecha_hora DESC, id DESC", entidad_id)
-        End Function
     End Class
 End Namespace

@@ -1,12 +1,8 @@
 Namespace Global.modEntities
-    ''' <summary>How and when a task was finished, and by whom.</summary>
+    ''' <summary>
+    ''' How a task was finished. ClsTarea declares a field of this type and nothing reads or
+    ''' writes one, so it has no members and no table.
+    ''' </summary>
     Public Class tarea_tarea_finalizacion
-        Inherits EntidadBase
-
-        Public Property id As Integer
-        Public Property tarea_id As Integer
-        Public Property usuario_id As Integer
-        Public Property fecha_hora As Date
-        Public Property observacion As String = ""
     End Class
 End Namespace

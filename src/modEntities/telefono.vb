@@ -47,8 +47,5 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Public Shared Function FillListByEntidad(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of telefono)
-            Return ListaSQL(Of telefono)(conn, "SELECT * FROM telefono WHERE entidad_id=@p0 ORDER BY id", entidad_id)
-        End Function
     End Class
 End Namespace

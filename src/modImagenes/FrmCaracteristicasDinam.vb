@@ -19,12 +19,6 @@ Namespace Global.modImagenes
             Cargar()
         End Sub
 
-        Public ReadOnly Property Tipo As String
-            Get
-                Return _tipo
-            End Get
-        End Property
-
         Private Sub Cargar()
             _lista = caracteristica.FillListByTipo(_tipo)
             flpCaracteristicas.Controls.Clear()

@@ -13,10 +13,8 @@ Namespace Global.modSiut
 
         ''' <summary>A vehicle and its position as the service sends it.</summary>
         Public Class UbicacionVehiculo
-            Public Property id As Integer
             Public Property chapa As String
             Public Property marca As String
-            Public Property deposito As Integer
             Public Property latitud As Double
             Public Property longitud As Double
             Public Property direccion As String
