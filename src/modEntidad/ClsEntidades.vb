@@ -36,9 +36,9 @@ Namespace Global.modEntidad
             End Set
         End Property
 
-        ''' <summary>The last day of the month of the date (of today when none is given).</summary>
-        Public Function LastDay(Optional ByVal fecha As Date = Nothing) As Date
-            Return FirstDay(fecha).AddMonths(1).AddDays(-1)
+        ''' <summary>The last day of the current month.</summary>
+        Public Function LastDay() As Date
+            Return FirstDay().AddMonths(1).AddDays(-1)
         End Function
 
         ''' <summary>Fills lstProveedor with the suppliers that match the text and the file number.</summary>

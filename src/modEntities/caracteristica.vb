@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' A characteristic an entity may have (a medical diagnosis, a document the customer
@@ -18,8 +16,8 @@ Namespace Global.modEntities
             Return descripcion
         End Function
 
-        Public Shared Function FillListByTipo(ByVal tipo As String, Optional ByVal conn As MySqlConnection = Nothing) As List(Of caracteristica)
-            Return ListaSQL(Of caracteristica)(conn, "SELECT * FROM caracteristica WHERE tipo=@p0 AND IFNULL(baja,0)=0 ORDER BY descripcion", tipo)
+        Public Shared Function FillListByTipo(ByVal tipo As String) As List(Of caracteristica)
+            Return ListaSQL(Of caracteristica)(Nothing, "SELECT * FROM caracteristica WHERE tipo=@p0 AND IFNULL(baja,0)=0 ORDER BY descripcion", tipo)
         End Function
     End Class
 End Namespace

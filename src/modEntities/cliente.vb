@@ -273,20 +273,19 @@ Namespace Global.modEntities
         ''' <summary>
         ''' The customers whose surname, name, document, CUIT or file number contains every word
         ''' of the text; those given of baja only when asked, of one branch when sucursal_id is
-        ''' given, and at most `limite` rows when given.
+        ''' given.
         ''' </summary>
         Public Function FillListByStrBusqueda(ByVal texto As String, ByVal conBajas As Boolean, Optional ByVal conn As MySqlConnection = Nothing,
-                                              Optional ByVal sucursal_id As Integer = 0, Optional ByVal trn As MySqlTransaction = Nothing,
-                                              Optional ByVal limite As Integer = 500) As List(Of cliente)
+                                              Optional ByVal sucursal_id As Integer = 0, Optional ByVal trn As MySqlTransaction = Nothing) As List(Of cliente)
             Dim palabras = If(texto, "").Split({" "c}, StringSplitOptions.RemoveEmptyEntries).ToList
             Dim sql = "SELECT c.* FROM cliente c JOIN entidad e ON e.id=c.entidad_id WHERE 1=1"
             For i = 0 To palabras.Count - 1
-                sql &= " AND CONCAT_WS(' ', e.apellido, e.nombre, e.nro_documento, e.cuil, c.legajo) LIKE CONCAT('%',@p" & (i + 2) & ",'%')"
+                sql &= " AND CONCAT_WS(' ', e.apellido, e.nombre, e.nro_documento, e.cuil, c.legajo) LIKE CONCAT('%',@p" & (i + 1) & ",'%')"
             Next
             If Not conBajas Then sql &= " AND IFNULL(e.baja,0)=0"
             If sucursal_id <> 0 Then sql &= " AND c.sucursal_id=@p0"
-            sql &= " ORDER BY e.apellido, e.nombre LIMIT @p1"
-            Dim p As New List(Of Object) From {sucursal_id, If(limite > 0, limite, 500)}
+            sql &= " ORDER BY e.apellido, e.nombre"
+            Dim p As New List(Of Object) From {sucursal_id}
             p.AddRange(palabras)
             Return ListaSQL(Of cliente)(conn, sql, p.ToArray)
         End Function

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>The nutrition data of a customer; cliente_nutricional_id is the customer's entity id.</summary>
     Public Class cliente_nutricional
@@ -8,8 +6,8 @@ Namespace Global.modEntities
         Public Property id As Integer
         Public Property cliente_nutricional_id As Integer
 
-        Public Function FillByCliente(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return CargarSQL(conn, "SELECT * FROM cliente_nutricional WHERE cliente_nutricional_id=@p0 ORDER BY id DESC LIMIT 1", entidad_id)
+        Public Function FillByCliente(ByVal entidad_id As Integer) As Boolean
+            Return CargarSQL(Nothing, "SELECT * FROM cliente_nutricional WHERE cliente_nutricional_id=@p0 ORDER BY id DESC LIMIT 1", entidad_id)
         End Function
 
         ''' <summary>

@@ -61,9 +61,9 @@ Namespace Global.modEntities
         End Function
 
         ''' <summary>The active branches of the zones whose ids are listed ("1,2,3").</summary>
-        Public Shared Function FillListByListaDeIdsZona(ByVal idsZona As String, Optional ByVal conn As MySqlConnection = Nothing) As List(Of cliente_sucursal)
+        Public Shared Function FillListByListaDeIdsZona(ByVal idsZona As String) As List(Of cliente_sucursal)
             Dim ids = If(idsZona, "").Split(","c).Where(Function(s) IsNumeric(s)).Select(Function(s) CInt(s)).ToList
-            Return ListaSQL(Of cliente_sucursal)(conn, "SELECT * FROM cliente_sucursal WHERE zona_id IN (@p0) AND IFNULL(baja,0)=0 ORDER BY id", ids)
+            Return ListaSQL(Of cliente_sucursal)(Nothing, "SELECT * FROM cliente_sucursal WHERE zona_id IN (@p0) AND IFNULL(baja,0)=0 ORDER BY id", ids)
         End Function
     End Class
 End Namespace

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' Links a credit or debit note's line (cred_deb_linea_id) to the invoice line it credits
@@ -22,8 +20,8 @@ Namespace Global.modEntities
         End Property
 
         ''' <summary>Loads the link of a note's line; False when it has none.</summary>
-        Public Function FillByCredDebLinea(ByVal cred_deb_linea_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return CargarSQL(conn, "SELECT * FROM cred_deb WHERE cred_deb_linea_id=@p0 ORDER BY id LIMIT 1", cred_deb_linea_id)
+        Public Function FillByCredDebLinea(ByVal cred_deb_linea_id As Integer) As Boolean
+            Return CargarSQL(Nothing, "SELECT * FROM cred_deb WHERE cred_deb_linea_id=@p0 ORDER BY id LIMIT 1", cred_deb_linea_id)
         End Function
     End Class
 End Namespace

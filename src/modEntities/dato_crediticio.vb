@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>The credit data of an entity: housing, work and income, and commercial references.</summary>
     Public Class dato_crediticio
@@ -24,8 +22,8 @@ Namespace Global.modEntities
         Public Property observaciones As String = ""
         Public Property referenciascomerciales As String = ""
 
-        Public Function FillByEntidad(ByVal entidad_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As Boolean
-            Return CargarSQL(conn, "SELECT * FROM dato_crediticio WHERE entidad_id=@p0 ORDER BY id DESC LIMIT 1", entidad_id)
+        Public Function FillByEntidad(ByVal entidad_id As Integer) As Boolean
+            Return CargarSQL(Nothing, "SELECT * FROM dato_crediticio WHERE entidad_id=@p0 ORDER BY id DESC LIMIT 1", entidad_id)
         End Function
     End Class
 End Namespace

@@ -270,8 +270,8 @@ Namespace Global.modEntities
         ''' The entities with an account whose CBU has that bank (digits 1-3), branch (4-7) and
         ''' account (9-21).
         ''' </summary>
-        Public Shared Function FillListByCBUSeparado(ByVal banco As String, ByVal sucursal As String, ByVal cuenta As String, Optional ByVal conn As MySqlConnection = Nothing) As List(Of entidad)
-            Return ListaSQL(Of entidad)(conn, "SELECT e.* FROM entidad e WHERE EXISTS (SELECT 1 FROM entidad_cuenta c WHERE c.entidad_id=e.id" &
+        Public Shared Function FillListByCBUSeparado(ByVal banco As String, ByVal sucursal As String, ByVal cuenta As String) As List(Of entidad)
+            Return ListaSQL(Of entidad)(Nothing, "SELECT e.* FROM entidad e WHERE EXISTS (SELECT 1 FROM entidad_cuenta c WHERE c.entidad_id=e.id" &
                                         " AND SUBSTRING(c.cbu,1,3)=@p0 AND SUBSTRING(c.cbu,4,4)=@p1 AND SUBSTRING(c.cbu,9,13)=@p2)", banco, sucursal, cuenta)
         End Function
 
@@ -279,10 +279,10 @@ Namespace Global.modEntities
         ''' The entity whose document number or CUIT (digits only) is the given one; an empty
         ''' entity (id 0) when there is none.
         ''' </summary>
-        Public Shared Function FillByCUIDNI(ByVal dni As String, Optional ByVal conn As MySqlConnection = Nothing) As entidad
+        Public Shared Function FillByCUIDNI(ByVal dni As String) As entidad
             Dim digitos = New String((If(dni, "")).Where(Function(ch) Char.IsDigit(ch)).ToArray)
             If digitos = "" Then Return New entidad
-            Dim l = ListaSQL(Of entidad)(conn, "SELECT * FROM entidad WHERE nro_documento=@p0 OR REPLACE(REPLACE(cuil,'-',''),'.','')=@p1 ORDER BY IFNULL(baja,0), id LIMIT 1",
+            Dim l = ListaSQL(Of entidad)(Nothing, "SELECT * FROM entidad WHERE nro_documento=@p0 OR REPLACE(REPLACE(cuil,'-',''),'.','')=@p1 ORDER BY IFNULL(baja,0), id LIMIT 1",
                                          CLng(digitos.TrimStart("0"c).PadLeft(1, "0"c)), digitos)
             Return If(l.Count > 0, l(0), New entidad)
         End Function

@@ -73,8 +73,8 @@ Namespace Global.modEntities
             End Get
         End Property
 
-        Public Shared Function FillByCBU(ByVal cbu As String, Optional ByVal conn As MySqlConnection = Nothing) As entidad_cuenta
-            Dim l = ListaSQL(Of entidad_cuenta)(conn, "SELECT * FROM entidad_cuenta WHERE cbu=@p0 ORDER BY id LIMIT 1", If(cbu, "").Trim)
+        Public Shared Function FillByCBU(ByVal cbu As String) As entidad_cuenta
+            Dim l = ListaSQL(Of entidad_cuenta)(Nothing, "SELECT * FROM entidad_cuenta WHERE cbu=@p0 ORDER BY id LIMIT 1", If(cbu, "").Trim)
             Return If(l.Count > 0, l(0), New entidad_cuenta)
         End Function
 

@@ -283,11 +283,11 @@ Namespace Global.modEntities
         ''' dated up to the date too: the debts as they stood at that date, before the later
         ''' processes (the bank liquidation) paid them.
         ''' </summary>
-        Public Shared Function FillSaldoAFechaCuentaFechaProceso(ByVal fecha As Date, ByVal cuentas As String, Optional ByVal conn As MySqlConnection = Nothing) As List(Of libro_diario)
+        Public Shared Function FillSaldoAFechaCuentaFechaProceso(ByVal fecha As Date, ByVal cuentas As String) As List(Of libro_diario)
             Dim sql = SelectSaldo(True) & ", SUM(l.debe) - SUM(l.haber) AS debe, 0 AS haber FROM libro_diario l JOIN proceso p ON p.id = l.proceso_id " &
                       "WHERE l.cuenta_id IN (@p0) AND DATE(l.vencimiento) <= DATE(@p1) AND DATE(p.fechahora) <= DATE(@p1)" &
                       GroupSaldo(True) & " HAVING SUM(l.debe) - SUM(l.haber) > 0 ORDER BY l.entidad_id, vencimiento"
-            Return ListaSQL(Of libro_diario)(conn, sql, ListaCuentas(cuentas), fecha)
+            Return ListaSQL(Of libro_diario)(Nothing, sql, ListaCuentas(cuentas), fecha)
         End Function
 
         ''' <summary>
@@ -297,7 +297,7 @@ Namespace Global.modEntities
         ''' saldo is what each still owes.
         ''' </summary>
         Public Shared Function FillSaldosClienteAlFechaCuentas(ByVal cliente As cliente, ByVal fecha As Date, ByVal cuentas As String,
-                                                               Optional ByVal orden As String = "", Optional ByVal conn As MySqlConnection = Nothing) As List(Of libro_diario)
+                                                               Optional ByVal orden As String = "") As List(Of libro_diario)
             Dim prioridad As New List(Of Integer)
             Dim columnas As New List(Of String)
             For Each o In CStr(orden & "").Split(","c)
@@ -319,7 +319,7 @@ Namespace Global.modEntities
             Dim sql = SelectSaldo(True) & ", SUM(l.debe) AS debe, SUM(l.haber) AS haber FROM libro_diario l " &
                       "WHERE l.entidad_id = @p0 AND l.cuenta_id IN (@p1) AND DATE(l.vencimiento) <= DATE(@p2)" & GroupSaldo(True) &
                       " HAVING SUM(l.debe) - SUM(l.haber) > 0 ORDER BY " & String.Join(", ", ordenSql)
-            Return ListaSQL(Of libro_diario)(conn, sql, cliente.entidad_id, ListaCuentas(cuentas), fecha, If(prioridad.Count > 0, prioridad, New List(Of Integer) From {0}))
+            Return ListaSQL(Of libro_diario)(Nothing, sql, cliente.entidad_id, ListaCuentas(cuentas), fecha, If(prioridad.Count > 0, prioridad, New List(Of Integer) From {0}))
         End Function
 
         ''' <summary>
@@ -381,10 +381,10 @@ Namespace Global.modEntities
 
         ''' <summary>The balance (debe and haber summed) of one instalment of a customer's document on an account.</summary>
         Public Shared Function FillSaldoCuotaByComprobanteCuota(ByVal entidad_id As Integer, ByVal comprobante As String, ByVal cuenta_id As Integer,
-                                                                ByVal cuota As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of libro_diario)
+                                                                ByVal cuota As Integer) As List(Of libro_diario)
             Dim sql = SelectSaldo(True) & ", SUM(l.debe) AS debe, SUM(l.haber) AS haber FROM libro_diario l " &
                       "WHERE l.entidad_id = @p0 AND l.comprobante = @p1 AND l.cuenta_id = @p2 AND l.cuota = @p3" & GroupSaldo(True)
-            Return ListaSQL(Of libro_diario)(conn, sql, entidad_id, comprobante, cuenta_id, cuota)
+            Return ListaSQL(Of libro_diario)(Nothing, sql, entidad_id, comprobante, cuenta_id, cuota)
         End Function
 
         ''' <summary>
@@ -408,8 +408,8 @@ Namespace Global.modEntities
         End Function
 
         ''' <summary>The ledger lines on an account due on a date.</summary>
-        Public Shared Function FillListByCuentaFecha(ByVal cuenta_id As Integer, ByVal fecha As Date, Optional ByVal conn As MySqlConnection = Nothing) As List(Of libro_diario)
-            Return ListaSQL(Of libro_diario)(conn, "SELECT * FROM libro_diario WHERE cuenta_id = @p0 AND DATE(vencimiento) = DATE(@p1) ORDER BY id", cuenta_id, fecha)
+        Public Shared Function FillListByCuentaFecha(ByVal cuenta_id As Integer, ByVal fecha As Date) As List(Of libro_diario)
+            Return ListaSQL(Of libro_diario)(Nothing, "SELECT * FROM libro_diario WHERE cuenta_id = @p0 AND DATE(vencimiento) = DATE(@p1) ORDER BY id", cuenta_id, fecha)
         End Function
 
         ''' <summary>

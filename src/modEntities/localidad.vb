@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>A locality (town) of a province.</summary>
     Public Class localidad
@@ -25,8 +23,8 @@ Namespace Global.modEntities
             Return nombre
         End Function
 
-        Public Shared Function FillListByProvincia(ByVal provincia_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of localidad)
-            Return ListaSQL(Of localidad)(conn, "SELECT * FROM localidad WHERE provincia_id=@p0 ORDER BY nombre", provincia_id)
+        Public Shared Function FillListByProvincia(ByVal provincia_id As Integer) As List(Of localidad)
+            Return ListaSQL(Of localidad)(Nothing, "SELECT * FROM localidad WHERE provincia_id=@p0 ORDER BY nombre", provincia_id)
         End Function
     End Class
 
@@ -42,8 +40,8 @@ Namespace Global.modEntities
             Return nombre
         End Function
 
-        Public Shared Function FillListByPais(ByVal pais_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of provincia)
-            Return ListaSQL(Of provincia)(conn, "SELECT * FROM provincia WHERE pais_id=@p0 ORDER BY nombre", pais_id)
+        Public Shared Function FillListByPais(ByVal pais_id As Integer) As List(Of provincia)
+            Return ListaSQL(Of provincia)(Nothing, "SELECT * FROM provincia WHERE pais_id=@p0 ORDER BY nombre", pais_id)
         End Function
     End Class
 

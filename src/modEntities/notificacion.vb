@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' A notice (HTML message) shown to its receptors (users or roles) from fecha_inicio until
@@ -32,14 +30,14 @@ Namespace Global.modEntities
         Private Const Activa As String = "DATE(fecha_inicio)<=CURDATE() AND (fecha_fin IS NULL OR DATE(fecha_fin)<='1900-01-01' OR DATE(fecha_fin)>=CURDATE())"
 
         ''' <summary>The active notices (started and not ended) or the inactive ones.</summary>
-        Public Shared Function FillListByEstado(ByVal activas As Boolean, Optional ByVal conn As MySqlConnection = Nothing) As List(Of notificacion)
-            Return ListaSQL(Of notificacion)(conn, "SELECT * FROM notificacion WHERE " & If(activas, "", "NOT ") & "(" & Activa & ") ORDER BY fecha_inicio DESC, id DESC")
+        Public Shared Function FillListByEstado(ByVal activas As Boolean) As List(Of notificacion)
+            Return ListaSQL(Of notificacion)(Nothing, "SELECT * FROM notificacion WHERE " & If(activas, "", "NOT ") & "(" & Activa & ") ORDER BY fecha_inicio DESC, id DESC")
         End Function
 
         ''' <summary>The active notices addressed to the session's user or to one of its roles.</summary>
-        Public Shared Function FillListByCondicionReceptor(Optional ByVal conn As MySqlConnection = Nothing) As List(Of notificacion)
+        Public Shared Function FillListByCondicionReceptor() As List(Of notificacion)
             Dim usuario_id = ClsVariablesSesion.Instancia.Usuario.id
-            Return ListaSQL(Of notificacion)(conn, "SELECT * FROM notificacion n WHERE " & Activa & " AND EXISTS (SELECT 1 FROM notificacion_receptor r WHERE r.notificacion_id=n.id" &
+            Return ListaSQL(Of notificacion)(Nothing, "SELECT * FROM notificacion n WHERE " & Activa & " AND EXISTS (SELECT 1 FROM notificacion_receptor r WHERE r.notificacion_id=n.id" &
                                              " AND (r.usuario_id=@p0 OR r.rol_id IN (SELECT rol_id FROM usuario_rol WHERE usuario_id=@p0))) ORDER BY fecha_inicio DESC, id DESC", usuario_id)
         End Function
     End Class

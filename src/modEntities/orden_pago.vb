@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>
     ''' A payment order to a supplier: the supplier documents it covers were moved from the
@@ -48,9 +46,8 @@ Namespace Global.modEntities
         End Function
 
         ''' <summary>The supplier's orders dated between the two dates, newest first.</summary>
-        Public Shared Function FillListByProveedor(ByVal proveedor_id As Integer, ByVal desde As Date, ByVal hasta As Date,
-                                                   Optional ByVal conn As MySqlConnection = Nothing) As List(Of orden_pago)
-            Return ListaSQL(Of orden_pago)(conn, "SELECT * FROM orden_pago WHERE proveedor_id=@p0 AND DATE(fechahora) BETWEEN DATE(@p1) AND DATE(@p2) ORDER BY fechahora DESC, id DESC",
+        Public Shared Function FillListByProveedor(ByVal proveedor_id As Integer, ByVal desde As Date, ByVal hasta As Date) As List(Of orden_pago)
+            Return ListaSQL(Of orden_pago)(Nothing, "SELECT * FROM orden_pago WHERE proveedor_id=@p0 AND DATE(fechahora) BETWEEN DATE(@p1) AND DATE(@p2) ORDER BY fechahora DESC, id DESC",
                                            proveedor_id, desde, hasta)
         End Function
     End Class

@@ -46,11 +46,9 @@ Namespace Global.modEntities
         ''' What the business owes the supplier: haber minus debe of its entries on the payables
         ''' account (parametro CUENTA_PROVEEDORES).
         ''' </summary>
-        Public Function Saldo(Optional ByVal hasta As Date = Nothing, Optional ByVal conn As MySqlConnection = Nothing) As Decimal
-            If hasta = Date.MinValue Then hasta = Date.MaxValue
+        Public Function Saldo() As Decimal
             Dim cuenta = CInt(parametro.GetValor("CUENTA_PROVEEDORES", "21110001", "Cuenta de las deudas con proveedores (facturas de compra)"))
-            Dim v = EscalarSQL(conn, Nothing, "SELECT SUM(haber) - SUM(debe) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=@p1 AND DATE(vencimiento)<=DATE(@p2)",
-                               entidad_id, cuenta, hasta)
+            Dim v = EscalarSQL(Nothing, Nothing, "SELECT SUM(haber) - SUM(debe) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=@p1", entidad_id, cuenta)
             Return If(v Is Nothing, 0D, CDec(v))
         End Function
 

@@ -107,8 +107,8 @@ Namespace Global.modEntities
         ''' The lines of the remitos grouped by product and deposits: one line per remito, product,
         ''' origin and destination, cantidad adding up its units (producto_stk_id is the first unit's).
         ''' </summary>
-        Public Shared Function FillListByRemitoIdsAgrupado(ByVal remitoIds As List(Of Integer), Optional ByVal conn As MySqlConnection = Nothing) As List(Of remito_linea)
-            Return ListaSQL(Of remito_linea)(conn, "SELECT MIN(id) AS id, remito_id, MIN(producto_stk_id) AS producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, " &
+        Public Shared Function FillListByRemitoIdsAgrupado(ByVal remitoIds As List(Of Integer)) As List(Of remito_linea)
+            Return ListaSQL(Of remito_linea)(Nothing, "SELECT MIN(id) AS id, remito_id, MIN(producto_stk_id) AS producto_stk_id, producto_id, deposito_origen_id, deposito_destino_id, " &
                                              "SUM(cantidad) AS cantidad, MIN(descripcion) AS descripcion, MIN(factura_linea_id) AS factura_linea_id FROM remito_linea WHERE remito_id IN (@p0) " &
                                              "GROUP BY remito_id, producto_id, deposito_origen_id, deposito_destino_id ORDER BY remito_id, descripcion", remitoIds)
         End Function

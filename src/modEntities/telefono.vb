@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modEntities
     ''' <summary>A phone number of an entity.</summary>
     Public Class telefono
@@ -29,9 +27,9 @@ Namespace Global.modEntities
         End Class
 
         ''' <summary>The other entities (not this phone's own one) that have the same area code and number.</summary>
-        Public Function BuscarDatosTelRepetidos(Optional ByVal conn As MySqlConnection = Nothing) As List(Of TelefonosRepetidos)
+        Public Function BuscarDatosTelRepetidos() As List(Of TelefonosRepetidos)
             Dim l As New List(Of TelefonosRepetidos)
-            For Each f In LeerSQL(conn, "SELECT DISTINCT e.id, e.nro_documento, e.apellido, e.nombre FROM telefono t JOIN entidad e ON e.id=t.entidad_id " &
+            For Each f In LeerSQL(Nothing, "SELECT DISTINCT e.id, e.nro_documento, e.apellido, e.nombre FROM telefono t JOIN entidad e ON e.id=t.entidad_id " &
                                   "WHERE IFNULL(t.cod_area,'')=@p0 AND t.numero=@p1 AND t.entidad_id<>@p2 AND t.id<>@p3", If(cod_area, ""), If(numero, ""), entidad_id, id)
                 l.Add(New TelefonosRepetidos With {.entidad_id = CInt(f("id")), .dni = If(f("nro_documento") Is DBNull.Value, "", f("nro_documento").ToString),
                                                   .ayn = (If(f("apellido") Is DBNull.Value, "", CStr(f("apellido"))) & " " & If(f("nombre") Is DBNull.Value, "", CStr(f("nombre")))).Trim})

@@ -296,7 +296,7 @@ Namespace Global.modFunciones
         ''' order (headed by their columnaNombre when encabezados), the rows in filaOrden order.
         ''' </summary>
         Public Function CrearArchivoCsv(ByVal filas As List(Of ObjetoFilaCsv), ByVal separador As String, ByVal encabezados As Boolean, ByVal titulo As String,
-                                        ByVal nombreArchivo As String, Optional ByVal abrir As Boolean = False, Optional ByVal extension As String = ".csv") As Boolean
+                                        ByVal nombreArchivo As String) As Boolean
             Dim columnas = filas.GroupBy(Function(f) f.columnaOrden).OrderBy(Function(g) g.Key).Select(Function(g) g.First).ToList
             Dim lineas As New List(Of String)
             If encabezados Then lineas.Add(String.Join(separador, columnas.Select(Function(c) c.columnaNombre)))
@@ -307,7 +307,7 @@ Namespace Global.modFunciones
                                                                        Return If(celda Is Nothing OrElse celda.valor Is Nothing, "", celda.valor.ToString)
                                                                    End Function)))
             Next
-            Return GuardarLineas(lineas, titulo, nombreArchivo, abrir, extension)
+            Return GuardarLineas(lineas, titulo, nombreArchivo, False, ".csv")
         End Function
 
         Private Function GuardarLineas(ByVal lineas As List(Of String), ByVal titulo As String, ByVal nombreArchivo As String, ByVal abrir As Boolean, ByVal extension As String) As Boolean

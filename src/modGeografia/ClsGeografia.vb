@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-
 Namespace Global.modGeografia
     ''' <summary>
     ''' The country → province → locality lists that the address combos cascade through.
@@ -8,13 +6,13 @@ Namespace Global.modGeografia
         Inherits ClsMain
 
         ''' <summary>The provinces of a country, by name.</summary>
-        Public Function getProvincias(ByVal pais_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of provincia)
-            Return provincia.FillListByPais(pais_id, conn)
+        Public Function getProvincias(ByVal pais_id As Integer) As List(Of provincia)
+            Return provincia.FillListByPais(pais_id)
         End Function
 
         ''' <summary>The localities of a province, by name.</summary>
-        Public Function getLocalidades(ByVal provincia_id As Integer, Optional ByVal conn As MySqlConnection = Nothing) As List(Of localidad)
-            Return localidad.FillListByProvincia(provincia_id, conn)
+        Public Function getLocalidades(ByVal provincia_id As Integer) As List(Of localidad)
+            Return localidad.FillListByProvincia(provincia_id)
         End Function
     End Class
 End Namespace
