@@ -22,7 +22,6 @@ Namespace Global.modEntities
         ''' <summary>The branch's map point.</summary>
         Public Property punto As punto
             Get
-                If _punto IsNot Nothing AndAlso _punto.id = 0 Then Return _punto
                 Return FilaRelacionada(_punto, punto_id)
             End Get
             Set(ByVal value As punto)

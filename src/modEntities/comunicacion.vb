@@ -30,7 +30,6 @@ Namespace Global.modEntities
         Private _Comunicacion_cat As comunicacion_cat
         Public Property Comunicacion_cat As comunicacion_cat
             Get
-                If _Comunicacion_cat IsNot Nothing AndAlso comunicacion_cat_id = 0 Then Return _Comunicacion_cat
                 Return FilaRelacionada(_Comunicacion_cat, comunicacion_cat_id)
             End Get
             Set(ByVal value As comunicacion_cat)

@@ -19,7 +19,6 @@ Namespace Global.modEntities
         Private _Comunicacion As comunicacion
         Public Property Comunicacion As comunicacion
             Get
-                If _Comunicacion IsNot Nothing AndAlso comunicacion_id = 0 Then Return _Comunicacion
                 Return FilaRelacionada(_Comunicacion, comunicacion_id)
             End Get
             Set(ByVal value As comunicacion)
@@ -31,7 +30,6 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                If _Entidad IsNot Nothing AndAlso entidad_id = 0 Then Return _Entidad
                 Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(ByVal value As entidad)
@@ -42,7 +40,6 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                If _Usuario IsNot Nothing AndAlso usuario_id = 0 Then Return _Usuario
                 Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(ByVal value As usuario)

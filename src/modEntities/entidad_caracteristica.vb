@@ -21,7 +21,6 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                If _Entidad IsNot Nothing AndAlso entidad_id = 0 Then Return _Entidad
                 Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(ByVal value As entidad)

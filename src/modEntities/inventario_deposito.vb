@@ -17,7 +17,6 @@ Namespace Global.modEntities
         Private _Inventario As inventario
         Public Property Inventario As inventario
             Get
-                If _Inventario IsNot Nothing AndAlso inventario_id = 0 Then Return _Inventario
                 Return FilaRelacionada(_Inventario, inventario_id)
             End Get
             Set(value As inventario)

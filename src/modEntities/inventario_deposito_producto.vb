@@ -36,7 +36,6 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                If _Producto IsNot Nothing AndAlso producto_id = 0 Then Return _Producto
                 Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)

@@ -21,7 +21,6 @@ Namespace Global.modEntities
         Private _ErrorStock As error_stock
         Public Property ErrorStock As error_stock
             Get
-                If _ErrorStock IsNot Nothing AndAlso error_stock_id = 0 Then Return _ErrorStock
                 Return FilaRelacionada(_ErrorStock, error_stock_id)
             End Get
             Set(value As error_stock)

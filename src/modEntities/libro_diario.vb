@@ -62,11 +62,7 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                If _Entidad Is Nothing OrElse _Entidad.id <> entidad_id Then
-                    _Entidad = New entidad
-                    If entidad_id <> 0 Then _Entidad.FillBy(entidad_id)
-                End If
-                Return _Entidad
+                Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(value As entidad)
                 _Entidad = value

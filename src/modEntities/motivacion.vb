@@ -11,7 +11,6 @@ Namespace Global.modEntities
         Private _Fuente As fuente
         Public Property Fuente As fuente
             Get
-                If _Fuente IsNot Nothing AndAlso fuente_id = 0 Then Return _Fuente
                 Return FilaRelacionada(_Fuente, fuente_id)
             End Get
             Set(ByVal value As fuente)

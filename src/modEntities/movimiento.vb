@@ -40,7 +40,6 @@ Namespace Global.modEntities
         Private _Producto_stk As producto_stk
         Public Property Producto_stk As producto_stk
             Get
-                If _Producto_stk IsNot Nothing AndAlso producto_stk_id = 0 Then Return _Producto_stk
                 Return FilaRelacionada(_Producto_stk, producto_stk_id)
             End Get
             Set(value As producto_stk)
@@ -51,7 +50,6 @@ Namespace Global.modEntities
         Private _Factura As factura
         Public Property Factura As factura
             Get
-                If _Factura IsNot Nothing AndAlso factura_id = 0 Then Return _Factura
                 Return FilaRelacionada(_Factura, factura_id)
             End Get
             Set(value As factura)

@@ -21,11 +21,7 @@ Namespace Global.modEntities
         Private _Proveedor As proveedor
         Public ReadOnly Property Proveedor As proveedor
             Get
-                If _Proveedor Is Nothing OrElse _Proveedor.id <> proveedor_id Then
-                    _Proveedor = New proveedor
-                    If proveedor_id <> 0 Then _Proveedor.FillBy(proveedor_id)
-                End If
-                Return _Proveedor
+                Return FilaRelacionada(_Proveedor, proveedor_id)
             End Get
         End Property
 

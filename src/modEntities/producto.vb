@@ -32,7 +32,6 @@ Namespace Global.modEntities
         Private _Marca As marca
         Public Property Marca As marca
             Get
-                If _Marca IsNot Nothing AndAlso marca_id = 0 Then Return _Marca
                 Return FilaRelacionada(_Marca, marca_id)
             End Get
             Set(value As marca)
@@ -51,7 +50,6 @@ Namespace Global.modEntities
         Private _Rubro As rubro
         Public Property Rubro As rubro
             Get
-                If _Rubro IsNot Nothing AndAlso rubro_id = 0 Then Return _Rubro
                 Return FilaRelacionada(_Rubro, rubro_id)
             End Get
             Set(value As rubro)

@@ -31,7 +31,6 @@ Namespace Global.modEntities
         Private _Producto As producto
         Public Property Producto As producto
             Get
-                If _Producto IsNot Nothing AndAlso producto_id = 0 Then Return _Producto
                 Return FilaRelacionada(_Producto, producto_id)
             End Get
             Set(value As producto)
@@ -43,7 +42,6 @@ Namespace Global.modEntities
         Private _Marca As marca
         Public Property Marca As marca
             Get
-                If _Marca IsNot Nothing AndAlso marca_id = 0 Then Return _Marca
                 Return FilaRelacionada(_Marca, marca_id)
             End Get
             Set(value As marca)
@@ -62,7 +60,6 @@ Namespace Global.modEntities
         Private _Proveedor As proveedor
         Public Property Proveedor As proveedor
             Get
-                If _Proveedor IsNot Nothing AndAlso proveedor_id = 0 Then Return _Proveedor
                 Return FilaRelacionada(_Proveedor, proveedor_id)
             End Get
             Set(value As proveedor)

@@ -30,7 +30,6 @@ Namespace Global.modEntities
         Private _EntidadOrigen As entidad
         Public Property EntidadOrigen As entidad
             Get
-                If _EntidadOrigen IsNot Nothing AndAlso entidad_origen_id = 0 Then Return _EntidadOrigen
                 Return FilaRelacionada(_EntidadOrigen, entidad_origen_id)
             End Get
             Set(value As entidad)
@@ -41,7 +40,6 @@ Namespace Global.modEntities
         Private _EntidadDestino As entidad
         Public Property EntidadDestino As entidad
             Get
-                If _EntidadDestino IsNot Nothing AndAlso entidad_destino_id = 0 Then Return _EntidadDestino
                 Return FilaRelacionada(_EntidadDestino, entidad_destino_id)
             End Get
             Set(value As entidad)
@@ -52,7 +50,6 @@ Namespace Global.modEntities
         Private _ClienteSucursal As cliente_sucursal
         Public Property ClienteSucursal As cliente_sucursal
             Get
-                If _ClienteSucursal IsNot Nothing AndAlso cliente_sucursal_id = 0 Then Return _ClienteSucursal
                 Return FilaRelacionada(_ClienteSucursal, cliente_sucursal_id)
             End Get
             Set(value As cliente_sucursal)
@@ -63,7 +60,6 @@ Namespace Global.modEntities
         Private _Usuario As usuario
         Public Property Usuario As usuario
             Get
-                If _Usuario IsNot Nothing AndAlso usuario_id = 0 Then Return _Usuario
                 Return FilaRelacionada(_Usuario, usuario_id)
             End Get
             Set(value As usuario)

@@ -23,7 +23,6 @@ Namespace Global.modEntities
         Private _Remito As remito
         Public Property Remito As remito
             Get
-                If _Remito IsNot Nothing AndAlso remito_id = 0 Then Return _Remito
                 Return FilaRelacionada(_Remito, remito_id)
             End Get
             Set(value As remito)
@@ -34,7 +33,6 @@ Namespace Global.modEntities
         Private _Producto_Stk As producto_stk
         Public Property Producto_Stk As producto_stk
             Get
-                If _Producto_Stk IsNot Nothing AndAlso producto_stk_id = 0 Then Return _Producto_Stk
                 Return FilaRelacionada(_Producto_Stk, producto_stk_id)
             End Get
             Set(value As producto_stk)
@@ -52,7 +50,6 @@ Namespace Global.modEntities
         Private _Deposito_Origen As deposito
         Public Property Deposito_Origen As deposito
             Get
-                If _Deposito_Origen IsNot Nothing AndAlso deposito_origen_id = 0 Then Return _Deposito_Origen
                 Return FilaRelacionada(_Deposito_Origen, deposito_origen_id)
             End Get
             Set(value As deposito)
@@ -63,7 +60,6 @@ Namespace Global.modEntities
         Private _Deposito_Destino As deposito
         Public Property Deposito_Destino As deposito
             Get
-                If _Deposito_Destino IsNot Nothing AndAlso deposito_destino_id = 0 Then Return _Deposito_Destino
                 Return FilaRelacionada(_Deposito_Destino, deposito_destino_id)
             End Get
             Set(value As deposito)

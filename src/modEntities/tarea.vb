@@ -28,7 +28,6 @@ Namespace Global.modEntities
         Private _Entidad As entidad
         Public Property Entidad As entidad
             Get
-                If _Entidad IsNot Nothing AndAlso entidad_id = 0 Then Return _Entidad
                 Return FilaRelacionada(_Entidad, entidad_id)
             End Get
             Set(ByVal value As entidad)
@@ -39,7 +38,6 @@ Namespace Global.modEntities
         Private _Comunicacion_linea As comunicacion_linea
         Public Property Comunicacion_linea As comunicacion_linea
             Get
-                If _Comunicacion_linea IsNot Nothing AndAlso comunicacion_linea_id = 0 Then Return _Comunicacion_linea
                 Return FilaRelacionada(_Comunicacion_linea, comunicacion_linea_id)
             End Get
             Set(ByVal value As comunicacion_linea)
