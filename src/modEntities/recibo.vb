@@ -30,11 +30,7 @@ Namespace Global.modEntities
         Private _lst_ReciboLinea As List(Of recibo_linea)
         Public Property lst_ReciboLinea As List(Of recibo_linea)
             Get
-                If _lst_ReciboLinea Is Nothing Then
-                    _lst_ReciboLinea = If(id = 0, New List(Of recibo_linea),
-                        ListaSQL(Of recibo_linea)(Nothing, "SELECT * FROM recibo_linea WHERE recibo_id=@p0 ORDER BY id", id))
-                End If
-                Return _lst_ReciboLinea
+                Return FilasRelacionadas(_lst_ReciboLinea, "SELECT * FROM recibo_linea WHERE recibo_id=@p0 AND @p0<>0 ORDER BY id", id)
             End Get
             Set(value As List(Of recibo_linea))
                 _lst_ReciboLinea = value
@@ -44,11 +40,7 @@ Namespace Global.modEntities
         Private _lst_Pago As List(Of pago)
         Public Property lst_Pago As List(Of pago)
             Get
-                If _lst_Pago Is Nothing Then
-                    _lst_Pago = If(id = 0, New List(Of pago),
-                        ListaSQL(Of pago)(Nothing, "SELECT * FROM pago WHERE recibo_id=@p0 ORDER BY id", id))
-                End If
-                Return _lst_Pago
+                Return FilasRelacionadas(_lst_Pago, "SELECT * FROM pago WHERE recibo_id=@p0 AND @p0<>0 ORDER BY id", id)
             End Get
             Set(value As List(Of pago))
                 _lst_Pago = value
