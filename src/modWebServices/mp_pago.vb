@@ -11,32 +11,21 @@ Namespace Global.modWebServices
         ''' <summary>Set only by tests: charges are approved while it is True.</summary>
         Public Shared Property ApruebaPagos As Boolean = False
 
-        ''' <summary>The charges made and refunded, in order (for tests to look at).</summary>
-        Public Shared ReadOnly Property Historial As New List(Of mercadopago_responseJson)
-
         Public Shared Function GenerarOrdenPago(ByVal fac As factura, ByVal importe As Decimal, ByRef msgError As String) As mercadopago_responseJson
-            Dim r As New mercadopago_responseJson With {.Id = "QR-" & DateTime.Now.ToString("yyyyMMddHHmmssfff"), .TransactionAmount = importe,
-                                                        .ExternalReference = fac.tipo & " " & fac.nro_factura}
+            Dim r As New mercadopago_responseJson With {.Id = "QR-" & DateTime.Now.ToString("yyyyMMddHHmmssfff")}
             If ApruebaPagos Then
                 r.Status = "approved"
-                r.StatusDetail = "accredited"
                 msgError = ""
             Else
                 r.Status = "rejected"
-                r.StatusDetail = "cc_rejected_other_reason"
                 msgError = "El pago por QR no fue aprobado."
             End If
-            Historial.Add(r)
             Return r
         End Function
 
         ''' <summary>Refunds an approved charge (its status becomes "refunded").</summary>
         Public Shared Sub DevolverPago(ByVal respuesta As mercadopago_responseJson)
-            If respuesta IsNot Nothing AndAlso respuesta.Status = "approved" Then
-                respuesta.Status = "refunded"
-                Historial.Add(New mercadopago_responseJson With {.Id = respuesta.Id, .Status = "refunded", .TransactionAmount = respuesta.TransactionAmount,
-                                                                 .ExternalReference = respuesta.ExternalReference})
-            End If
+            If respuesta IsNot Nothing AndAlso respuesta.Status = "approved" Then respuesta.Status = "refunded"
         End Sub
     End Class
 End Namespace

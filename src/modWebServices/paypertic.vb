@@ -11,11 +11,9 @@ Namespace Global.modWebServices
         ''' <summary>Set only by tests: charges are approved while it is True.</summary>
         Public Shared Property ApruebaPagos As Boolean = False
 
-        ''' <summary>The notification of a charge: its id, the payment it paid, amount and status.</summary>
+        ''' <summary>The notification of a charge: its id and status.</summary>
         Public Class notificacion_pago
             Public Property id As String
-            Public Property external_transaction_id As String
-            Public Property importe As Decimal
             Public Property status As String
         End Class
 
@@ -29,8 +27,7 @@ Namespace Global.modWebServices
                 MessageBox.Show("El pago por PagoTIC no fue aprobado.", "PagoTIC", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
             End If
-            Dim n As New notificacion_pago With {.id = "PT-" & DateTime.Now.ToString("yyyyMMddHHmmssfff"), .importe = pg.vImportePeso,
-                                                 .external_transaction_id = fac.Proceso.nombre & " " & fac.nro_factura, .status = "approved"}
+            Dim n As New notificacion_pago With {.id = "PT-" & DateTime.Now.ToString("yyyyMMddHHmmssfff"), .status = "approved"}
             pagos.Add(n)
             pg.PagoCuenta.nro_referencia = n.id
             pg.PagoCuenta.fechahora = ClsMain.FechaHora

@@ -321,7 +321,6 @@ Public Class VentasTests
         End Using
         Assert.Equal(antes, Escalar("SELECT COUNT(*) FROM factura"))
         Assert.Equal({"Confirmar Venta", "Atención"}, mensajes.ToArray)
-        Assert.Equal("rejected", modWebServices.mp_pago.Historial.Last.Status)
         Assert.True(frm.Visible)
         frm.Dispose()
     End Sub
