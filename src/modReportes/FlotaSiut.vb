@@ -1,38 +1,26 @@
 Namespace Global.modReportes
     ''' <summary>
     ''' The kilometres the fleet drove in a period, from the SIUT fleet summary
-    ''' (vehiculos/resumenflota of URL_API, the session's SIUT user, Basic credentials USUARIO_API
-    ''' and CLAVE_API, as ClsWebServices calls it): each vehicle's cliente_id is the nro_deposito of
-    ''' the deposit it belongs to, and a seller's vehicles are those of the deposits of its entity.
+    ''' (vehiculos/resumenflota of the session's SIUT user, read through ClsWebServices): each
+    ''' vehicle's cliente_id is the nro_deposito of the deposit it belongs to, and a seller's
+    ''' vehicles are those of the deposits of its entity.
     ''' </summary>
     Friend Class FlotaSiut
 
         ''' <summary>The distance driven between the dates per deposit number (the vehicles' cliente_id); empty when the service does not answer.</summary>
         Public Shared Function KmsPorDeposito(ByVal desde As Date, ByVal hasta As Date) As Dictionary(Of String, Decimal)
             Dim kms As New Dictionary(Of String, Decimal)
-            Try
-                Dim url = CStr(parametro.GetValor("URL_API", "http://localhost/ws_siut/1.0/rest/", "Path de la api del SIUT", ClsEnumerados.Acceso.Administrador, "SISTEMA"))
-                Dim usuario = CStr(parametro.GetValor("USUARIO_API", "belvitix", "Usuario de la api definido en el servidor en servidor_usuarios.ini", ClsEnumerados.Acceso.Administrador, "SISTEMA"))
-                Dim clave = CStr(parametro.GetValor("CLAVE_API", "<CLAVE_API>", "Clave de la api definido en el servidor en servidor_usuarios.ini", ClsEnumerados.Acceso.Administrador, "SISTEMA"))
-                Dim host = CStr(parametro.GetValor("USUARIO_SIUT", "belvitix", "Nombre de usuario del Siut", ClsEnumerados.Acceso.Administrador, "SISTEMA"))
-                Dim pedido = url & "vehiculos/resumenflota?user=es_igual_a;" & host & "&fecha=entre;" & desde.ToString("yyyy-MM-dd") & ";" & hasta.ToString("yyyy-MM-dd")
-                Dim json As String
-                Using wc As New System.Net.WebClient
-                    wc.Credentials = New System.Net.NetworkCredential(usuario, clave)
-                    wc.Encoding = System.Text.Encoding.UTF8
-                    json = wc.DownloadString(pedido)
-                End Using
-                If String.IsNullOrWhiteSpace(json) OrElse json.Contains("ZERO_RESULTS") Then Return kms
-                For Each v In Newtonsoft.Json.Linq.JArray.Parse(json)
-                    Dim nro = CStr(v("cliente_id")).Trim
-                    Dim distancia As Decimal
-                    If Decimal.TryParse(CStr(v("distancia_conducida")).Replace(",", "."), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, distancia) Then
-                        kms(nro) = If(kms.ContainsKey(nro), kms(nro), 0D) + distancia
-                    End If
-                Next
-            Catch ex As Exception
-                ' No answer from the service leaves every seller without kilometres.
-            End Try
+            Dim ws As New base.ClsWebServices
+            Dim host = parametro.GetValor("USUARIO_SIUT", "belvitix", "Nombre de usuario del Siut", ClsEnumerados.Acceso.Administrador, "SISTEMA")
+            Dim json = ws.getJson(ws.urlApi & "vehiculos/resumenflota?user=es_igual_a;" & host & "&fecha=entre;" & desde.ToString("yyyy-MM-dd") & ";" & hasta.ToString("yyyy-MM-dd"))
+            If json = "" OrElse json.Contains("ZERO_RESULTS") Then Return kms
+            For Each v In Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of base.VehiculoSiut))(json)
+                Dim nro = CStr(v.cliente_id)
+                Dim distancia As Decimal
+                If Decimal.TryParse(If(v.distancia_conducida, "").Replace(",", "."), Globalization.NumberStyles.Any, Globalization.CultureInfo.InvariantCulture, distancia) Then
+                    kms(nro) = If(kms.ContainsKey(nro), kms(nro), 0D) + distancia
+                End If
+            Next
             Return kms
         End Function
 
