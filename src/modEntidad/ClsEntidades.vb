@@ -66,7 +66,6 @@ Namespace Global.modEntidad
         ''' used instead of creating a new one; True when the user says yes.
         ''' </summary>
         Public Function MostrarMensaje(ByVal listent As List(Of entidad), ByVal titulo As String) As Boolean
-            If listent Is Nothing OrElse listent.Count = 0 Then Return False
             Dim lista = String.Join(vbNewLine, listent.Take(10).Select(Function(e) e.AyN & If(e.nro_documento <> 0, " - " & e.nro_documento, "")))
             If listent.Count > 10 Then lista &= vbNewLine & "..."
             Return MessageBox.Show("Se encontraron los siguientes registros con datos similares." & vbNewLine &

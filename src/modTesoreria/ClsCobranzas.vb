@@ -88,7 +88,6 @@ Namespace Global.modTesoreria
         ''' the blacklist. facturaLinea, when it is a refinancing line, gives the service to use.
         ''' </summary>
         Public Sub AgregarCuotasAFactura(ByVal cuotas As List(Of libro_diario), ByVal facturaLinea As factura_linea)
-            If cuotas Is Nothing Then Exit Sub
             Dim servicio As servicio = Nothing
             If facturaLinea IsNot Nothing AndAlso facturaLinea.servicio_id > 0 AndAlso facturaLinea.Servicio.tipo = "REFINANCIACION" Then
                 servicio = facturaLinea.Servicio

@@ -22,7 +22,6 @@ Namespace Global.modWebServices
         ''' pagos.
         ''' </summary>
         Public Shared Function RealizarPagoDeFactura(ByVal fac As factura, ByVal pg As pago, ByRef pagos As List(Of notificacion_pago)) As Boolean
-            If pagos Is Nothing Then pagos = New List(Of notificacion_pago)
             If Not ApruebaPagos Then
                 MessageBox.Show("El pago por PagoTIC no fue aprobado.", "PagoTIC", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return False
@@ -36,7 +35,6 @@ Namespace Global.modWebServices
 
         ''' <summary>Refunds the approved charges of a sale that was not saved.</summary>
         Public Shared Sub RealizarDevolucionPagoFactura(ByVal fac As factura, ByVal pagos As List(Of notificacion_pago))
-            If pagos Is Nothing Then Return
             For Each n In pagos.Where(Function(x) x.status = "approved")
                 n.status = "refunded"
             Next
