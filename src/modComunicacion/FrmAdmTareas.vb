@@ -16,10 +16,6 @@ Namespace Global.modComunicacion
             If m.DeclaringType Is GetType(FrmAdmTareas) Then AddHandler btnGestionCliente.Click, AddressOf btnGestionCliente_Click
         End Sub
 
-        Public Sub New(ByVal sesion As ClsVariablesSesion)
-            Me.New()
-        End Sub
-
         Private Sub FrmAdmTareas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             dgvTareas.AutoGenerateColumns = False

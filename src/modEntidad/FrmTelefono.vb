@@ -19,11 +19,6 @@ Namespace Global.modEntidad
             InitializeComponent()
         End Sub
 
-        Public Sub New(ByVal tel As telefono, ByVal sesion As ClsVariablesSesion)
-            Me.New(sesion)
-            ObjTelefono = tel
-        End Sub
-
         Private Sub FrmTelefono_Load(sender As Object, e As EventArgs) Handles MyBase.Load
             modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
             cbxTipo.Items.AddRange({"PARTICULAR", "CELULAR", "TRABAJO", "OTRO"})
