@@ -177,6 +177,7 @@ Partial Public Class FrmFacturaCliente
 #Region "Pago"
 
     Private Sub btnAgregarPago_Click(sender As Object, e As EventArgs) Handles btnAgregarPago.Click
+        If Cls.Factura.lst_Pago.Contains(Cls.Pago) Then Cls.Pago = Nothing ' the selected payment is not the new one
         With Cls.Pago
             ' Card and account payments propose the computed payment amount. Any other form
             ' proposes the difference with its sign flipped.

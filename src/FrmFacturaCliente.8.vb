@@ -215,6 +215,7 @@ Partial Public Class FrmFacturaCliente
     End Function
     Private Sub btnAddPago_Click(sender As Object, e As EventArgs) Handles btnAddPago.Click
         If IsNumeric(txtMonto.Text) Then
+            If Cls.Factura.lst_Pago.Contains(Cls.Pago) Then Cls.Pago = Nothing ' the selected payment is not the new one
             With Cls.Pago
                 .forma_pago_id = cbxFormaPago.SelectedValue
                 If DirectCast(cbxFormaPago.SelectedItem, forma_pago).tipo = "CTA CTE" Then

@@ -717,6 +717,8 @@ Namespace Global.modVentas
             Try
                 Factura.Update(getConn, gettrn)
                 EntidadBase.EjecutarSQL(getConn, gettrn, "UPDATE libro_diario SET comprobante=@p0 WHERE comprobante=@p1 AND entidad_id=@p2", nuevo, anterior, Factura.entidad_id)
+                ' The receipts that collected its instalments cite it by number.
+                EntidadBase.EjecutarSQL(getConn, gettrn, "UPDATE recibo_linea rl JOIN recibo r ON r.id=rl.recibo_id SET rl.comprobante=@p0 WHERE rl.comprobante=@p1 AND r.cliente_id=@p2", nuevo, anterior, Factura.entidad_id)
                 Dim lg As New log("MODIFICACION NRO FACTURA", "factura", Factura.id, "Número " & anterior & " -> " & nuevo)
                 lg.setAdicional("nro_anterior", anterior)
                 lg.Insert(getConn, gettrn)
@@ -769,6 +771,13 @@ Namespace Global.modVentas
                 r.haber = ld.debe
                 r.proceso_id = prc.id
                 lineas.Add(r)
+                ' The counterpart: the account the debit process charged (the agreement's or the
+                ' bank's) gives the amount back, so the entry balances.
+                Dim contra = EntidadBase.ListaSQL(Of libro_diario)(getConn, "SELECT * FROM libro_diario WHERE proceso_id=@p0 AND debe>0 AND cuenta_id<>@p1 ORDER BY id", ld.proceso_id, ld.cuenta_id).FirstOrDefault
+                If contra IsNot Nothing Then
+                    lineas.Add(New libro_diario With {.proceso_id = prc.id, .cuenta_id = contra.cuenta_id, .entidad_id = contra.entidad_id, .sucursal_id = contra.sucursal_id,
+                                                      .moneda_id = ld.moneda_id, .haber = ld.haber, .vencimiento = ClsMain.FechaHoy, .conciliado = ld.conciliado})
+                End If
             Next
             libro_diario.AsientoContable(lineas, getConn, gettrn)
             Dim lg As New log("REVERSION CUOTAS DEBITADAS", "factura", Factura.id, "Cuotas revertidas de " & Factura.v_PrefijoTipoNro & ": " & String.Join(", ", lst.Select(Function(x) x.cuota).Distinct))
