@@ -271,4 +271,32 @@ Public Class GestionTests
             s.getTrn.Rollback()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub RevertirUnaCuotaDebitadaLaVuelveADeberConUnAsientoQueBalancea()
+        Dim s = Sesion.Abrir()
+        s.IniciarTrn()
+        Try
+            ' A bank settlement collected the second customer's first instalment (as FrmRendiciones posts it).
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO proceso (nombre, comprobante, fechahora, sucursal_id, usuario_id) VALUES ('LIQUIDACION BANCARIA', '', NOW(), 1, 1)")
+            Dim liq = CInt(Escalar("SELECT LAST_INSERT_ID()"))
+            EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda_id, debe, haber, vencimiento, comprobante, cuota, cuotas, conciliado) VALUES " &
+                                    "(@p0, 11410004, 1002, 1, 1, 0, 24100, CURDATE(), '0001-00000002', 1, 2, 1), (@p0, 11120001, 1, 1, 1, 24100, 0, CURDATE(), '', 0, 0, 1)", liq)
+            Dim fac = FacturaDe(1002)
+            Dim saldo = Cliente(1002).Saldo(Date.MaxValue, True)
+            Assert.True(fac.vTieneCuotasDebitadas)
+
+            Dim cls As New ClsFacturaVta With {.Factura = fac}
+            cls.RevertirCuotasDebitadas(fac.vLstLibroDiarioCuotasDebitadas)
+
+            Assert.Equal(saldo + 24100D, Cliente(1002).Saldo(Date.MaxValue, True))
+            Assert.False(fac.vTieneCuotasDebitadas)
+            ' The account the settlement charged gives the amount back.
+            Dim rev = CInt(Escalar("SELECT MAX(id) FROM proceso WHERE nombre='REVERSION DEBITO'"))
+            Assert.Equal(24100D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11120001", rev)))
+            Assert.Equal(0D, CDec(Escalar("SELECT SUM(debe-haber) FROM libro_diario WHERE proceso_id=@p0", rev)))
+        Finally
+            s.getTrn.Rollback()
+        End Try
+    End Sub
 End Class
