@@ -15,4 +15,4 @@ fi
 bash db/setup.sh
 export GESTION_CONEXION="server=127.0.0.1;port=3306;database=${DB_NAME:-gestion};uid=gestion;pwd=gestion;SslMode=None;Allow User Variables=True"
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests/base.Tests "$@"
+timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test tests/base.Tests "$@"
