@@ -309,7 +309,7 @@ Partial Public Class FrmFacturaCliente
     End Function
 
     Private Sub btnBuscarAnticipo_Click(sender As Object, e As EventArgs) Handles btnBuscarAnticipo.Click
-
+        btnAgregarAnticipo_Click(sender, e)
     End Sub
 
     Private Sub btnAgregarAnticipo_Click(sender As Object, e As EventArgs)

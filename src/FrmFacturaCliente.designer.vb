@@ -1178,7 +1178,6 @@ Partial Class FrmFacturaCliente
         Me.btnBuscarAnticipo.Name = "btnBuscarAnticipo"
         Me.btnBuscarAnticipo.Size = New System.Drawing.Size(157, 22)
         Me.btnBuscarAnticipo.Text = "Buscar Anticipo"
-        Me.btnBuscarAnticipo.Visible = False
         '
         'lblTotalPago
         '

@@ -325,15 +325,57 @@ Public Class VentasTests
         frm.Dispose()
     End Sub
 
+    ''' <summary>A consumer customer of the test's own, so no other test reads its account.</summary>
+    Private Shared Function ClientePropio(apellido As String, dni As Integer) As Integer
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO entidad (apellido, nombre, cuil, tipo_documento, nro_documento, domicilio, localidad_id, iva, baja) VALUES (@p0, 'Cliente', '', 'D.N.I.', @p1, 'Mitre 10', 1, 'CONSUMIDOR FINAL', 0)", apellido, dni)
+        Dim cli = CInt(Escalar("SELECT LAST_INSERT_ID()"))
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente (id, entidad_id, sucursal_id, estado_id) VALUES (@p0, @p0, 1, 1)", cli)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (@p0, 1)", cli)
+        Return cli
+    End Function
+
+    <Fact>
+    Public Sub UnaSenaSeTomaDesdeBuscarAnticipoYBajaElTotalYElSaldoDeLaSena()
+        Sesion.Abrir()
+        Dim cli = ClientePropio("Senia", 30222333)
+        ' A deposit of 1000, paid cash.
+        Dim sena = NuevaVenta({}, {3}, cli)
+        DirectCast(Campo(sena, "Cls"), base.ClsFacturaVta).Factura.lst_FacturaLinea.Single.precio = 1000D
+        Llamar(sena, "CalcularTotalFactura")
+        Using d As New Dialogos(sena)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, 1000D))
+            Llamar(sena, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim nro = CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", Guardar(sena)))
+        ' A later sale of 1500 takes it from the payments menu's "Buscar Anticipo".
+        Dim frm = NuevaVenta({}, {4}, cli)
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.DlgAnticiposCliente)(Sub(a)
+                                                                Dim g = Control(Of DataGridView)(a, "dgvAnticipos")
+                                                                Assert.Equal(1, g.Rows.Count)
+                                                                g.Rows(0).Cells(g.Columns.OfType(Of DataGridViewCheckBoxColumn).First.Index).Value = True
+                                                                Control(Of Button)(a, "btnAceptar").PerformClick()
+                                                            End Sub)
+            DirectCast(Campo(frm, "btnBuscarAnticipo"), ToolStripMenuItem).PerformClick()
+        End Using
+        Assert.Equal(500D, Total(frm))
+        Using d As New Dialogos(frm)
+            d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, 500D))
+            Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim id = Guardar(frm)
+        Assert.NotEqual(0, id)
+        Assert.Equal(-1000D, CDec(Escalar("SELECT precio FROM factura_linea WHERE factura_id=@p0 AND servicio_id=3", id)))
+        ' The deposit's credit is used up, so it is no longer offered.
+        Assert.Equal(0D, CDec(Escalar("SELECT SUM(haber - debe) FROM libro_diario WHERE comprobante=@p0 AND cuenta_id=21410001 AND entidad_id=@p1", nro, cli)))
+    End Sub
+
     <Fact>
     Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
         Sesion.Abrir()
         ' A customer of its own (other tests read the seeded ones' accounts) buys on account in three
         ' instalments (with the 10 % of the three-instalment plan: 550 each).
-        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO entidad (apellido, nombre, cuil, tipo_documento, nro_documento, domicilio, localidad_id, iva, baja) VALUES ('Refinancia', 'Cliente', '20-30111222-3', 'D.N.I.', 30111222, 'Mitre 10', 1, 'CONSUMIDOR FINAL', 0)")
-        Dim cli = CInt(Escalar("SELECT LAST_INSERT_ID()"))
-        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente (id, entidad_id, sucursal_id, estado_id) VALUES (@p0, @p0, 1, 1)", cli)
-        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO cliente_cliente_cat (entidad_id, cliente_categoria_id) VALUES (@p0, 1)", cli)
+        Dim cli = ClientePropio("Refinancia", 30111222)
         Dim venta = NuevaVenta({}, {4}, cli)
         Dim cls = DirectCast(Campo(venta, "Cls"), base.ClsFacturaVta)
         cls.Factura.lst_FacturaLinea.Single.precio = 1500D
