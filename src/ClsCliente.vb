@@ -275,6 +275,7 @@ Public Class ClsCliente
             End If
             Me.UpdateMotivaciones()
             Me.GuardarHobbieCliente()
+            Me.PersistirClienteNutricional()
             Dim imagenes = New ClsImagenFoto
             For Each foto In Me.Cliente.lstFoto
                 foto.entidad_id = Me.Cliente.entidad_id

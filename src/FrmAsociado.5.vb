@@ -63,6 +63,9 @@ Partial Public Class FrmAsociado
 #Region "Intolerancia de Productos"
 
     Private Sub dgvProductos_SelectionChanged(sender As Object, e As EventArgs) Handles dgvProductos.SelectionChanged
+        ' Mono's grid raises SelectionChanged while it clears the old rows of a shorter list, before
+        ' the binding source's position follows that list.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso bgsIntoleranciaProductos.Position >= bgsIntoleranciaProductos.Count Then Exit Sub
         If dgvProductos.RowCount > 0 Then
             ' The current item is read through the binding source position rather than the grid's
             ' CurrentRow.
@@ -82,6 +85,8 @@ Partial Public Class FrmAsociado
                 Cls.ClienteIntolerancias.EstadoFila = "D"
             End If
             ' Besides hiding "D" rows, the filter leaves out intolerances whose Producto id is 0.
+            ' Mono's grid keeps the old position in the new, shorter list: it starts again from the first row.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsIntoleranciaProductos.Position = 0
             bgsIntoleranciaProductos.DataSource = Cls.lstClienteIntolerancias.FindAll(Function(x) x.EstadoFila <> "D" And x.Producto.id <> 0)
             bgsIntoleranciaProductos.ResetBindings(False)
         End If
@@ -254,8 +259,11 @@ Partial Public Class FrmAsociado
             tabGeneral.TabPages.Remove(TabDatosNutricionales)
         Else
             dgvProductos.AutoGenerateColumns = False
+            ' The customer's saved intolerances and diagnoses are shown again.
+            Cls.lstClienteIntolerancias = cliente_intolerancias.FillListByEntidad(Cls.Cliente.entidad_id)
             bgsIntoleranciaProductos.DataSource = Cls.lstClienteIntolerancias.FindAll(Function(x) x.EstadoFila <> "D")
             dgvProductos.DataSource = bgsIntoleranciaProductos
+            dgvEntidadCaracteristicas.DataSource = Cls.Cliente.Entidad.lstEntidadCaracteristica.FindAll(Function(x) x.EstadoFila <> "D").ToList
         End If
         If parametro.GetValor("MOSTRAR FIDELIZACION CLIENTE", "SI", "Muestra la pestaña de fidelización (categorías, motivaciones y hobbies) en los datos del cliente") <> "SI" Then
             tabGeneral.TabPages.Remove(TabFidelizacion)
@@ -356,9 +364,11 @@ Partial Public Class FrmAsociado
     Private Sub btnBuscarProducto_Click(sender As Object, e As EventArgs) Handles btnBuscarProducto.Click
         Dim dlg As New modStock.DlgProducto(ClsVariablesSesion.Instancia)
         If dlg.ShowDialog = DialogResult.OK AndAlso dlg.Tag IsNot Nothing Then
-            ' The product found waits in the box's Tag until Agregar adds it.
+            ' The product found waits in the box's Tag until Agregar adds it; the box, its label
+            ' and Agregar start hidden and show once there is a product to add.
             txtDescProd.Tag = dlg.Tag
             txtDescProd.Text = CType(dlg.Tag, producto).descripcion
+            Label61.Visible = True : txtDescProd.Visible = True : btnAgregar.Visible = True
         End If
     End Sub
 

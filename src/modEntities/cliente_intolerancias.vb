@@ -31,5 +31,9 @@ Namespace Global.modEntities
                 Return CStr(If(EscalarSQL(Nothing, Nothing, "SELECT descripcion FROM producto WHERE id=@p0", producto_id), ""))
             End Get
         End Property
+
+        Public Shared Function FillListByEntidad(ByVal entidad_id As Integer) As List(Of cliente_intolerancias)
+            Return ListaSQL(Of cliente_intolerancias)(Nothing, "SELECT * FROM cliente_intolerancias WHERE entidad_id=@p0 AND @p0<>0 ORDER BY id", entidad_id)
+        End Function
     End Class
 End Namespace
