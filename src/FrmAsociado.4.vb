@@ -60,9 +60,9 @@ Partial Public Class FrmAsociado
                 Dim nrotelcpy As String = .ObjTelefono.numero
                 Dim codtelcpy As String = .ObjTelefono.cod_area
 
-                ' The row is marked Modificado before the dialog opens. The rejection branches
-                ' below reset it to "".
-                .ObjTelefono.EstadoFila = EstadoFila.Modificado
+                ' A saved row is marked Modificado before the dialog opens (a new one stays Nuevo).
+                ' The rejection branches below reset it to "".
+                If .ObjTelefono.EstadoFila <> EstadoFila.Nuevo Then .ObjTelefono.EstadoFila = EstadoFila.Modificado
 
                 If .ShowDialog() = DialogResult.OK Then
                     If .ObjTelefono.Repetido Then
