@@ -73,6 +73,63 @@ Public Class ClientesTests
     End Sub
 
     <Fact>
+    Public Sub SaveClienteGuardaUnaVezLosDiagnosticosLasIntoleranciasYElTelefonoEditadoAntesDeGuardar()
+        Sesion.Abrir()
+        Dim id As Integer
+        Using f As New FrmAsociado("31777999"), d As New Dialogos(f)
+            f.Show()
+            Application.DoEvents()
+            Dim cls = Campo(Of ClsCliente)(f, "Cls")
+            With cls.Cliente
+                .apellido = "PRUEBA" : .nombre = "ANA" : .nro_documento = 31777999 : .localidad_id = 1 : .sucursal_id = 1 : .profesion_id = 1 : .ocupacion_id = 1
+            End With
+            ' A phone added and edited before the first save, two diagnoses and two intolerances.
+            Campo(Of TextBox)(f, "txtCorAreaTel").Text = "3777"
+            Campo(Of TextBox)(f, "txtNroTel").Text = "421000"
+            Llamar(f, "btnAgregarTel_Click", Nothing, EventArgs.Empty)
+            d.Responder(Of modEntidad.FrmTelefono)(Sub(t)
+                                            t.txtNumero.Text = "421001"
+                                            t.btnAceptar.PerformClick()
+                                        End Sub)
+            Llamar(f, "ModificarToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            d.Responder(Of modEntidad.FrmCaracteristica)(Sub(c)
+                                                  c.clbCaracteristicas.SetItemChecked(0, True) ' Celiaquía
+                                                  c.clbCaracteristicas.SetItemChecked(2, True) ' Hipertensión
+                                                  c.btnAceptar.PerformClick()
+                                              End Sub)
+            Llamar(f, "btnBuscarDiagMed_Click", Nothing, EventArgs.Empty)
+            For Each p In {4, 1}
+                Campo(Of TextBox)(f, "txtDescProd").Tag = New producto With {.id = p}
+                Llamar(f, "btnAgregar_Click", Nothing, EventArgs.Empty)
+            Next
+            Assert.Equal(2, Campo(Of DataGridView)(f, "dgvProductos").Rows.Count)
+            Assert.True(cls.SaveCliente(Campo(Of TabControl)(f, "tabGeneral"), Campo(Of TabPage)(f, "tabAsociado"), Campo(Of TabPage)(f, "tabDatosComple")))
+            id = cls.Cliente.entidad_id
+        End Using
+        Assert.Equal("421001", Escalar("SELECT GROUP_CONCAT(numero) FROM telefono WHERE entidad_id=@p0", id))
+        Assert.Equal("2,3", Escalar("SELECT GROUP_CONCAT(caracteristica_id ORDER BY caracteristica_id) FROM entidad_caracteristica WHERE entidad_id=@p0", id))
+        Assert.Equal("1,4", Escalar("SELECT GROUP_CONCAT(producto_id ORDER BY producto_id) FROM cliente_intolerancias WHERE entidad_id=@p0", id))
+
+        ' Reopened, the record shows them; one of each removed and saved again goes, the rest stays.
+        Dim cli As New cliente
+        Assert.True(cli.FillBycliente(id))
+        Using f As New FrmAsociado(cli)
+            f.Show()
+            Application.DoEvents()
+            Dim diag = Campo(Of DataGridView)(f, "dgvEntidadCaracteristicas"), prod = Campo(Of DataGridView)(f, "dgvProductos")
+            Assert.Equal(2, diag.Rows.Count)
+            Assert.Equal(2, prod.Rows.Count)
+            diag.CurrentCell = diag.Rows(1).Cells(0)
+            Llamar(f, "btnQuitarCaracteristica_Click", Nothing, EventArgs.Empty)
+            prod.CurrentCell = prod.Rows(1).Cells(1)
+            Llamar(f, "EliminarToolStripMenuItem_Click", Nothing, EventArgs.Empty)
+            Assert.True(Campo(Of ClsCliente)(f, "Cls").SaveCliente(Campo(Of TabControl)(f, "tabGeneral"), Campo(Of TabPage)(f, "tabAsociado"), Campo(Of TabPage)(f, "tabDatosComple")))
+        End Using
+        Assert.Equal("3", Escalar("SELECT GROUP_CONCAT(caracteristica_id) FROM entidad_caracteristica WHERE entidad_id=@p0", id))
+        Assert.Equal("4", Escalar("SELECT GROUP_CONCAT(producto_id) FROM cliente_intolerancias WHERE entidad_id=@p0", id))
+    End Sub
+
+    <Fact>
     Public Sub ElRegistroRechazaLoQueSusReglasNoAdmiten()
         Dim s = Sesion.Abrir()
         Using f As New FrmAsociado("31777888")
