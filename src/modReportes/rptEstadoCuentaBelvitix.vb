@@ -14,10 +14,11 @@ Namespace Global.modReportes
         ''' <summary>
         ''' Loads the lines posted between desde and hasta (operation date of their process); with a
         ''' nroFactura only that document's lines (and no carried balance); with an empresa only
-        ''' the lines of its branches.
+        ''' the lines of its branches (the "(TODAS)" item, id 0, filters none).
         ''' </summary>
         Public Sub CargarDatos(ByVal desde As Date, ByVal hasta As Date, ByVal cli As cliente, Optional ByVal nroFactura As String = "",
                                Optional ByVal emp As empresa = Nothing)
+            If emp IsNot Nothing AndAlso emp.id = 0 Then emp = Nothing
             Dim entidadId = EntidadDeCliente(cli)
             Dim filtro = " AND ld.cuenta_id IN " & FuncReportes.SqlCuentasCorrientes("@p3") &
                          If(String.IsNullOrEmpty(nroFactura), "", " AND ld.comprobante = @p4") &

@@ -175,6 +175,24 @@ Public Class GestionTests
         Next
     End Sub
 
+    ''' <summary>The "(TODAS)" company filters none: the statement lists the sale and ends in the customer's balance.</summary>
+    <Fact>
+    Public Sub ElEstadoDeCuentaDeTodasLasEmpresasListaSusMovimientos()
+        Sesion.Abrir()
+        Dim cli = Cliente(1001)
+        Using f = Hub(cli)
+            Campo(Of TabControl)(f, "tabGestion").SelectedTab = Campo(Of TabPage)(f, "tbpCuenta")
+            Application.DoEvents()
+            Dim empresa = Campo(Of ComboBox)(f, "cbxEmpresa")
+            empresa.SelectedIndex = 0
+            Assert.Equal("(TODAS)", empresa.Text)
+            Campo(Of Button)(f, "btnBuscarCuenta").PerformClick()
+            Dim t = DirectCast(DirectCast(Campo(Of Telerik.ReportViewer.WinForms.ReportViewer)(f, "rvCuenta").Report, rptEstadoCuentaBelvitix).DataSource, DataTable)
+            Assert.Equal(3, t.Rows.Cast(Of DataRow).Count(Function(r) CStr(r("Comprobante")) = "0001-00000001" AndAlso CDec(r("Debe")) = 200000D))
+            Assert.Equal(cli.Saldo(Date.MaxValue, True) + cli.Saldo(Date.MaxValue, False), CDec(t.Rows(t.Rows.Count - 1)("Saldo")))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UnReciboDeUnaCuotaDebitaLaCajaYAcreditaEsaCuotaYAnuladoYBorradoNoDejaAsiento()
         Dim s = Sesion.Abrir()
