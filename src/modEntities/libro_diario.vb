@@ -276,14 +276,16 @@ Namespace Global.modEntities
 
         ''' <summary>
         ''' Like FillSaldoEnFechaCuentas, but a line counts only when the process that posted it is
-        ''' dated up to the date too: the debts as they stood at that date, before the later
-        ''' processes (the bank liquidation) paid them.
+        ''' dated up to the date too, and the bank liquidations dated in the date's month (the replies
+        ''' to that month's debit files) are left out: the debts as the month's files sent them,
+        ''' before the bank liquidation paid them.
         ''' </summary>
         Public Shared Function FillSaldoAFechaCuentaFechaProceso(ByVal fecha As Date, ByVal cuentas As String) As List(Of libro_diario)
             Dim sql = SelectSaldo(True) & ", SUM(l.debe) - SUM(l.haber) AS debe, 0 AS haber FROM libro_diario l JOIN proceso p ON p.id = l.proceso_id " &
                       "WHERE l.cuenta_id IN (@p0) AND DATE(l.vencimiento) <= DATE(@p1) AND DATE(p.fechahora) <= DATE(@p1)" &
+                      " AND (p.nombre <> 'LIQUIDACION BANCARIA' OR DATE(p.fechahora) < DATE(@p2))" &
                       GroupSaldo(True) & " HAVING SUM(l.debe) - SUM(l.haber) > 0 ORDER BY l.entidad_id, vencimiento"
-            Return ListaSQL(Of libro_diario)(Nothing, sql, ListaCuentas(cuentas), fecha)
+            Return ListaSQL(Of libro_diario)(Nothing, sql, ListaCuentas(cuentas), fecha, DateSerial(fecha.Year, fecha.Month, 1))
         End Function
 
         ''' <summary>

@@ -658,31 +658,39 @@ Public Class BancosTests
     End Sub
 
     ''' <summary>
-    ''' FrmEnvioRecepcionBco: the processed replies of a folder are matched against the debts of the
-    ''' agreement's month: what was sent and what the bank confirmed, in counts, totals and
-    ''' percentages, and the grid goes to a spreadsheet.
+    ''' FrmEnvioRecepcionBco: the processed replies of a folder, posted in the month they answer,
+    ''' are matched against the debts of the agreement's month as the file sent them (the
+    ''' liquidation that paid Romero and Aguirre left out): what was sent and what the bank
+    ''' confirmed, in counts, totals and percentages, and the grid goes to a spreadsheet.
     ''' </summary>
     <Fact>
     Public Sub EnvioYRecepcionComparaLoEnviadoConLoConfirmado()
         Dim c = Deudas(BcoCtesDA)
         Dim errores = 0, msj = ""
-        Dim enviado = Generar(Sub() c.ArchBancoCtesDA(DiaHabil(), errores, msj))
+        Dim enviado = Generar(Sub() c.ArchBancoCtesDA(Date.Today, errores, msj))
         Dim dir = Carpeta()
         File.WriteAllLines(Path.Combine(dir, "EO054.txt_procesado1122026"), RespuestaBcoCtes(enviado, ("ACE", 30000D), ("R10", 18500D), ("ACE", 12250D)))
-        Dim frm As New FrmEnvioRecepcionBco
-        frm.Show()
-        Application.DoEvents()
-        Control(Of ComboBox)(frm, "cbxProceso").SelectedValue = 20
-        Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
-        Using b As New Dialogos(dir, Path.Combine(dir, "comparacion.xlsx"))
-            Control(Of Button)(frm, "btnComparar").PerformClick()
+        Dim r = Importar(dir, True)
+        r.IniciarTrn()
+        Try
+            r.ProcesarRptaBco(0D)
+            Dim frm As New FrmEnvioRecepcionBco
+            frm.Show()
             Application.DoEvents()
-            Dim grilla = Control(Of DataGridView)(frm, "dgvComparacion")
-            Assert.Equal(4, grilla.RowCount)
-            Assert.Equal({"4", String.Format("{0:c}", 78750D), "3", String.Format("{0:c}", 42250D), String.Format("{0:P2}.", 3 / 4), String.Format("{0:P2}.", 42250 / 78750)},
-                         {"lblRegEnviados", "lblTotalEnviado", "lblRegRecibidos", "lblTotalRecibido", "lblPorcentajeReg", "lblPorcentajeTotal"}.Select(Function(x) Control(Of Label)(frm, x).Text))
-            Control(Of Button)(frm, "btnExcel").PerformClick()
-        End Using
+            Control(Of ComboBox)(frm, "cbxProceso").SelectedValue = 20
+            Control(Of DateTimePicker)(frm, "dtpGeneracion").Value = Date.Today
+            Using b As New Dialogos(dir, Path.Combine(dir, "comparacion.xlsx"))
+                Control(Of Button)(frm, "btnComparar").PerformClick()
+                Application.DoEvents()
+                Dim grilla = Control(Of DataGridView)(frm, "dgvComparacion")
+                Assert.Equal(4, grilla.RowCount)
+                Assert.Equal({"4", String.Format("{0:c}", 78750D), "3", String.Format("{0:c}", 42250D), String.Format("{0:P2}.", 3 / 4), String.Format("{0:P2}.", 42250 / 78750)},
+                             {"lblRegEnviados", "lblTotalEnviado", "lblRegRecibidos", "lblTotalRecibido", "lblPorcentajeReg", "lblPorcentajeTotal"}.Select(Function(x) Control(Of Label)(frm, x).Text))
+                Control(Of Button)(frm, "btnExcel").PerformClick()
+            End Using
+        Finally
+            r.gettrn.Rollback()
+        End Try
         Dim t = FuncUtiles.LeerExcel(Path.Combine(dir, "comparacion.xlsx")).Tables(0)
         Assert.Equal(4, t.Rows.Count)
         CerrarVentanas()
