@@ -695,9 +695,11 @@ Public Class ClsFacturaVta
 
                 Next
                 For Each nc As factura In lst_NC
-                    ' Find yields Nothing when no loaded installment carries the note's number,
-                    ' and that value is passed on as is.
-                    Cobranza.AgregarCuotaARecibo(Cobranza.lst_LibroDiario.Find(Function(x) x.comprobante = nc.nro_factura))
+                    ' The note's own line is the one of its process (its number may be the
+                    ' refinanced invoice's). Find yields Nothing when the note has no line on the
+                    ' current accounts (it takes the invoice's first payment form), and that value
+                    ' is passed on as is.
+                    Cobranza.AgregarCuotaARecibo(Cobranza.lst_LibroDiario.Find(Function(x) x.proceso_id = nc.proceso_id))
                 Next
                 With Cobranza.Recibo
                     .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id

@@ -370,15 +370,20 @@ Public Class VentasTests
         Assert.Equal(0D, CDec(Escalar("SELECT SUM(haber - debe) FROM libro_diario WHERE comprobante=@p0 AND cuenta_id=21410001 AND entidad_id=@p1", nro, cli)))
     End Sub
 
-    <Fact>
-    Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
-        Sesion.Abrir()
-        ' A customer of its own (other tests read the seeded ones' accounts) buys on account in three
-        ' instalments (with the 10 % of the three-instalment plan: 550 each).
-        Dim cli = ClientePropio("Refinancia", 30111222)
+    ''' <summary>
+    ''' A sale to the customer of the freight at 1500 plus what is paid cash (first), the 1500 on account
+    ''' in three instalments (with the 10 % of the three-instalment plan: 550 each); returns its number.
+    ''' </summary>
+    Private Shared Function VentaEnCuotas(cli As Integer, contado As Decimal) As String
         Dim venta = NuevaVenta({}, {4}, cli)
-        Dim cls = DirectCast(Campo(venta, "Cls"), base.ClsFacturaVta)
-        cls.Factura.lst_FacturaLinea.Single.precio = 1500D
+        DirectCast(Campo(venta, "Cls"), base.ClsFacturaVta).Factura.lst_FacturaLinea.Single.precio = 1500D + contado
+        Llamar(venta, "CalcularTotalFactura")
+        If contado > 0 Then
+            Using d As New Dialogos(venta)
+                d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, contado))
+                Llamar(venta, "btnAddPago_Click", Nothing, EventArgs.Empty)
+            End Using
+        End If
         Using d As New Dialogos(venta)
             d.Responder(Of modTesoreria.FrmPago)(Sub(p)
                                                      Control(Of NumericUpDown)(p, "nudCuotasCtaCte").Value = 3
@@ -386,9 +391,11 @@ Public Class VentasTests
                                                  End Sub)
             Llamar(venta, "btnAddPago_Click", Nothing, EventArgs.Empty)
         End Using
-        Dim cuentas = Guardar(venta)
-        Dim nro = CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", cuentas))
-        ' A new sale refinances its second instalment.
+        Return CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", Guardar(venta)))
+    End Function
+
+    ''' <summary>A new sale that refinances the instalment of the invoice, paid cash; returns its id.</summary>
+    Private Shared Function Refinanciar(cli As Integer, nro As String, cuota As Integer) As Integer
         Dim frm = NuevaVenta({}, {}, cli)
         Using d As New Dialogos(frm)
             d.Responder(Of modTesoreria.DlgCuotasCliente)(Sub(c)
@@ -396,7 +403,7 @@ Public Class VentasTests
                                                              Dim col = g.Columns.OfType(Of DataGridViewCheckBoxColumn).First
                                                              For Each fila As DataGridViewRow In g.Rows
                                                                  Dim ld = CType(fila.DataBoundItem, libro_diario)
-                                                                 If ld.comprobante = nro AndAlso ld.cuota = 2 Then fila.Cells(col.Index).Value = True
+                                                                 If ld.comprobante = nro AndAlso ld.cuota = cuota Then fila.Cells(col.Index).Value = True
                                                              Next
                                                              Control(Of Button)(c, "btnAceptar").PerformClick()
                                                          End Sub)
@@ -408,7 +415,17 @@ Public Class VentasTests
             d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
             Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
         End Using
-        Dim id = Guardar(frm)
+        Return Guardar(frm)
+    End Function
+
+    <Fact>
+    Public Sub RefinanciarUnaCuotaHaceUnaNotaDeCreditoSoloPorLoRefinanciado()
+        Sesion.Abrir()
+        ' A customer of its own (other tests read the seeded ones' accounts) buys on account; a new
+        ' sale refinances its second instalment.
+        Dim cli = ClientePropio("Refinancia", 30111222)
+        Dim nro = VentaEnCuotas(cli, 0D)
+        Dim id = Refinanciar(cli, nro, 2)
         Assert.NotEqual(0, id)
         Assert.Equal("REFINANCIACION. Comprobante " & nro, Escalar("SELECT descripcion FROM factura_linea WHERE factura_id=@p0", id))
         ' The note credits the refinanced amount on the old invoice, and nothing else.
@@ -416,6 +433,23 @@ Public Class VentasTests
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM factura_linea WHERE factura_id=@p0", nc))
         Assert.Equal(-550D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=@p0", cli))
+    End Sub
+
+    <Fact>
+    Public Sub UnaNotaDeRefinanciacionConElNumeroDeLaFacturaNoAcreditaLaCuotaDosVeces()
+        Sesion.Abrir()
+        ' As the seeded sale: part cash, the rest on account.
+        Dim cli = ClientePropio("Renumera", 30444555)
+        Dim nro = VentaEnCuotas(cli, 500D)
+        ' The notes of its point of sale have come up to the number before the invoice's.
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO factura (tipo_factura, tipo, nro_factura, entidad_id, sucursal_id, pto_vta_id, anulado, conciliado) " &
+                                "SELECT 'NOTA DE CREDITO', tipo, @p1, entidad_id, sucursal_id, pto_vta_id, 0, conciliado FROM factura WHERE nro_factura=@p0 AND entidad_id=@p2",
+                                nro, nro.Substring(0, 5) & (CInt(nro.Substring(5)) - 1).ToString("00000000"), cli)
+        Assert.NotEqual(0, Refinanciar(cli, nro, 1))
+        Assert.Equal(nro, Escalar("SELECT MAX(nro_factura) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=@p0", cli))
+        ' The receipt credits the refinanced instalment once, which ends paid.
+        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo_linea l JOIN recibo r ON r.id=l.recibo_id WHERE r.cliente_id=@p0 AND l.comprobante=@p1", cli, nro))
+        Assert.Equal(0D, CDec(Escalar("SELECT SUM(debe-haber) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=11410004 AND comprobante=@p1 AND cuota=1", cli, nro)))
     End Sub
 End Class
 
