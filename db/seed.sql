@@ -439,7 +439,8 @@ INSERT INTO rol_permiso (rol_id, permiso_id) SELECT 1, id FROM permiso WHERE nom
 -- as they come): today the admin invoices the first customer a fridge from the sales floor and
 -- the freight, paid in cash and in three current-account instalments; 150 days ago the
 -- salesperson invoiced the second customer 24 glasses and their fitting on two instalments, both
--- overdue; three days ago the salesperson took the first customer's pre-sale of 12 glasses.
+-- overdue; three days ago the admin took the first customer's pre-sale of a cooktop from the
+-- deposit (reserved: moved to RESERVADOS until invoiced) and the freight.
 INSERT INTO proceso (nombre, comprobante, fechahora, fecha_operacion, observacion, sucursal_id, usuario_id) VALUES
  ('FACTURACION VENTA', 'Fc B 0001-00000001', NOW(), CURDATE(), '', 1, 1);
 SET @proc = LAST_INSERT_ID();
@@ -485,13 +486,21 @@ INSERT INTO libro_diario (proceso_id, cuenta_id, entidad_id, sucursal_id, moneda
  (@proc, 41100003, 1002, 1, 1, 0, 4132.23, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0),
  (@proc, 21310001, 1002, 1, 1, 0, 867.77, CURDATE() - INTERVAL 150 DAY, '0001-00000002', 1, 1, 1, 0, 0);
 INSERT INTO prefactura (nro_prefactura, tipo_factura, fecha, entidad_id, sucursal_id, usuario_id, usuario_registra_id, comunicacion_linea_id, factura_id, ticket_proforma, observaciones, baja, anulada, conciliado) VALUES
- ('0001-00000001', 'VENTA', CURDATE() - INTERVAL 3 DAY, 1001, 1, 1101, 1, 1, 0, '', '', 0, 0, 1);
+ ('2001-00000001', 'VENTA', CURDATE() - INTERVAL 3 DAY, 1001, 1, 1, 1, 1, 0, '', '', 0, 0, 1);
 SET @pre = LAST_INSERT_ID();
 INSERT INTO adicional (tabla, registro_id, nombre, valor) VALUES ('prefactura', @pre, 'fechahora', DATE_FORMAT(NOW() - INTERVAL 3 DAY, '%Y-%m-%d %H:%i:%s'));
+INSERT INTO producto_stk (producto_id, descripcion, marca_id, cod_bar, cod_bar_proveedor, detalles, stockminimo, garantia, rubro_id, proveedor_id, precio, costo, utilidad, vendido, cantidad, fecha_hora) VALUES
+ (3, 'ANAFE ELECTRICO 2 HORNALLAS', 3, '7790001000035', 'CX-2', '', 1, 6, 4, 1, 78512.40, 52000, 50.99, 0, 1, NOW() - INTERVAL 20 DAY);
+SET @stk = LAST_INSERT_ID();
+INSERT INTO movimiento_estado (nombre, efecto) VALUES ('PREFACTURA EGRESO', 'EGRESO'), ('PREFACTURA INGRESO', 'INGRESO');
+INSERT INTO movimiento (fechahora, movimiento_estado_id, estado, producto_stk_id, deposito_id, usuario_id, factura_id, prefactura_id, remito_id, orden_linea_id, propio) VALUES
+ (NOW() - INTERVAL 20 DAY, 1, 'INGRESO', @stk, 2, 1, 0, 0, 0, 0, 1),
+ (NOW() - INTERVAL 3 DAY, (SELECT id FROM movimiento_estado WHERE nombre = 'PREFACTURA EGRESO'), '', @stk, 2, 1, 0, @pre, 0, 0, 0),
+ (NOW() - INTERVAL 3 DAY + INTERVAL 1 SECOND, (SELECT id FROM movimiento_estado WHERE nombre = 'PREFACTURA INGRESO'), '', @stk, 3, 1, 0, @pre, 0, 0, 0);
 INSERT INTO prefactura_linea (prefactura_id, producto_id, producto_stk_id, servicio_id, orden_id, promocion_linea_id, deposito_id, orden_entrega_linea_id, cantidad, precio, bonificacion, iva, suntuario, cod_bar, descripcion) VALUES
- (@pre, 4, 0, 0, 0, 0, 1, 0, 12, 1800, 0, 21, 0, '7790001000042', 'VASO DE VIDRIO 300 CC'),
+ (@pre, 3, @stk, 0, 0, 0, 2, 0, 1, 95000, 0, 21, 0, '7790001000035', 'ANAFE ELECTRICO 2 HORNALLAS'),
  (@pre, 0, 0, 4, 0, 0, 0, 0, 1, 1500, 0, 21, 0, '', 'FLETE');
-INSERT INTO prefactura_pago (prefactura_id, forma_pago_id, importe, anulado) VALUES (@pre, 2, 23100, 0);
+INSERT INTO prefactura_pago (prefactura_id, forma_pago_id, importe, anulado) VALUES (@pre, 2, 96500, 0);
 INSERT INTO prepago_ctacte (pago_id, cuotas, interes, vencimiento) VALUES (LAST_INSERT_ID(), 1, 0, CURDATE() + INTERVAL 27 DAY);
 -- The payment forms offered on receipts (adicional comprobante RECIBO), as the notes have their own.
 INSERT INTO forma_pago (id, nombre, tipo, aplicable, moneda_id, cuenta_id, orden, operacion_conciliada) VALUES
