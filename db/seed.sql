@@ -23,6 +23,7 @@ INSERT INTO permiso (nombre, descripcion) VALUES
   ('ANULAR PREFACTURA', 'Anular una prefactura'),
   ('ANULAR_RECIBO', 'Anular un recibo'),
   ('ANULAR_REMITO', 'Anular un remito'),
+  ('AUTORIZAR PROMOCION', 'Aplicar una promoción que requiere autorización'),
   ('BLOQUEAR CLIENTE', 'Bloquear un cliente a partir de una fecha'),
   ('CAMBIAR ID PRODUCTO EN FACTURA', 'Cambiar las unidades de stock de una línea de factura'),
   ('CARGAR_CUENTA_BANCARIA', 'Cargar cuentas bancarias de un cliente'),
@@ -415,6 +416,8 @@ INSERT INTO promocion (id, descripcion, desde, hasta, empresa_id, cliente_catego
 INSERT INTO promocion_linea (promocion_id, producto_id, rubro_id, entidad_id, descripcion, tipo, descuento, tope, acumulativo, autorizar, orden) VALUES
  (1, 2, 0, 0, 'LAVARROPAS AUTOMATICO 8 KG', 'IMPORTE', 40000, 0, 0, 0, 1), (2, 0, 0, 0, 'Descuento por pago contado', 'PORCENTAJE', 5, 0, 0, 0, 1),
  (2, 0, 1, 0, 'Electrodomésticos 10 %', 'PORCENTAJE', 10, 0, 0, 1, 2);
+-- A sale's promotions may take up to 10 % off (the code's default, 5 %, would refuse the one above).
+INSERT INTO parametro (nombre, valor, descripcion, sucursal_id, acceso, categoria) VALUES ('MAXIMO PORCENTAJE PROMOCION', '10', 'Maximo Porcentaje de Promocion', 0, 0, '');
 INSERT INTO remito (id, num_remito, fechahora, entregado, anulado, usuario_id, observaciones, sucursal_origen_id, sucursal_destino_id, entidad_origen_id, entidad_destino_id, cliente_sucursal_id, factura_id, pto_vta_id) VALUES
  (1, '0001-00000101', NOW() - INTERVAL 2 DAY, '1900-01-01', 0, 1, 'Entrega a domicilio', 1, 0, 0, 1001, 0, 0, 0),
  (2, '0001-00000102', NOW() - INTERVAL 1 DAY, '1900-01-01', 0, 1, 'Envío a Sucursal Norte', 1, 2, 0, 0, 0, 0, 0);
