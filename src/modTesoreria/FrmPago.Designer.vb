@@ -21,6 +21,8 @@ Namespace Global.modTesoreria
             Me.txtImporte = New System.Windows.Forms.TextBox()
             Me.chkVuelto = New System.Windows.Forms.CheckBox()
             Me.gbxTarjeta = New System.Windows.Forms.GroupBox()
+            Me.lblTarjeta = New System.Windows.Forms.Label()
+            Me.cbxTarjeta = New System.Windows.Forms.ComboBox()
             Me.lblLote = New System.Windows.Forms.Label()
             Me.nudLote = New System.Windows.Forms.NumericUpDown()
             Me.lblCupon = New System.Windows.Forms.Label()
@@ -108,15 +110,31 @@ Namespace Global.modTesoreria
             With Me.gbxTarjeta
                 .Name = "gbxTarjeta"
                 .Location = New System.Drawing.Point(12, 72)
-                .Size = New System.Drawing.Size(350, 130)
+                .Size = New System.Drawing.Size(350, 156)
                 .Text = "Tarjeta"
                 .Visible = False
             End With
             Me.Controls.Add(Me.gbxTarjeta)
+            'lblTarjeta
+            With Me.lblTarjeta
+                .Name = "lblTarjeta"
+                .Location = New System.Drawing.Point(10, 22)
+                .AutoSize = True
+                .Text = "Tarjeta:"
+            End With
+            Me.gbxTarjeta.Controls.Add(Me.lblTarjeta)
+            'cbxTarjeta
+            With Me.cbxTarjeta
+                .Name = "cbxTarjeta"
+                .Location = New System.Drawing.Point(100, 19)
+                .Size = New System.Drawing.Size(230, 21)
+                .DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+            End With
+            Me.gbxTarjeta.Controls.Add(Me.cbxTarjeta)
             'lblLote
             With Me.lblLote
                 .Name = "lblLote"
-                .Location = New System.Drawing.Point(10, 22)
+                .Location = New System.Drawing.Point(10, 48)
                 .AutoSize = True
                 .Text = "Lote:"
             End With
@@ -124,7 +142,7 @@ Namespace Global.modTesoreria
             'nudLote
             With Me.nudLote
                 .Name = "nudLote"
-                .Location = New System.Drawing.Point(100, 20)
+                .Location = New System.Drawing.Point(100, 46)
                 .Size = New System.Drawing.Size(80, 20)
                 .Maximum = 999999
             End With
@@ -132,7 +150,7 @@ Namespace Global.modTesoreria
             'lblCupon
             With Me.lblCupon
                 .Name = "lblCupon"
-                .Location = New System.Drawing.Point(10, 48)
+                .Location = New System.Drawing.Point(10, 74)
                 .AutoSize = True
                 .Text = "Cupón:"
             End With
@@ -140,14 +158,14 @@ Namespace Global.modTesoreria
             'txtCupon
             With Me.txtCupon
                 .Name = "txtCupon"
-                .Location = New System.Drawing.Point(100, 45)
+                .Location = New System.Drawing.Point(100, 71)
                 .Size = New System.Drawing.Size(100, 20)
             End With
             Me.gbxTarjeta.Controls.Add(Me.txtCupon)
             'lblCuotasTarjeta
             With Me.lblCuotasTarjeta
                 .Name = "lblCuotasTarjeta"
-                .Location = New System.Drawing.Point(10, 74)
+                .Location = New System.Drawing.Point(10, 100)
                 .AutoSize = True
                 .Text = "Cuotas:"
             End With
@@ -155,7 +173,7 @@ Namespace Global.modTesoreria
             'nudCuotasTarjeta
             With Me.nudCuotasTarjeta
                 .Name = "nudCuotasTarjeta"
-                .Location = New System.Drawing.Point(100, 72)
+                .Location = New System.Drawing.Point(100, 98)
                 .Size = New System.Drawing.Size(60, 20)
                 .Minimum = 1
                 .Maximum = 60
@@ -165,7 +183,7 @@ Namespace Global.modTesoreria
             'lblFechaCupon
             With Me.lblFechaCupon
                 .Name = "lblFechaCupon"
-                .Location = New System.Drawing.Point(10, 100)
+                .Location = New System.Drawing.Point(10, 126)
                 .AutoSize = True
                 .Text = "Fecha:"
             End With
@@ -173,7 +191,7 @@ Namespace Global.modTesoreria
             'dtpFechaCupon
             With Me.dtpFechaCupon
                 .Name = "dtpFechaCupon"
-                .Location = New System.Drawing.Point(100, 97)
+                .Location = New System.Drawing.Point(100, 123)
                 .Size = New System.Drawing.Size(110, 20)
                 .Format = System.Windows.Forms.DateTimePickerFormat.Short
             End With
@@ -408,7 +426,7 @@ Namespace Global.modTesoreria
             'btnAceptar
             With Me.btnAceptar
                 .Name = "btnAceptar"
-                .Location = New System.Drawing.Point(206, 212)
+                .Location = New System.Drawing.Point(206, 238)
                 .Size = New System.Drawing.Size(75, 23)
                 .Text = "Aceptar"
                 .TabIndex = 10
@@ -417,7 +435,7 @@ Namespace Global.modTesoreria
             'btnCancelar
             With Me.btnCancelar
                 .Name = "btnCancelar"
-                .Location = New System.Drawing.Point(287, 212)
+                .Location = New System.Drawing.Point(287, 238)
                 .Size = New System.Drawing.Size(75, 23)
                 .Text = "Cancelar"
                 .TabIndex = 11
@@ -425,7 +443,7 @@ Namespace Global.modTesoreria
             Me.Controls.Add(Me.btnCancelar)
             Me.AcceptButton = Me.btnAceptar
             Me.CancelButton = Me.btnCancelar
-            Me.ClientSize = New System.Drawing.Size(374, 247)
+            Me.ClientSize = New System.Drawing.Size(374, 273)
             Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
             Me.MaximizeBox = False
             Me.MinimizeBox = False
@@ -442,6 +460,8 @@ Namespace Global.modTesoreria
         Friend WithEvents txtImporte As System.Windows.Forms.TextBox
         Friend WithEvents chkVuelto As System.Windows.Forms.CheckBox
         Friend WithEvents gbxTarjeta As System.Windows.Forms.GroupBox
+        Friend WithEvents lblTarjeta As System.Windows.Forms.Label
+        Friend WithEvents cbxTarjeta As System.Windows.Forms.ComboBox
         Friend WithEvents lblLote As System.Windows.Forms.Label
         Friend WithEvents nudLote As System.Windows.Forms.NumericUpDown
         Friend WithEvents lblCupon As System.Windows.Forms.Label

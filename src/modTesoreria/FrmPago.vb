@@ -2,7 +2,7 @@ Namespace Global.modTesoreria
     ''' <summary>
     ''' Payment entry. It edits a payment (pago): its payment form (among those that apply to
     ''' ComprobanteFormaPago and, when Conciliado is given, to conciliated or test operations),
-    ''' its amount and the data its kind needs: card coupon (lot, coupon, instalments, date),
+    ''' its amount and the data its kind needs: card coupon (card, lot, coupon, instalments, date),
     ''' current account (instalments, first due date, interest, card number), cheque, withholding,
     ''' or the banknotes of foreign cash. Aceptar checks the data and hands the payment back in
     ''' Tag with DialogResult OK. Shapes: a new or prepared payment of a voucher; an existing
@@ -94,6 +94,13 @@ Namespace Global.modTesoreria
             txtImporte.Enabled = PermitirCambiarImporte AndAlso Not SoloLectura
 
             ' Card
+            With cbxTarjeta
+                .DisplayMember = "nombre"
+                .ValueMember = "id"
+                .DataSource = EntidadBase.ListaSQL(Of tarjeta_cobro)(Nothing, "SELECT * FROM tarjeta_cobro ORDER BY nombre")
+                .SelectedIndex = -1
+                If Pago.PagoTarjeta.tarjeta_cobro_id <> 0 Then .SelectedValue = Pago.PagoTarjeta.tarjeta_cobro_id
+            End With
             nudLote.Value = Math.Max(0, Math.Min(nudLote.Maximum, Pago.PagoTarjeta.lote))
             txtCupon.Text = If(Pago.PagoTarjeta.cupon = 0, "", CStr(Pago.PagoTarjeta.cupon))
             nudCuotasTarjeta.Value = Math.Max(1, Math.Min(nudCuotasTarjeta.Maximum, If(Pago.PagoTarjeta.cuotas = 0, Cuotas, Pago.PagoTarjeta.cuotas)))
@@ -161,6 +168,7 @@ Namespace Global.modTesoreria
             If Not ValidarDatos Then Return ""
             Dim tipo = TipoSeleccionado()
             If tipo.Contains("tarjeta") Then
+                If cbxTarjeta.SelectedValue Is Nothing Then Return "Seleccione la tarjeta."
                 If nudLote.Value = 0 Then Return "Ingrese el número de lote."
                 Dim cupon As Integer
                 If Not Integer.TryParse(txtCupon.Text, cupon) OrElse cupon = 0 Then Return "Ingrese el número de cupón."
@@ -199,12 +207,13 @@ Namespace Global.modTesoreria
             If Pago.fechahora = Date.MinValue Then Pago.fechahora = ClsMain.FechaHora
             If tipo.Contains("tarjeta") Then
                 With Pago.PagoTarjeta
+                    .tarjeta_cobro_id = CInt(cbxTarjeta.SelectedValue)
                     .lote = CInt(nudLote.Value)
                     .cupon = CInt(Val(txtCupon.Text))
                     .cuotas = CInt(nudCuotasTarjeta.Value)
                     .fecha = dtpFechaCupon.Value.Date
                     If .lote_id = 0 Then
-                        .Lote_ = New lote With {.nro_lote = CInt(nudLote.Value), .fecha = dtpFechaCupon.Value.Date, .tarjeta_cobro_id = .tarjeta_cobro_id,
+                        .Lote_ = New lote With {.nro_lote = CInt(nudLote.Value), .fecha = dtpFechaCupon.Value.Date, .tarjeta_cobro_id = Pago.PagoTarjeta.tarjeta_cobro_id,
                                                 .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id}
                     End If
                 End With

@@ -123,10 +123,11 @@ Friend Module Pantalla
         Return DirectCast(frm.Controls.Find(nombre, True).First, T)
     End Function
 
-    ''' <summary>Fills FrmPago's amount (and card data) and accepts.</summary>
-    Sub AceptarPago(frm As modTesoreria.FrmPago, forma_pago_id As Integer, importe As Decimal)
+    ''' <summary>Fills FrmPago's amount (and card data: POSNET VISA unless another card is given) and accepts.</summary>
+    Sub AceptarPago(frm As modTesoreria.FrmPago, forma_pago_id As Integer, importe As Decimal, Optional tarjeta_cobro_id As Integer = 1)
         Control(Of ComboBox)(frm, "cbxFormaPago").SelectedValue = forma_pago_id
         Control(Of TextBox)(frm, "txtImporte").Text = importe.ToString("0.00", Globalization.CultureInfo.CurrentCulture)
+        Control(Of ComboBox)(frm, "cbxTarjeta").SelectedValue = tarjeta_cobro_id
         Control(Of NumericUpDown)(frm, "nudLote").Value = 31
         Control(Of TextBox)(frm, "txtCupon").Text = "4711"
         Control(Of Button)(frm, "btnAceptar").PerformClick()

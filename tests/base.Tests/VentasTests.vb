@@ -76,10 +76,10 @@ Public Class VentasTests
         ' Each unit leaves its deposit sold.
         Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM movimiento m JOIN movimiento_estado e ON e.id=m.movimiento_estado_id WHERE m.factura_id=@p0 AND e.nombre='VENTA' AND m.deposito_id=2", id))
         Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM producto_stk WHERE id IN (5,8) AND vendido=1"))
-        ' The two payments, the card one with its coupon and lot.
+        ' The two payments, the card one with its coupon and lot, both of the card chosen (POSNET VISA).
         Assert.Equal(300000D, CDec(Escalar("SELECT importe FROM pago WHERE factura_id=@p0 AND forma_pago_id=1", id)))
         Assert.Equal(tot - 300000D, CDec(Escalar("SELECT importe FROM pago WHERE factura_id=@p0 AND forma_pago_id=3", id)))
-        Assert.Equal(31L, CLng(Escalar("SELECT l.nro_lote FROM pago p JOIN pago_tarjeta t ON t.pago_id=p.id JOIN lote l ON l.id=t.lote_id WHERE p.factura_id=@p0 AND t.cupon=4711", id)))
+        Assert.Equal(31L, CLng(Escalar("SELECT l.nro_lote FROM pago p JOIN pago_tarjeta t ON t.pago_id=p.id JOIN lote l ON l.id=t.lote_id WHERE p.factura_id=@p0 AND t.cupon=4711 AND t.tarjeta_cobro_id=1 AND l.tarjeta_cobro_id=1", id)))
         ' The entry: payments on the debit side, sales and VAT on the credit side, balanced.
         Dim proceso = Escalar("SELECT proceso_id FROM factura WHERE id=@p0", id)
         Assert.Equal(tot, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0", proceso)))
