@@ -50,10 +50,11 @@ Namespace Global.modTesoreria
             End Set
         End Property
 
-        ''' <summary>The current accounts: the accounts under MADRE_CTAS_CTES.</summary>
+        ''' <summary>The current accounts: the accounts under MADRE_CTAS_CTES, in the order of ORDEN_PRIORIDAD_COBRO (the others last).</summary>
         Public Shared Function CuentasCorrientes() As List(Of Integer)
             Dim madre = CInt(parametro.GetValor("MADRE_CTAS_CTES", "11410000", "Cuenta madre de las cuentas corrientes"))
-            Return EntidadBase.LeerSQL(Nothing, "SELECT id FROM cuenta WHERE madre_id=@p0", madre).Select(Function(f) CInt(f("id"))).ToList
+            Dim orden = parametro.GetValor("ORDEN_PRIORIDAD_COBRO", "11410004,11410002,11410005,11410003,11410001", "Se espesifica el orden al momento del cobro de la cuenta corriente")
+            Return EntidadBase.LeerSQL(Nothing, "SELECT id FROM cuenta WHERE madre_id=@p0 ORDER BY FIND_IN_SET(id, @p1)=0, FIND_IN_SET(id, @p1), id", madre, orden).Select(Function(f) CInt(f("id"))).ToList
         End Function
 
         ''' <summary>The entity id of a customer.</summary>

@@ -223,6 +223,36 @@ Public Class GestionTests
     End Sub
 
     <Fact>
+    Public Sub UnReciboQueSuperaLaCuotaDebitaLaCuentaDeSuTarjetaYAcreditaElExcedenteALaCuentaCorrienteDeClientes()
+        Dim s = Sesion.Abrir()
+        ' The hub's new receipt: the second customer's first instalment (24100) paid with 30000 by NARANJA card.
+        Dim frm As New FrmCobranzas(Cliente(1002), True, s)
+        frm.Show()
+        Application.DoEvents()
+        Dim fila = Campo(Of DataGridView)(frm, "dgvCuotas").Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, libro_diario).cuota = 1)
+        fila.Cells(Campo(Of DataGridViewColumn)(frm, "colSeleccion").Index).Value = True
+        Try
+            Using d As New Dialogos(frm)
+                d.Responder(Of FrmPago)(Sub(p) AceptarPago(p, 61, 30000D, 3))
+                Llamar(frm, "btnAgregarPago_Click", Nothing, EventArgs.Empty)
+                Llamar(frm, "btnConfirmar_Click", Nothing, EventArgs.Empty)
+            End Using
+            Dim rec = CType(frm.Tag, recibo)
+            Assert.Equal(30000D, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11210029", rec.proceso_id)))
+            Assert.Equal(5900D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11410004 AND comprobante=@p1", rec.proceso_id, rec.nro_recibo)))
+        Finally
+            ' The receipt goes, so the seeded instalments stay open for the other tests.
+            If frm.Tag IsNot Nothing Then
+                s.IniciarTrn()
+                Dim cob As New ClsCobranzas(s) With {.Recibo = CType(frm.Tag, recibo)}
+                cob.EliminarRecibo()
+                s.getTrn.Commit()
+            End If
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnaNotaDeCreditoPorConceptoTomaElTipoDelClienteYElNumeroSiguienteDeLasNotas()
         Dim s = Sesion.Abrir()
         s.IniciarTrn()
