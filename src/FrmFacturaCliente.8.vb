@@ -49,8 +49,8 @@ Partial Public Class FrmFacturaCliente
             Cls.FacturaLinea = Nothing
             With Cls.FacturaLinea
                 ' The rounding amount goes into bonificacion on a single unit in currency 1, not
-                ' into the price.
-                .bonificacion = CDec(.bonificacion + frm.Tag)
+                ' into the price; bonificacion is subtracted, so the amount goes in with its sign turned.
+                .bonificacion = CDec(.bonificacion - frm.Tag)
                 .servicio_id = servicio_id
                 .cantidad = 1
                 .moneda_id = 1
