@@ -822,7 +822,7 @@ Namespace Global.modVentas
         ''' <summary>
         ''' Issues Factura as a credit or debit note by concept (its tipo_factura) in the open
         ''' transaction: its process, the note with the next number when the one it has is taken,
-        ''' its lines (each linked by cred_deb to the first line of the invoice it is made for,
+        ''' a line on the communication prepared for it (when one is), its lines (each linked by cred_deb to the first line of the invoice it is made for,
         ''' when there is one), its payments, taxes and entry; logged.
         ''' </summary>
         Public Sub PersistirNotaCD()
@@ -833,6 +833,22 @@ Namespace Global.modVentas
                 .proceso_id = prc.id
                 If .nro_factura = "" OrElse .nroRepetido Then
                     .nro_factura = modFunciones.FuncUtiles.CerosAIzq(.Pto_vta.nro, 4) & "-" & modFunciones.FuncUtiles.CerosAIzq(.ReturnLastNro(.sucursal_id, .tipo, .conciliado, .pto_vta_id), 8)
+                End If
+                ' The communication prepared for the note (new "N", or the one given "U") takes a line for it.
+                If .Comunicacion_linea.Comunicacion.EstadoFila <> "" Then
+                    With .Comunicacion_linea
+                        If .Comunicacion.EstadoFila = "N" Then
+                            .Comunicacion.id = 0
+                            .Comunicacion.entidad_id = Factura.entidad_id
+                            .Comunicacion.comunicacion_cat_id = comunicacion_cat.getComunicacionCatId("VENTA", "CLIENTE")
+                            .Comunicacion.comunicacion_estado_id = ClsEnumerados.Instancia.lst_ComunicacionEstado.Find(Function(x) x.nombre.ToUpper = "INICIADA").id
+                        End If
+                        .id = 0
+                        .observaciones = Factura.v_PrefijoTipoNro
+                        Dim com As New modComunicacion.ClsComunicacion With {.Comunicacion = Factura.Comunicacion_linea.Comunicacion, .Comunicacion_linea = Factura.Comunicacion_linea}
+                        com.PersistirComunicacion()
+                    End With
+                    .comunicacion_linea_id = .Comunicacion_linea.id
                 End If
                 .id = 0
                 .Insert(getConn, gettrn)

@@ -253,6 +253,32 @@ Public Class GestionTests
     End Sub
 
     <Fact>
+    Public Sub UnaNotaLibreDelHubGuardaSuComunicacion()
+        Dim s = Sesion.Abrir()
+        s.IniciarTrn()
+        Try
+            Dim antes = CLng(Escalar("SELECT COUNT(*) FROM comunicacion"))
+            ' As the hub's free debit note opens it, saved as its Guardar does past the confirmation.
+            Using f As New FrmNotaCDBelvitix("DEBITO", Cliente(1002).Entidad, True, Nothing)
+                f.Show()
+                Application.DoEvents()
+                Dim cls = Campo(Of modVentas.ClsFacturaVta)(f, "Cls")
+                Dim serv As New servicio
+                Assert.True(serv.FillBy(4))
+                cls.Factura.lst_FacturaLinea.Add(New factura_linea With {.EstadoFila = "N", .Servicio = serv, .servicio_id = 4, .descripcion = serv.descripcion,
+                                                                        .cantidad = 1, .moneda_id = 1, .precio = 1500D, .iva = serv.iva, .Factura = cls.Factura})
+                Llamar(f, "ActualizarTotales")
+                cls.Factura.fecha = ClsMain.FechaHoy : cls.Factura.tipo = Campo(Of ComboBox)(f, "cbxTipo").Text
+                cls.PersistirNotaCD()
+                Assert.Equal(antes + 1, CLng(Escalar("SELECT COUNT(*) FROM comunicacion")))
+                Assert.Equal(1002L, CLng(Escalar("SELECT c.entidad_id FROM factura f JOIN comunicacion_linea l ON l.id=f.comunicacion_linea_id JOIN comunicacion c ON c.id=l.comunicacion_id WHERE f.id=@p0", cls.Factura.id)))
+            End Using
+        Finally
+            s.getTrn.Rollback()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnaNotaDeCreditoPorConceptoTomaElTipoDelClienteYElNumeroSiguienteDeLasNotas()
         Dim s = Sesion.Abrir()
         s.IniciarTrn()
