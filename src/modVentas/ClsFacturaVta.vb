@@ -822,8 +822,9 @@ Namespace Global.modVentas
         ''' <summary>
         ''' Issues Factura as a credit or debit note by concept (its tipo_factura) in the open
         ''' transaction: its process, the note with the next number when the one it has is taken,
-        ''' a line on the communication prepared for it (when one is), its lines (each linked by cred_deb to the first line of the invoice it is made for,
-        ''' when there is one), its payments, taxes and entry; logged.
+        ''' a line for it on the communication prepared for it (when one is), its lines (each
+        ''' linked by cred_deb to the first line of the invoice it is made for, when there is one),
+        ''' its payments, taxes and entry; logged.
         ''' </summary>
         Public Sub PersistirNotaCD()
             With Factura
@@ -835,20 +836,20 @@ Namespace Global.modVentas
                     .nro_factura = modFunciones.FuncUtiles.CerosAIzq(.Pto_vta.nro, 4) & "-" & modFunciones.FuncUtiles.CerosAIzq(.ReturnLastNro(.sucursal_id, .tipo, .conciliado, .pto_vta_id), 8)
                 End If
                 ' The communication prepared for the note (new "N", or the one given "U") takes a line for it.
-                If .Comunicacion_linea.Comunicacion.EstadoFila <> "" Then
-                    With .Comunicacion_linea
-                        If .Comunicacion.EstadoFila = "N" Then
-                            .Comunicacion.id = 0
-                            .Comunicacion.entidad_id = Factura.entidad_id
-                            .Comunicacion.comunicacion_cat_id = comunicacion_cat.getComunicacionCatId("VENTA", "CLIENTE")
-                            .Comunicacion.comunicacion_estado_id = ClsEnumerados.Instancia.lst_ComunicacionEstado.Find(Function(x) x.nombre.ToUpper = "INICIADA").id
-                        End If
-                        .id = 0
-                        .observaciones = Factura.v_PrefijoTipoNro
-                        Dim com As New modComunicacion.ClsComunicacion With {.Comunicacion = Factura.Comunicacion_linea.Comunicacion, .Comunicacion_linea = Factura.Comunicacion_linea}
-                        com.PersistirComunicacion()
-                    End With
-                    .comunicacion_linea_id = .Comunicacion_linea.id
+                Dim linea = .Comunicacion_linea
+                Dim com = linea.Comunicacion
+                If com.EstadoFila <> "" Then
+                    If com.EstadoFila = "N" Then
+                        com.id = 0
+                        com.entidad_id = .entidad_id
+                        com.comunicacion_cat_id = comunicacion_cat.getComunicacionCatId("VENTA", "CLIENTE")
+                        com.comunicacion_estado_id = ClsEnumerados.Instancia.lst_ComunicacionEstado.Find(Function(x) x.nombre.ToUpper = "INICIADA").id
+                    End If
+                    linea.id = 0
+                    linea.observaciones = .v_PrefijoTipoNro
+                    Dim clsCom As New modComunicacion.ClsComunicacion With {.Comunicacion = com, .Comunicacion_linea = linea}
+                    clsCom.PersistirComunicacion()
+                    .comunicacion_linea_id = linea.id
                 End If
                 .id = 0
                 .Insert(getConn, gettrn)

@@ -6,8 +6,9 @@ Imports modVentas
 
 ''' <summary>
 ''' The customer hub (FrmGestionCliente): voiding and deleting an invoice, the account statement,
-''' a receipt for an open instalment and a credit note by concept. Each test works inside the
-''' session's transaction and rolls it back, so the seeded sales stay as they are: the first
+''' receipts for an open instalment, credit notes by concept and a free note. Each test works inside
+''' the session's transaction and rolls it back (the receipt screen, which commits, deletes its
+''' receipt afterwards), so the seeded sales stay as they are: the first
 ''' customer's invoice 0001-00000001 of today (cash and three instalments of 200000), the second
 ''' customer's 0001-00000002 of 150 days ago (two overdue instalments of 24100).
 ''' </summary>
