@@ -6,8 +6,9 @@ Imports modVentas
 
 ''' <summary>
 ''' The customer hub (FrmGestionCliente): voiding and deleting an invoice, the account statement,
-''' a receipt for an open instalment and a credit note by concept. Each test works inside the
-''' session's transaction and rolls it back, so the seeded sales stay as they are: the first
+''' receipts for an open instalment, credit notes by concept and a free note. Each test works inside
+''' the session's transaction and rolls it back (the receipt screen, which commits, deletes its
+''' receipt afterwards), so the seeded sales stay as they are: the first
 ''' customer's invoice 0001-00000001 of today (cash and three instalments of 200000), the second
 ''' customer's 0001-00000002 of 150 days ago (two overdue instalments of 24100).
 ''' </summary>
@@ -235,6 +236,62 @@ Public Class GestionTests
             Assert.Equal(saldo, cli.Saldo(Date.MaxValue, True))
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM libro_diario l JOIN proceso p ON p.id=l.proceso_id WHERE p.comprobante=@p0 AND p.nombre LIKE '%RECIBO%'", cob.Recibo.nro_recibo)))
             Assert.Equal(0L, CLng(Escalar("SELECT COUNT(*) FROM recibo WHERE id=@p0", cob.Recibo.id)))
+        Finally
+            s.getTrn.Rollback()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnReciboQueSuperaLaCuotaDebitaLaCuentaDeSuTarjetaYAcreditaElExcedenteALaCuentaCorrienteDeClientes()
+        Dim s = Sesion.Abrir()
+        ' The hub's new receipt: the second customer's first instalment (24100) paid with 30000 by NARANJA card.
+        Dim frm As New FrmCobranzas(Cliente(1002), True, s)
+        frm.Show()
+        Application.DoEvents()
+        Dim fila = Campo(Of DataGridView)(frm, "dgvCuotas").Rows.Cast(Of DataGridViewRow).First(Function(r) CType(r.DataBoundItem, libro_diario).cuota = 1)
+        fila.Cells(Campo(Of DataGridViewColumn)(frm, "colSeleccion").Index).Value = True
+        Try
+            Using d As New Dialogos(frm)
+                d.Responder(Of FrmPago)(Sub(p) AceptarPago(p, 61, 30000D, 3))
+                Llamar(frm, "btnAgregarPago_Click", Nothing, EventArgs.Empty)
+                Llamar(frm, "btnConfirmar_Click", Nothing, EventArgs.Empty)
+            End Using
+            Dim rec = CType(frm.Tag, recibo)
+            Assert.Equal(30000D, CDec(Escalar("SELECT SUM(debe) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11210029", rec.proceso_id)))
+            Assert.Equal(5900D, CDec(Escalar("SELECT SUM(haber) FROM libro_diario WHERE proceso_id=@p0 AND cuenta_id=11410004 AND comprobante=@p1", rec.proceso_id, rec.nro_recibo)))
+        Finally
+            ' The receipt goes, so the seeded instalments stay open for the other tests.
+            If frm.Tag IsNot Nothing Then
+                s.IniciarTrn()
+                Dim cob As New ClsCobranzas(s) With {.Recibo = CType(frm.Tag, recibo)}
+                cob.EliminarRecibo()
+                s.getTrn.Commit()
+            End If
+            frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UnaNotaLibreDelHubGuardaSuComunicacion()
+        Dim s = Sesion.Abrir()
+        s.IniciarTrn()
+        Try
+            Dim antes = CLng(Escalar("SELECT COUNT(*) FROM comunicacion"))
+            ' As the hub's free debit note opens it, saved as its Guardar does past the confirmation.
+            Using f As New FrmNotaCDBelvitix("DEBITO", Cliente(1002).Entidad, True, Nothing)
+                f.Show()
+                Application.DoEvents()
+                Dim cls = Campo(Of modVentas.ClsFacturaVta)(f, "Cls")
+                Dim serv As New servicio
+                Assert.True(serv.FillBy(4))
+                cls.Factura.lst_FacturaLinea.Add(New factura_linea With {.EstadoFila = "N", .Servicio = serv, .servicio_id = 4, .descripcion = serv.descripcion,
+                                                                        .cantidad = 1, .moneda_id = 1, .precio = 1500D, .iva = serv.iva, .Factura = cls.Factura})
+                Llamar(f, "ActualizarTotales")
+                cls.Factura.fecha = ClsMain.FechaHoy : cls.Factura.tipo = Campo(Of ComboBox)(f, "cbxTipo").Text
+                cls.PersistirNotaCD()
+                Assert.Equal(antes + 1, CLng(Escalar("SELECT COUNT(*) FROM comunicacion")))
+                Assert.Equal(1002L, CLng(Escalar("SELECT c.entidad_id FROM factura f JOIN comunicacion_linea l ON l.id=f.comunicacion_linea_id JOIN comunicacion c ON c.id=l.comunicacion_id WHERE f.id=@p0", cls.Factura.id)))
+            End Using
         Finally
             s.getTrn.Rollback()
         End Try
