@@ -94,6 +94,8 @@ Partial Public Class FrmAsociado
             ' The phone stays in lst_Telefono, marked Eliminado, and is only hidden from the grid.
             Dim tel As telefono = bgsTelefono(bgsTelefono.Position)
             tel.EstadoFila = EstadoFila.Eliminado
+            ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsTelefono.Position = 0
             bgsTelefono.DataSource = CType(Cls.Cliente, entidad).lst_Telefono.Where(Function(t) t.EstadoFila <> "D").ToList
             bgsTelefono.ResetBindings(False)
             tel = Nothing

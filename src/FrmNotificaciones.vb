@@ -30,6 +30,7 @@ Public Class FrmNotificaciones
     End Sub
 
     Private Sub dgvNotificaciones_SelectionChanged(sender As Object, e As EventArgs) Handles dgvNotificaciones.SelectionChanged
+        If Disposing OrElse IsDisposed Then Exit Sub ' Mono clears the grid's selection while disposing the form
         If Not dgvNotificaciones.CurrentRow Is Nothing Then
             Cls.Notificacion = CType(dgvNotificaciones.CurrentRow.DataBoundItem, notificacion)
             Cls.ArmarArbolRoles(trvRolesAsignados, True)

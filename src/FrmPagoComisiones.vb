@@ -153,6 +153,8 @@ Public Class FrmPagoComisiones
         ' The snapshot holds the same line objects, so removing the current item also removes it
         ' from the invoice.
         Cls.Factura.lst_FacturaLinea.Remove(bgsGasto(bgsGasto.Position))
+        ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsGasto.Position = 0
         bgsGasto.DataSource = Cls.Factura.lst_FacturaLinea.Where(Function(fl) fl.gasto_tipo_id > 0).ToList
         bgsGasto.ResetBindings(False)
         CalcularTotales()

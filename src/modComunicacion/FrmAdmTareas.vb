@@ -32,6 +32,8 @@ Namespace Global.modComunicacion
 
         Public Sub Filtrar()
             Dim palabras = txtBuscar.Text.ToUpper.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
+            ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsTareas.Position = 0
             bgsTareas.DataSource = ClsTareas.lst_Tarea.Where(Function(t)
                                                                  Dim texto = (t.descripcion & " " & t.telefono_contacto & " " & t.vEntidadAyN & " " & t.vUsuarioFechaRegistra).ToUpper
                                                                  Return palabras.All(Function(p) texto.Contains(p))

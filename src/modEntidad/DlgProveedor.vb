@@ -25,6 +25,8 @@ Namespace Global.modEntidad
 
         Public Overridable Sub tsbBuscar_Click(sender As Object, e As EventArgs)
             Cls.BuscarProveedores(txtFiltro.Text.Trim, txtLegajo.Text.Trim)
+            ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsProveedor.Position = 0
             bgsProveedor.DataSource = Cls.lstProveedor
             If bgsProveedor.List.Count > 0 Then
                 bgsProveedor.ResetBindings(False)
