@@ -15,6 +15,8 @@ Public Class DlgVendedor
         ' Overwrites the shared list, so anything reading Cls.lstProveedor afterwards sees only
         ' suppliers that are users.
         Cls.lstProveedor = Cls.lstProveedor.Where(Function(p) p.v_EsUsuario).ToList
+        ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsProveedor.Position = 0
         bgsProveedor.DataSource = New SortList(Of proveedor)(Cls.lstProveedor)
         If bgsProveedor.List.Count > 0 Then
             bgsProveedor.ResetBindings(False)

@@ -122,6 +122,8 @@ tareaId = ClsEnumerados.Instancia.lst_TareaCategoria.Find(Function(x) x.descripc
     End Sub
 
     Public Sub Filtrar()
+        ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then bgstarea.Position = 0
         bgstarea.DataSource = New SortList(Of tarea)(
         (From t As tarea In Cls.lst_Tarea
          Where (t.Comunicacion_linea.sucursal_id = _idSucursal Or _idSucursal = 0) _

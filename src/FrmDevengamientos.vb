@@ -33,6 +33,8 @@ Public Class FrmDevengamientos
             ' haber are summed, and name and document come from the group's first line. Two lines
             ' of 100 and 50 for the same key show as one row of 150. The projected property names
             ' must match the grid columns' DataPropertyName.
+            ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then BsProceso.Position = 0
             BsProceso.DataSource = Cls.lstLibroDiario.GroupBy(Function(l) New with {Key l.entidad_id,Key l.comprobante,Key l.cuota}, Function(a,b) new with {.entidad_id = a.entidad_id, .comprobante = a.comprobante,.cuota = a.cuota,Key .Group = b,.debe = b.Sum(function(l) l.debe),.haber = b.Sum(function(l) l.haber)}).Select(Function(a) New with{.comprobante = a.comprobante,.cuota = a.cuota, .debe = a.debe,.haber = a.haber,.entidad_id = a.entidad_id, .vEntidadAyN = a.Group.First().vEntidadAyN, .vDocumento = a.Group.First().vDocumento}).ToList
             dgvProceso.DataSource = BsProceso
             BsProceso.ResetBindings(False)
