@@ -111,6 +111,8 @@ Partial Public Class FrmGestionCliente
     End Sub
     Private Sub BuscarComunicaciones()
         ClsCom.CargarComunicacionesCliente(dtpComDesde.Value, dtpComHasta.Value, "", 0)
+        ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsComunicacion.Position = 0
         bgsComunicacion.DataSource = ClsCom.lstComunicacion
         dgvComunicacion.DataSource = bgsComunicacion
         ' ResetBindings(False) makes the grid reread the list values after the data source is

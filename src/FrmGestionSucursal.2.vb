@@ -143,6 +143,8 @@ Partial Public Class FrmGestionSucursal
         ' Contains compares categories with Equals, so matching depends on cliente_categoria
         ' equality. The filtered list replaces Cls.lstFactura.
         Cls.lstFactura = Cls.lstFactura.FindAll(Function(i) cliCat.Contains(i.Cliente.cliente_categoria))
+        ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsFactura.Position = 0
         bgsFactura.DataSource = New SortList(Of modEntities.factura)(Cls.lstFactura)
         ' False keeps the column metadata and only refreshes the list.
         bgsFactura.ResetBindings(False)
