@@ -201,6 +201,8 @@ Public Class FrmPagoComisiones
             ' Both lists are read here, so CargarListasPagoComision must leave neither one
             ' Nothing.
             If Cls.LstComboPagoComision.Count > 0 Or Cls.LstFormaPagoComision.Count > 0 Then
+                ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+                If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsCombo.Position = 0 : bgsFormaPago.Position = 0
                 bgsCombo.DataSource = Cls.LstComboPagoComision
                 bgsFormaPago.DataSource = Cls.LstFormaPagoComision
 
