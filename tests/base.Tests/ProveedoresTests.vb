@@ -75,6 +75,23 @@ Public Class ProveedoresTests
     End Sub
 
     <Fact>
+    Public Sub UnaBusquedaMasCortaConLaUltimaFilaElegidaMuestraSuLista()
+        Sesion.Abrir()
+        Using d As New DlgProveedor
+            d.Show()
+            Application.DoEvents()
+            d.tsbBuscar_Click(Nothing, EventArgs.Empty)
+            Dim grilla = Campo(Of DataGridView)(d, "dgvProveedores")
+            Assert.True(grilla.Rows.Count > 1)
+            grilla.CurrentCell = grilla.Rows(grilla.Rows.Count - 1).Cells(0)
+            Campo(Of TextBox)(d, "txtFiltro").Text = "Litoral"
+            d.tsbBuscar_Click(Nothing, EventArgs.Empty)
+            Assert.Equal(1, grilla.Rows.Count)
+            Assert.Equal(1003, DirectCast(grilla.CurrentRow.DataBoundItem, proveedor).entidad_id)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LasComisionesDeLaSemanaTomanLaTasaDeCadaFormaDePagoYBajoElCorteLaDeRespaldo()
         Sesion.Abrir()
         Dim vendedor As New entidad

@@ -149,6 +149,20 @@ Public Class TareasTests
     End Sub
 
     <Fact>
+    Public Sub NotificacionesCierraConUnAvisoElegido()
+        Sesion.Abrir()
+        Dim aviso As New notificacion With {.mensaje = "Aviso elegido"}
+        aviso.Insert(Nothing, Nothing)
+        Dim f As New FrmNotificaciones
+        f.Show()
+        Application.DoEvents()
+        Dim grilla = Campo(Of DataGridView)(f, "dgvNotificaciones")
+        grilla.CurrentCell = grilla.Rows.Cast(Of DataGridViewRow).First(Function(r) DirectCast(r.DataBoundItem, notificacion).id = aviso.id).Cells(0)
+        f.Close()
+        Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub UnaNotificacionLlegaASusReceptores()
         Sesion.Abrir()
         Dim cls As New ClsNotificaciones
