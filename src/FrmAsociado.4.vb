@@ -403,6 +403,8 @@ Partial Public Class FrmAsociado
             Else
                 oEntidadCuenta.EstadoFila = EstadoFila.Eliminado
             End If
+            ' Mono's grid keeps the old row position when its list is replaced and throws past the end of a shorter one.
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then bgsEntidadCuenta.Position = 0
             bgsEntidadCuenta.DataSource = Cls.Cliente.Entidad.lstEntidadCuenta.Where(Function(ec) ec.EstadoFila <> EstadoFila.Eliminado).ToList
             bgsEntidadCuenta.ResetBindings(False)
         End If
