@@ -112,6 +112,7 @@ Public Class FrmInventarioDeposito
         ' recalculation once per row.
         AddHandler nudFisico.ValueChanged, AddressOf NUD_ValueChanged
         AddHandler nudFisico.Enter, AddressOf NUD_Enter
+        AddHandler nudFisico.Enter, AddressOf NUD_EnterMono
 
 
         Dim btnDiferencias As New Button
@@ -226,6 +227,14 @@ Public Class FrmInventarioDeposito
         ' This selects the digits so that typing replaces the count instead of appending to it.
         nud.Select(0, nud.Value.ToString.Length)
 
+    End Sub
+    ''' <summary>
+    ''' Mono's UpDownBase leaves ChangingText set when the text it writes back is the one already
+    ''' shown (Windows clears it in its Text setter), so the first key typed into the box is taken
+    ''' for that write, not for the user's edit, and Value keeps the old number.
+    ''' </summary>
+    Private Sub NUD_EnterMono(sender As Object, e As EventArgs) Handles nudRegistrado.Enter
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then GetType(UpDownBase).GetProperty("ChangingText", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(sender, False)
     End Sub
 
     Private Sub BtnDiferencias_Click(sender As Object, e As EventArgs)

@@ -219,6 +219,28 @@ Public Class StockTests
     End Sub
 
     <Fact>
+    Public Sub UnaCifraTecleadaAlEntrarEnLaCajaSeSumaYSeGuarda()
+        Sesion.Abrir()
+        Dim dep = CuentaListada(NuevoInventario(2).Inventario.id)
+        Dim a = dep.lst_InventarioDepositoProducto.First.producto_id
+        Using f As New FrmInventarioDeposito(dep)
+            f.Show()
+            Application.DoEvents()
+            ' One key typed into a box just entered: the box's own text box takes it.
+            Dim teclear = Sub(nud As NumericUpDown, cifra As String)
+                              nud.Select()
+                              nud.Controls.OfType(Of TextBox).Single.Text = cifra
+                          End Sub
+            teclear(DirectCast(Campo(Of Panel)(f, "pnlProductos").Controls("nudFisico" & a), NumericUpDown), "2")
+            teclear(Campo(Of NumericUpDown)(f, "nudRegistrado"), "4")
+            Assert.Equal("2", Campo(Of Label)(f, "lblTotFisico").Text)
+            Respondiendo(Sub() Campo(Of Button)(f, "btnConfirmar").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
+        End Using
+        Assert.Equal(4, CInt(Escalar("SELECT registrado FROM inventario_deposito WHERE id=@p0", dep.id)))
+        Assert.Equal(2, CInt(Escalar("SELECT fisico FROM inventario_deposito_producto WHERE inventario_id=@p0 AND producto_id=@p1", dep.inventario_id, a)))
+    End Sub
+
+    <Fact>
     Public Sub LasDiferenciasDeUnaCuentaConfirmadaSonLasRegistradasYLasDeLoContadoDistintoDelSistema()
         Sesion.Abrir()
         Dim cls = NuevoInventario(2)
