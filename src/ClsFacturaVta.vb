@@ -616,6 +616,11 @@ Public Class ClsFacturaVta
 
                 Dim lst_FactAgrupadas As New List(Of factura)
                 Dim lst_NC As New List(Of factura)
+                ' Installments are loaded before the credit notes are persisted: a note numbered
+                ' like the refinanced invoice shares its instalment's balance.
+                Dim Cobranza As New modTesoreria.ClsCobranzas
+                Cobranza.Cliente = Factura.Cliente
+                Cobranza.CargarCuotas(True, , Factura.conciliado)
                 For Each CH In (From fl In Factura.lst_FacturaLinea Where fl.Servicio.tipo = "REFINANCIACION" AndAlso fl.libro_diario_tmp IsNot Nothing Group By fl.libro_diario_tmp.comprobante Into Group Select NroFactura = comprobante, Group.First.libro_diario_tmp.entidad_id, Group.First.servicio_id, Group.First.descripcion, totalRefinanciado = Group.Sum(Function(x) x.precio), Group.First.libro_diario_tmp)
                     ' Each credit note is persisted by a separate instance, because
                     ' PersistirNotaCredito ends by replacing its own Factura with the note. Run on
@@ -655,8 +660,8 @@ Public Class ClsFacturaVta
 
                     lst_FactAgrupadas.Add(Fref)
                     Dim Fp As New pago
-                    ' The payment form is taken from the original invoice's first payment.
-                    Fp.forma_pago_id = Fref.lst_Pago.First.forma_pago_id
+                    ' The payment form is the original invoice's payment on the refinanced instalment's account.
+                    Fp.forma_pago_id = Fref.lst_Pago.First(Function(p) p.Forma_pago.cuenta_id = CH.libro_diario_tmp.cuenta_id).forma_pago_id
                     Fp.importe = NC.v_TotalFactura
                     Fp.PagoCtaCte.cuotas = 1
                     Fp.PagoCtaCte.vencimiento = ClsMain.FechaHoy
@@ -666,12 +671,6 @@ Public Class ClsFacturaVta
                     L.PersistirNotaCredito()
                     lst_NC.Add(NC)
                 Next
-
-                ' Installments are loaded only after the credit notes are persisted, so the notes'
-                ' own entries are found when they are added to the receipt below.
-                Dim Cobranza As New modTesoreria.ClsCobranzas
-                Cobranza.Cliente = Factura.Cliente
-                Cobranza.CargarCuotas(True, , Factura.conciliado)
 
                 For Each F As factura In lst_FactAgrupadas
                     ' This is recomputed for every original invoice as the sum of all credit
@@ -695,11 +694,8 @@ Public Class ClsFacturaVta
 
                 Next
                 For Each nc As factura In lst_NC
-                    ' The note's own line is the one of its process (its number may be the
-                    ' refinanced invoice's). Find yields Nothing when the note has no line on the
-                    ' current accounts (it takes the invoice's first payment form), and that value
-                    ' is passed on as is.
-                    Cobranza.AgregarCuotaARecibo(Cobranza.lst_LibroDiario.Find(Function(x) x.proceso_id = nc.proceso_id))
+                    ' The note's own line on the current account, taken from its process.
+                    Cobranza.AgregarCuotaARecibo(libro_diario.FillListGenerico(Cobranza.getConn, modTesoreria.ClsCobranzas.CuentasCorrientes(), , , nc.entidad_id, nc.proceso_id).FirstOrDefault)
                 Next
                 With Cobranza.Recibo
                     .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id

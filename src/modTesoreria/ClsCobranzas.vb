@@ -115,7 +115,8 @@ Namespace Global.modTesoreria
         ''' Saves the receipt in the current transaction: its COBRANZA process, the receipt (when
         ''' new), its lines and payments (with their card, cheque or current-account rows) and,
         ''' with asientoContable, the accounting entry: each payment debited on its account
-        ''' (instalments for a current-account payment), each line credited to its instalment.
+        ''' (instalments for a current-account payment), each line credited to its instalment (debited
+        ''' when negative: a credit such as a note's taken into the receipt).
         ''' </summary>
         Public Sub PersistirCobranza(Optional ByVal asientoContable As Boolean = True)
             Dim procesoCobranza As New proceso("COBRANZA", Recibo.nro_recibo)
@@ -196,7 +197,7 @@ Namespace Global.modTesoreria
             Next
 
             For Each rl In Recibo.lst_ReciboLinea
-                Dim ld As New libro_diario(rl.cuenta_id, 0, rl.importe, Recibo.conciliado, rl.vencimiento, procesoID, entidadId, M.id, True)
+                Dim ld As New libro_diario(rl.cuenta_id, Math.Max(0D, -rl.importe), Math.Max(0D, rl.importe), Recibo.conciliado, rl.vencimiento, procesoID, entidadId, M.id, True)
                 ld.cuota = rl.cuota
                 ld.comprobante = If(rl.comprobante <> "", rl.comprobante, Recibo.nro_recibo)
                 asiento.Add(ld)

@@ -447,8 +447,12 @@ Public Class VentasTests
                                 nro, nro.Substring(0, 5) & (CInt(nro.Substring(5)) - 1).ToString("00000000"), cli)
         Assert.NotEqual(0, Refinanciar(cli, nro, 1))
         Assert.Equal(nro, Escalar("SELECT MAX(nro_factura) FROM factura WHERE tipo_factura='NOTA DE CREDITO' AND entidad_id=@p0", cli))
-        ' The receipt credits the refinanced instalment once, which ends paid.
-        Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo_linea l JOIN recibo r ON r.id=l.recibo_id WHERE r.cliente_id=@p0 AND l.comprobante=@p1", cli, nro))
+        ' The receipt credits the refinanced instalment and takes the note's credit: its entry
+        ' balances, and the instalment ends paid.
+        Assert.Equal(2L, Escalar("SELECT COUNT(*) FROM recibo_linea l JOIN recibo r ON r.id=l.recibo_id WHERE r.cliente_id=@p0 AND l.comprobante=@p1", cli, nro))
+        For Each lado In {"debe", "haber"}
+            Assert.Equal(550D, CDec(Escalar("SELECT SUM(l." & lado & ") FROM libro_diario l JOIN recibo r ON r.proceso_id=l.proceso_id WHERE r.cliente_id=@p0", cli)))
+        Next
         Assert.Equal(0D, CDec(Escalar("SELECT SUM(debe-haber) FROM libro_diario WHERE entidad_id=@p0 AND cuenta_id=11410004 AND comprobante=@p1 AND cuota=1", cli, nro)))
     End Sub
 End Class
