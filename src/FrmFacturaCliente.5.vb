@@ -138,6 +138,11 @@ Partial Public Class FrmFacturaCliente
         End If
     End Sub
 
+    Private Sub FrmFacturaCliente_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Mono's Form cancels the close when a control's Validating cancels; with AutoValidate EnableAllowFocusChange Windows closes it.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then e.Cancel = False
+    End Sub
+
     Private Sub FrmFacturaCliente_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         ' Clears the shared lst_Posnet list when the form closes.
         ClsEnumerados.Instancia.lst_Posnet = Nothing

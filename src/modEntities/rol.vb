@@ -18,5 +18,14 @@ Namespace Global.modEntities
                 Return ClsEnumerados.Instancia.lstClienteCategoria.FindAll(Function(c) ids.Contains(c.id))
             End Get
         End Property
+
+        ''' <summary>
+        ''' As the base, but a customer's categories (valor, comma separated) fit filtrar_categoria_cliente
+        ''' when one of them is among the role's.
+        ''' </summary>
+        Public Shadows Function hasAdicional(ByVal nombre As String, Optional ByVal valor As String = Nothing) As Boolean
+            If nombre <> "filtrar_categoria_cliente" OrElse valor Is Nothing OrElse Not MyBase.hasAdicional(nombre) Then Return MyBase.hasAdicional(nombre, valor)
+            Return getAdicional(nombre).Split(","c).Select(Function(s) s.Trim).Intersect(valor.Split(","c).Select(Function(s) s.Trim)).Any
+        End Function
     End Class
 End Namespace

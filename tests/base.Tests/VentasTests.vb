@@ -56,6 +56,22 @@ Public Class VentasTests
     End Function
 
     <Fact>
+    Public Sub UnClienteComercioYMayoristaTieneAlVendedorConEsasCategorias()
+        Sesion.Abrir()
+        Dim c = Cliente()
+        c.lst_ClienteClienteCat.Clear()
+        For Each cat In {3, 8}
+            c.lst_ClienteClienteCat.Add(New cliente_cliente_cat With {.entidad_id = c.id, .cliente_categoria_id = cat})
+        Next
+        Dim frm As New FrmFacturaCliente(c, True, Nothing)
+        frm.Show()
+        Application.DoEvents()
+        Dim vendedores = DirectCast(Control(Of ComboBox)(frm, "cbxVendedor").DataSource, List(Of usuario_sucursal))
+        frm.Close()
+        Assert.Contains(vendedores, Function(u) u.usuario_id = 1)
+    End Sub
+
+    <Fact>
     Public Sub UnaVentaConEfectivoYTarjetaSeGuardaConSusMovimientosPagosYAsientoBalanceado()
         Sesion.Abrir()
         Dim frm = NuevaVenta({5, 8}, {4})
