@@ -23,6 +23,7 @@ Partial Public Class ClsConvenios
         Dim tipoRegNov = ""
         Dim limit = parametro.GetValor("LIMIT ARCHIVO BCO CTES", "99000000", "Importe en millones limite para el banco de Corrientes")
         Dim importeTotal = lstLibroDiario.Sum(Function(l) l.v_Importe)
+        Dim formu As Form = Nothing
         Try
             With saveFileDialog1
                 .CheckPathExists = True
@@ -46,7 +47,7 @@ Partial Public Class ClsConvenios
                     Dim importeDiv As Decimal = parametro.GetValor("IMPORTE CUOTA DIVIDIDO", "100", "Importe de la cuota cuando voy a dividir")
                     Dim mesesCobro As Integer = parametro.GetValor("MESES ULTIMO COBRO", "3", "Cantidad de meses que miro para calcular si debo dividir la cuota")
 
-                    Dim formu As New Form
+                    formu = New Form
                     Dim pgBar As New ProgressBar
                     Dim lblAvance As New Label
 
@@ -176,10 +177,10 @@ Partial Public Class ClsConvenios
                                         ' The amount is written in cents, padded to 10 digits. For
                                         ' example, 100 becomes "0000010000".
                                         archBc.Importe = Math.Round(importeDiv * 100, 0).ToString.ToString.PadLeft(10, "0")
-                                        tot += Math.Round(importeDiv, 2)
+                                        If estadoReg = 0 Then tot += Math.Round(importeDiv, 2)
                                     Else
                                         archBc.Importe = Math.Round(totCuotaDiv * 100, 0).ToString.ToString.PadLeft(10, "0")
-                                        tot += Math.Round(totCuotaDiv, 2)
+                                        If estadoReg = 0 Then tot += Math.Round(totCuotaDiv, 2)
 
                                     End If
 
@@ -200,10 +201,12 @@ Partial Public Class ClsConvenios
                                         contRegsTemp += 1
                                         Application.DoEvents()
                                     Else
-                                        ' For a split entry this runs once per chunk, so
-                                        ' erroresTotales counts chunks rather than entries.
-                                        lstLibroDiarioErrores.Add(ld)
-                                        erroresTotales += 1
+                                        ' A split entry is set aside only once, on its
+                                        ' first chunk.
+                                        If contDiv = 1 Then
+                                            lstLibroDiarioErrores.Add(ld)
+                                            erroresTotales += 1
+                                        End If
 
                                     End If
 
@@ -293,6 +296,7 @@ Partial Public Class ClsConvenios
             End With
         Catch ex As Exception
             ' Files already written stay on disk, and the function returns 0.
+            If formu IsNot Nothing AndAlso Not formu.IsDisposed Then formu.Close()
             MessageBox.Show(ex.Message)
         End Try
 
