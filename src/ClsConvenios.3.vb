@@ -15,6 +15,7 @@ Partial Public Class ClsConvenios
         ' This total covers every entry, including ones later set aside as errors. It drives the
         ' split and the final message, while each trailer only sums written records.
         Dim importeTotal As Decimal = lstLibroDiario.Sum(Function(l) l.v_Importe)
+        Dim fProgreso As Form = Nothing
 
         Try
             Dim sfd As New SaveFileDialog
@@ -38,7 +39,7 @@ Partial Public Class ClsConvenios
                         cantArchivos = Math.Ceiling(importeTotal / CDbl(limArchBcoCtes))
                     End If
 
-                    Dim fProgreso As New Form
+                    fProgreso = New Form
                     Dim pbProgreso As New ProgressBar
                     Dim lblProgreso As New Label
                     fProgreso = FormularioProgreso(pbProgreso, lblProgreso)
@@ -275,6 +276,7 @@ Partial Public Class ClsConvenios
                 End If
             End With
         Catch ex As Exception
+            If fProgreso IsNot Nothing Then fProgreso.Close()
             MessageBox.Show(ex.Message)
         End Try
         Return 0
@@ -420,11 +422,11 @@ Partial Public Class ClsConvenios
 
                     cantErr = lstLibroDiarioErrores.Count
 
+                    MessageBox.Show("Son " & lstLibroDiario.Count - lstLibroDiarioErrores.Count & " registros" & vbCrLf & "Importe total: " & String.Format("{0:c}", importeTotal), "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
+
                 End If
 
             End With
-
-            MessageBox.Show("Son " & lstLibroDiario.Count - lstLibroDiarioErrores.Count & " registros" & vbCrLf & "Importe total: " & String.Format("{0:c}", importeTotal), "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
             fProgreso.Close()
