@@ -129,7 +129,7 @@ Partial Public Class ClsConvenios
 
                                 ' The whole text is built in memory and written once as ASCII. Any
                                 ' non-ASCII character in a field is written as "?".
-                                My.Computer.FileSystem.WriteAllText(sfd.FileName, fila, True, Encoding.ASCII)
+                                My.Computer.FileSystem.WriteAllText(sfd.FileName, fila, False, Encoding.ASCII)
                             End With
                         End If
                     End With
@@ -264,7 +264,7 @@ Partial Public Class ClsConvenios
                                 .cantidadCasos = FuncUtiles.CerosAIzq(cantItemsProc, 7, "0", True)
                                 .importeCasos = FuncUtiles.CerosAIzq(CStr(Math.Round(importeTotal * 100, 0)).ToString, 15, "0", True)
                                 fila &= .tipoNovedadPie & .cantidadCasos & .importeCasos & RellenarBlanco("", 177)
-                                My.Computer.FileSystem.WriteAllText(sfd.FileName, fila, True, Encoding.ASCII)
+                                My.Computer.FileSystem.WriteAllText(sfd.FileName, fila, False, Encoding.ASCII)
 
                             End With
                         End If
