@@ -10,6 +10,7 @@ Partial Public Class ClsConvenios
     ''' detail lines written, or 0 when the dialog is cancelled or an exception is shown.
     ''' </summary>
     Public Function ArchNBCHDA(ByVal vencimiento As Date, ByVal CategoriaNBCH As CategoriaNBCH, ByVal codConvenio As String) As Integer
+        Dim FormularioProgreso As Form = Nothing
         Try
             Dim cantRegistros As Integer = 0
             ' Chunk size used when an overdue instalment is split. The parameter defaults to
@@ -55,7 +56,7 @@ Partial Public Class ClsConvenios
 
                     End If
 
-                    Dim FormularioProgreso As New Form
+                    FormularioProgreso = New Form
                     Dim BarraProgreso As New ProgressBar
                     Dim labelProcesando As New Label
                     FormularioProgreso = FuncUtiles.FormularioProgreso(BarraProgreso, labelProcesando)
@@ -127,10 +128,13 @@ Partial Public Class ClsConvenios
                                     cantRegistros += 1
                                 Else
                                     contadorError += 1
-                                    Me.lstLibroDiarioErrores.Add(l)
                                 End If
                             End While
-                            ImportesTotal += Math.Round(l.v_Importe, 2)
+                            If Not esError Then
+                                ImportesTotal += Math.Round(l.v_Importe, 2)
+                            Else
+                                Me.lstLibroDiarioErrores.Add(l)
+                            End If
 
                         Else
 
@@ -202,6 +206,7 @@ Partial Public Class ClsConvenios
                 End If
             End With
         Catch ex As Exception
+            If FormularioProgreso IsNot Nothing AndAlso Not FormularioProgreso.IsDisposed Then FormularioProgreso.Close()
             MessageBox.Show(ex.Message)
         End Try
         ' Reached when the dialog is cancelled or after an exception has been shown.
@@ -305,10 +310,13 @@ Partial Public Class ClsConvenios
                                     cantRegistros += 1
                                 Else
                                     contadorError += 1
-                                    If Not yaEstaEnlistaLibroDiarioErrores Then Me.lstLibroDiarioErrores.Add(l)
                                 End If
                             End While
-                            ImportesTotal += Math.Round(l.v_Importe, 2)
+                            If Not esError Then
+                                ImportesTotal += Math.Round(l.v_Importe, 2)
+                            ElseIf Not yaEstaEnlistaLibroDiarioErrores Then
+                                Me.lstLibroDiarioErrores.Add(l)
+                            End If
 
                         Else
 
