@@ -12,14 +12,14 @@ Partial Public Class ClsConvenios
     ''' reset.
     ''' </summary>
     Public Sub GenerarExcelCompaniaFinanciera(ByVal vencimiento As Date, ByRef cantErr As Integer, ByRef msjError As String, ByVal grilla As DataGridView)
+        Dim frmCarga As New Form
+        Dim prgCarga As New ProgressBar
+        Dim lblCarga As New Label
         Try
             Dim importe As Decimal = 0
             Dim nCant As Integer = 0
             Dim lstObj As New List(Of CompaniaFinanciera)
 
-            Dim frmCarga As New Form
-            Dim prgCarga As New ProgressBar
-            Dim lblCarga As New Label
             frmCarga = modFunciones.FuncUtiles.FormularioProgreso(prgCarga, lblCarga)
             prgCarga.Maximum = lstLibroDiario.Count
             frmCarga.Show()
@@ -83,6 +83,7 @@ Partial Public Class ClsConvenios
             modFunciones.FuncUtiles.DataGridView2Excel(grilla)
 
         Catch ex As Exception
+            frmCarga.Close()
             MessageBox.Show(ex.Message)
         End Try
 
@@ -189,10 +190,10 @@ Partial Public Class ClsConvenios
 
                 Dim resultFile As String = HeaderArchivo & Environment.NewLine & DetalleArchivo
 
-                ' WriteAllText is called with append set to True, so choosing an existing file
-                ' adds to its end instead of replacing it. ASCII encoding turns any non-ASCII
+                ' WriteAllText is called with append set to False, so choosing an existing file
+                ' replaces its content. ASCII encoding turns any non-ASCII
                 ' character, such as an accented letter in a name, into "?".
-                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, True, System.Text.Encoding.ASCII)
+                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, False, System.Text.Encoding.ASCII)
 
                 ' cantErr receives the whole error list, including anything already in it on
                 ' entry.
@@ -298,7 +299,7 @@ Partial Public Class ClsConvenios
                 ' This layout has a header and detail lines but no trailer.
                 Dim resultFile As String = HeaderArchivo & Environment.NewLine & DetalleArchivo
 
-                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, True, System.Text.Encoding.ASCII)
+                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, False, System.Text.Encoding.ASCII)
 
                 cantErr = lstLibroDiarioErrores.Count
                 MessageBox.Show("Son " & lstLibroDiario.Count - lstLibroDiarioErrores.Count & " registros" & vbCrLf & "Importe total: " & String.Format("{0:c}", total), "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -416,7 +417,7 @@ Partial Public Class ClsConvenios
                 ' file has no final newline after the trailer.
                 Dim resultFile As String = HeaderArchivo & Environment.NewLine & DetalleArchivo & vPie
 
-                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, True, System.Text.Encoding.ASCII)
+                My.Computer.FileSystem.WriteAllText(objSave.FileName, resultFile, False, System.Text.Encoding.ASCII)
 
                 cantErr = lstLibroDiarioErrores.Count
                 MessageBox.Show("Son " & lstLibroDiario.Count - lstLibroDiarioErrores.Count & " registros" & vbCrLf & "Importe total: " & String.Format("{0:c}", total), "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
