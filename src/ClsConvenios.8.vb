@@ -158,6 +158,7 @@ Partial Public Class ClsConvenios
             CrearArchivoCsv(grilla, "", True, "", nomArchivo, False, ".txt")
 
         Catch ex As Exception
+            If Not frmProgreso.IsDisposed Then frmProgreso.Close()
             MessageBox.Show(ex.Message)
         End Try
     End Sub
