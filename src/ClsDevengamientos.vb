@@ -60,8 +60,8 @@ Public Class ClsDevengamientos
         Dim CuentasCapital As String = parametro.GetValor("CUENTAS CAPITAL CALCULO PUNITORIO")
         If CuentasCapital.Length = 0 Then Throw New Exception("No se encontro el parametro CUENTAS CAPITAL CALCULO PUNITORIO")
 
-        If Not IsNumeric(CuentaPunitorios) Then Throw New Exception("No se encontro el parametro CUENTA INTERES PUNITORIO")
-        If Not IsNumeric(InteresPunitorio) Then Throw New Exception("El parametro INTERES PUNITORIO no es valido")
+        If Not IsNumeric(parametro.GetValor("CUENTA INTERES PUNITORIO")) Then Throw New Exception("No se encontro el parametro CUENTA INTERES PUNITORIO")
+        If Not IsNumeric(parametro.GetValor("INTERES PUNITORIO")) Then Throw New Exception("El parametro INTERES PUNITORIO no es valido")
         ' Fails before any line is built if there is no VAT debit tax to charge.
         If ClsEnumerados.Instancia.lst_impuesto.Where(Function(i) i.nombre = "IVA" And i.tipo = "DEBITO").Count = 0 Then Throw New Exception("El Impuesto IVA DEBITO no se encontro")
         Dim ImpIva = ClsEnumerados.Instancia.lst_impuesto.Where(Function(i) i.nombre = "IVA" And i.tipo = "DEBITO").First
