@@ -550,7 +550,7 @@ Public Class ClsFacturaVta
         End If
 
         If Prefactura.vDetallePagos <> prefOrig.vDetallePagos Then
-            LOG.log &= String.Format("Cliente: {0}->{1}.{2}", prefOrig.vDetallePagos, Prefactura.vDetallePagos, vbCrLf)
+            LOG.log &= String.Format("Pagos: {0}->{1}.{2}", prefOrig.vDetallePagos, Prefactura.vDetallePagos, vbCrLf)
         End If
 
         LOG.Insert(getConn, gettrn)
@@ -593,7 +593,7 @@ Public Class ClsFacturaVta
         Dim Msg As String = "No hay stock en el deposito seleccionado de los siguientes productos:" & vbCrLf
         For Each grp In (From pr As producto In lst_ProductosQueNoSeCargaron Group By pr.id Into Group Select cantidad = Group.Count, Group.First).ToList
 
-            Msg &= "(" & grp.cantidad & ") " & grp.First.vCodDesc
+            Msg &= "(" & grp.cantidad & ") " & grp.First.vCodDesc & vbCrLf
         Next
 
         Return Msg & vbCrLf & "Pudo haber ocurrido un movimiento entre depositos o una venta mientras se realizaba el proceso actual."
@@ -673,12 +673,12 @@ Public Class ClsFacturaVta
                 Next
 
                 For Each F As factura In lst_FactAgrupadas
-                    ' This is recomputed for every original invoice as the sum of all credit
-                    ' notes, made positive because note totals are negative. Installments are
+                    ' This is the total of the credit note issued for this original invoice,
+                    ' made positive because note totals are negative. Installments are
                     ' taken whole while the amount exceeds them, and the last one is capped. With
                     ' 500 against installments of 300 and 300, the first goes in at 300 and the
                     ' second at 200.
-                    Dim imp = lst_NC.Sum(Function(x) x.v_TotalFactura) * -1 'Importe de la NC
+                    Dim imp = lst_NC(lst_FactAgrupadas.IndexOf(F)).v_TotalFactura * -1 'Importe de la NC
                     For Each LD In Cobranza.lst_LibroDiario.FindAll(Function(x) x.comprobante = F.nro_factura)
                         If imp > 0 Then
                             If imp > LD.v_Importe Then
@@ -720,8 +720,8 @@ Public Class ClsFacturaVta
                 For Each f As factura In lst_FactAgrupadas
                     Dim FL As New factura_linea
                     With FL
-                        .descripcion = Factura.lst_FacturaLinea.Where(Function(ln) ln.Servicio.tipo = "REFINANCIACION" AndAlso ln.libro_diario_tmp.comprobante = f.nro_factura).First.Servicio.descripcion & ". " & "Comprobante " & f.nro_factura
-                        .servicio_id = Factura.lst_FacturaLinea.Where(Function(ln) ln.Servicio.tipo = "REFINANCIACION" AndAlso ln.libro_diario_tmp.comprobante = f.nro_factura).First.servicio_id
+                        .descripcion = Factura.lst_FacturaLinea.Where(Function(ln) ln.Servicio.tipo = "REFINANCIACION" AndAlso ln.libro_diario_tmp IsNot Nothing AndAlso ln.libro_diario_tmp.comprobante = f.nro_factura).First.Servicio.descripcion & ". " & "Comprobante " & f.nro_factura
+                        .servicio_id = Factura.lst_FacturaLinea.Where(Function(ln) ln.Servicio.tipo = "REFINANCIACION" AndAlso ln.libro_diario_tmp IsNot Nothing AndAlso ln.libro_diario_tmp.comprobante = f.nro_factura).First.servicio_id
                         .cantidad = 1
                         .precio = Factura.lst_FacturaLinea.Where(Function(ln) ln.Servicio.tipo = "REFINANCIACION" AndAlso ln.libro_diario_tmp IsNot Nothing AndAlso ln.libro_diario_tmp.comprobante = f.nro_factura).ToList.Sum(Function(x) x.precio)
                     End With
@@ -1497,7 +1497,7 @@ Public Class ClsFacturaVta
             Next
 
             ' Runs after all commits and changes only the in-memory list. The first invoice in
-            ' selection order gets a single line priced at the sum of precio over its lines.
+            ' selection order gets a single line priced at the sum of its lines' subtotals.
             If unaSolaLinea Then
 
 
@@ -1506,7 +1506,7 @@ Public Class ClsFacturaVta
                 Dim N_fl As New factura_linea
                 N_fl.descripcion = modEntities.parametro.GetValor("Texto_factura_una_linea", "Productos Libros Varios", "Texto que va a la hora de imprimir las facturas consolidando todas las lineas en una sola")
                 N_fl.cantidad = 1
-                N_fl.precio = f.lst_FacturaLinea.Sum(Function(x) x.precio)
+                N_fl.precio = f.lst_FacturaLinea.Sum(Function(x) x.v_Subtotal)
                 N_fl.moneda_id = modEntities.ClsEnumerados.Instancia.lst_Moneda.First.id
                 f.lst_FacturaLinea.Clear()
                 f.lst_FacturaLinea.Add(N_fl)

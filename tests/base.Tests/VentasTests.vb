@@ -410,8 +410,8 @@ Public Class VentasTests
         Return CStr(Escalar("SELECT nro_factura FROM factura WHERE id=@p0", Guardar(venta)))
     End Function
 
-    ''' <summary>A new sale that refinances the instalment of the invoice, paid cash; returns its id.</summary>
-    Private Shared Function Refinanciar(cli As Integer, nro As String, cuota As Integer) As Integer
+    ''' <summary>A new sale that refinances the instalment of the invoice (and of another), paid cash; returns its id.</summary>
+    Private Shared Function Refinanciar(cli As Integer, nro As String, cuota As Integer, Optional otra As String = "") As Integer
         Dim frm = NuevaVenta({}, {}, cli)
         Using d As New Dialogos(frm)
             d.Responder(Of modTesoreria.DlgCuotasCliente)(Sub(c)
@@ -419,14 +419,14 @@ Public Class VentasTests
                                                              Dim col = g.Columns.OfType(Of DataGridViewCheckBoxColumn).First
                                                              For Each fila As DataGridViewRow In g.Rows
                                                                  Dim ld = CType(fila.DataBoundItem, libro_diario)
-                                                                 If ld.comprobante = nro AndAlso ld.cuota = cuota Then fila.Cells(col.Index).Value = True
+                                                                 If (ld.comprobante = nro OrElse ld.comprobante = otra) AndAlso ld.cuota = cuota Then fila.Cells(col.Index).Value = True
                                                              Next
                                                              Control(Of Button)(c, "btnAceptar").PerformClick()
                                                          End Sub)
             Llamar(frm, "btnRefinanciacion_Click", Nothing, EventArgs.Empty)
         End Using
         Dim tot = Total(frm)
-        Assert.Equal(550D, tot)
+        Assert.Equal(If(otra = "", 550D, 1100D), tot)
         Using d As New Dialogos(frm)
             d.Responder(Of modTesoreria.FrmPago)(Sub(p) AceptarPago(p, 1, tot))
             Llamar(frm, "btnAddPago_Click", Nothing, EventArgs.Empty)
@@ -449,6 +449,12 @@ Public Class VentasTests
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM factura_linea WHERE factura_id=@p0", nc))
         Assert.Equal(-550D, CDec(Escalar("SELECT SUM(precio*cantidad) FROM factura_linea WHERE factura_id=@p0", nc)))
         Assert.Equal(1L, Escalar("SELECT COUNT(*) FROM recibo WHERE observaciones='Conciliación de Refinanciacion por NC' AND cliente_id=@p0", cli))
+        ' Refinancing two invoices at once, each one's instalments take only its own note.
+        Dim otra = VentaEnCuotas(cli, 0D), tercera = VentaEnCuotas(cli, 0D)
+        Assert.NotEqual(0, Refinanciar(cli, otra, 2, tercera))
+        For Each n In {otra, tercera}
+            Assert.Equal(550D, CDec(Escalar("SELECT SUM(l.importe) FROM recibo_linea l JOIN recibo r ON r.id=l.recibo_id WHERE r.cliente_id=@p0 AND l.comprobante=@p1", cli, n)))
+        Next
     End Sub
 
     <Fact>
