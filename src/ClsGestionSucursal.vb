@@ -170,9 +170,9 @@ Public Class ClsGestionSucursal
         ' When no invoice of this type belongs to the session branch, the list is set to Nothing,
         ' so the getter hands back a fresh empty list instead of other branches' invoices.
         If lstFactura.Where(Function(f) f.sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id).Count > 0 Then
-            ' Only the exact lowercase "compra" takes this branch; any other tipo keeps sales, and
+            ' Only "compra", in any letter case, takes this branch; any other tipo keeps sales, and
             ' the estado filter applies to sales only.
-            If tipo = "compra" Then
+            If tipo.ToUpper = "COMPRA" Then
                 lstFactura = lstFactura.Where(Function(f) f.sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id And f.tipo_factura = "COMPRA").ToList
             Else
                 lstFactura = lstFactura.Where(Function(f) f.sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id And f.tipo_factura = "VENTA").ToList
