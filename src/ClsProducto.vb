@@ -576,23 +576,28 @@ Public Class ClsProducto
     End Sub
     Public ReadOnly Property TreeRubrosHojas(Optional incluirItemTodos As Boolean = False) As List(Of rubro)
         Get
-            If _treeRubros Is Nothing Then
-                _treeRubros = New List(Of rubro)
-                Me._treeRubros = GetArbolRubros(0, "", incluirItemTodos).Where(Function(r) r.v_lst_Hijos.Count = 0).ToList
+            If _treeRubrosHojas Is Nothing OrElse _treeRubrosHojasTodos <> incluirItemTodos Then
+                _treeRubrosHojas = New List(Of rubro)
+                Me._treeRubrosHojas = GetArbolRubros(0, "", incluirItemTodos).Where(Function(r) r.v_lst_Hijos.Count = 0).ToList
+                _treeRubrosHojasTodos = incluirItemTodos
             End If
-            Return _treeRubros
+            Return _treeRubrosHojas
         End Get
     End Property
     Public ReadOnly Property TreeRubros(Optional incluirItemTodos As Boolean = False) As List(Of rubro)
         Get
-            If _treeRubros Is Nothing Then
+            If _treeRubros Is Nothing OrElse _treeRubrosTodos <> incluirItemTodos Then
                 _treeRubros = New List(Of rubro)
                 _treeRubros = GetArbolRubros(0, "", incluirItemTodos)
+                _treeRubrosTodos = incluirItemTodos
             End If
             Return _treeRubros
         End Get
     End Property
     Private _treeRubros As List(Of rubro)
+    Private _treeRubrosTodos As Boolean
+    Private _treeRubrosHojas As List(Of rubro)
+    Private _treeRubrosHojasTodos As Boolean
     Public Overloads Function GetArbolRubros(Id As Integer, Separador As String, Optional incluirItemTodos As Boolean = False) As List(Of rubro)
         Dim l As New List(Of rubro)
         Dim item As rubro
@@ -617,8 +622,8 @@ Public Class ClsProducto
             l.Add(item)
         End If
         For Each r In lst_Rubro.Where(Function(x) x.rubro_padre_id = Id).Select(Function(x) x).ToList
+            r.DescripcionModif = Separador & r.descripcion
             If r.v_lst_Hijos.Count = 0 Then
-                r.DescripcionModif = Separador & r.descripcion
                 l.Add(r)
             End If
             l.AddRange(GetArbolRubrosHojas(r.id, r.DescripcionModif & " -> ", False))
@@ -820,7 +825,7 @@ Public Class ClsProducto
     End Sub
     Public Function cargarlistaproductosstk() As Boolean
         Me.lst_Producto_stk = Me.ProductoStk.FillListByProducto(Me.Producto.id)
-        If Me.Producto.lst_Producto_stk.Count > 0 Then Return True Else Return False
+        If Me.lst_Producto_stk.Count > 0 Then Return True Else Return False
     End Function
     Public Function PersistirUtilidadPorProducto(util As Decimal) As Boolean
         IniciarTrn()
@@ -1026,6 +1031,7 @@ Public Class ClsProducto
                     End With
                 End If
                 With New movimiento_cantidad
+                    .fechahora = Me.FechaHora
                     .cantidad = Hijo.v_Ingresar
                     .producto_id = Hijo.id
                     .deposito_id = depositoIdDestino
@@ -1169,8 +1175,8 @@ Public Class ClsProducto
                     ' the current value. An unchanged price leaves v_PrecioModificado untouched,
                     ' and PersistirPreciosActualizados skips the stock update when it is not above
                     ' 0.
-                    If Not r.IsNull("Precio") And prod.v_Precio <> r("Precio") Then prod.v_PrecioModificado = CDec(r("Precio"))
-                    If Not r.IsNull("Mayorista") And prod.v_PrecioMayorista <> r("Mayorista") Then
+                    If Not r.IsNull("Precio") AndAlso prod.v_Precio <> r("Precio") Then prod.v_PrecioModificado = CDec(r("Precio"))
+                    If Not r.IsNull("Mayorista") AndAlso prod.v_PrecioMayorista <> r("Mayorista") Then
                         prod.v_PrecioMayoristaModificado = CDec(r("Mayorista"))
                         Dim promocionLinConMayorista As New modEntities.promocion_linea
                         Dim PromocionMayoristaId As Integer = ClsEnumerados.Instancia.lstPromocion.Find(Function(x) x.descripcion = "Mayorista").id
@@ -1229,7 +1235,7 @@ Public Class ClsProducto
             MsjListaProductos &= nombre & Chr(13) & Chr(10)
             ' The message lists at most 20 names. Example: 25 selected rows show 20 names followed
             ' by "y 5 mas...".
-            If i = 20 Then
+            If i = 20 AndAlso filas.Count > 20 Then
                 MsjListaProductos &= "y " & filas.Count - 20 & " mas... "
                 Exit For
             End If
