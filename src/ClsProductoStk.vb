@@ -60,7 +60,7 @@ Public Class ClsProductoStk
         Get
             If _UsuarioAutorizadoVerCostos Is Nothing Then
                 _UsuarioAutorizadoVerCostos = New usuario_autorizado
-                ClsPermisos.EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, "VER_COSTOS_PRODUCTO_STK", True, "", "Creado dinamicamente, agregar descripcion")
+                If ClsPermisos.EstaAutorizadoPara(ClsVariablesSesion.Instancia.Usuario, "VER_COSTOS_PRODUCTO_STK", True, "", "Creado dinamicamente, agregar descripcion") Then _UsuarioAutorizadoVerCostos.autorizado_id = ClsVariablesSesion.Instancia.Usuario.id
             End If
             Return _UsuarioAutorizadoVerCostos.autorizado_id > 0
         End Get
@@ -175,8 +175,8 @@ Public Class ClsProductoStk
         Else
             Dim Productos = New List(Of producto)
             Productos = producto.FillListByFilter(ClsVariablesSesion.Instancia.getConn, Nothing, Nothing, desc, cod, codProv, Nothing, 0, 0, False, "", False, Nothing, 0)
-            ' A nonzero count converts to True. When nothing matches, ProductosStk_Buscados keeps
-            ' whatever the previous search loaded.
+            ' A nonzero count converts to True. When nothing matches, ProductosStk_Buscados is
+            ' left empty.
             If Productos.Count Then
                 Dim bls As Boolean = False 'blacklisted
                 ' With mistk the search is limited to the session branch; otherwise 0 is passed
@@ -185,6 +185,8 @@ Public Class ClsProductoStk
                                                                          IIf(mistk, ClsVariablesSesion.Instancia.Sucursal.id, 0),
                                                                          sector_id, deposito_id, propio, , , , , , , , , _
                                                                          (From p In Productos Select p.id).Distinct.ToList)
+            Else
+                ProductosStk_Buscados = New List(Of producto_stk)
             End If
         End If
         If ProductosStk_Buscados.Count > 0 Then
