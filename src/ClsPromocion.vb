@@ -157,7 +157,7 @@ Public Class ClsPromocion
         With Marketing
             If .id = 0 Then
                 .id = Marketing.Insert(getConn, gettrn)
-                lst_marketing.Add(Marketing)
+                If lst_marketing IsNot ClsEnumerados.Instancia.lst_marketing Then lst_marketing.Add(Marketing)
                 ClsEnumerados.Instancia.lst_marketing.Add(Marketing)
             ElseIf .id > 0 Then
                 If .EstadoFila = "D" Then
