@@ -413,7 +413,7 @@ Public Class ClsRemito
                 Dim precioCosto As Decimal = CType(linea.Producto_Stk.costo, Decimal)
 
                 ' HASTA AHORA NO ENTIENDO PARA QUE GUARDA EL PORCENTAJE DE UTILIDAD. HAY COSTO BRUTO Y FINAL Y EL PORCENTAJE QUE MODIFICA EL PRECIO
-                Dim porcentajeUtilidad As Decimal = 100 * (precioSinIvaCalculado / CType(precioCosto, Decimal) - 1)
+                Dim porcentajeUtilidad As Decimal = If(precioCosto = 0D, 0D, 100 * (precioSinIvaCalculado / CType(precioCosto, Decimal) - 1))
 
 
                 ' Every stock unit of the product listed by FillListToActualizarPrecio gets the
@@ -505,10 +505,11 @@ Public Class ClsRemito
         Dim lst_CalculoEmpresa = New List(Of producto_calculo)
         lst_CalculoEmpresa = producto_calculo.FillListByProductoEmpresaSesion(prod.id, getConn, 0)
         Dim costo = prod.lstProductoCalculo.Select(Function(pc) pc.importe).Sum
-        ' Only the sums are compared. A change that keeps the total the same writes nothing.
-        ' Example: COSTO BRUTO +10 and UTILIDAD -10 leave both sums equal, so no history is
-        ' written and no rows are replaced.
-        If costo <> lst_CalculoEmpresa.Select(Function(pc) pc.importe).Sum Then
+        ' The rows are replaced when the total, the count or any single entry (type and importe)
+        ' differs from the stored rows.
+        If costo <> lst_CalculoEmpresa.Select(Function(pc) pc.importe).Sum OrElse
+            prod.lstProductoCalculo.Count <> lst_CalculoEmpresa.Count OrElse
+            prod.lstProductoCalculo.Any(Function(pc) Not lst_CalculoEmpresa.Exists(Function(x) x.tipo_producto_calculo_id = pc.tipo_producto_calculo_id AndAlso x.importe = pc.importe)) Then
             ' Each stored row is archived and then deleted for every company before the new set is
             ' inserted. This keeps one set per company.
             For Each calc In lst_CalculoEmpresa
