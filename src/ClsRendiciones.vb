@@ -91,7 +91,7 @@ Friend Class ClsRendiciones
                         ' Any extension that contains .txt, in any letter case, is taken by this
                         ' branch, so the later branches only see the remaining files. .rendi files
                         ' starting with DCURU are left for their own branch further down.
-                        If ext.ToLower.Contains(".txt") Or (ext.ToLower.Contains(".rendi") And Not strNombreArchivo.Substring(0, 5).ToUpper = "DCURU") Then
+                        If ext.ToLower.Contains(".txt") OrElse (ext.ToLower.Contains(".rendi") AndAlso Not strNombreArchivo.Substring(0, 5).ToUpper = "DCURU") Then
                             Dim strCuit As String
                             Dim strNbchId, strBcoCte, strBcoCteRechazo, chaco_srl_id As String
                             ' The CUIT is padded to 11 digits and becomes part of both the
@@ -115,6 +115,7 @@ Friend Class ClsRendiciones
                                 Dim line As String
                                 Dim TextoArchivosSap As String
                                 objReader = New StreamReader(archivo, System.Text.Encoding.Default)
+                                Try
                                 line = ""
                                 ' Only the length of this text is used, as the progress maximum.
                                 ' The records themselves are read through objReader.
@@ -188,6 +189,9 @@ Friend Class ClsRendiciones
                                     Application.DoEvents()
                                     line = objReader.ReadLine()
                                 End While
+                                Finally
+                                    objReader.Close()
+                                End Try
                                 dlgDir.Dispose()
                                 frm.Close()
                             End If
@@ -247,7 +251,7 @@ Friend Class ClsRendiciones
                                 MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
 
-                        ElseIf (ext.Contains(".246") Or ext.Contains(".023")) And strNombreArchivo.Substring(0, 3).ToUpper = "ORI" Then 'patagonia
+                        ElseIf (ext.Contains(".246") Or ext.Contains(".023")) AndAlso strNombreArchivo.Substring(0, 3).ToUpper = "ORI" Then 'patagonia
                             Dim objReader As StreamReader
                             Dim line As String
                             Dim TextoArchivosSap As String
@@ -303,7 +307,7 @@ Friend Class ClsRendiciones
                             End While
                             dlgDir.Dispose()
                             frm.Close()
-                        ElseIf ext.ToLower.Contains(".rendi") And strNombreArchivo.Substring(0, 5).ToUpper = "DCURU" Then
+                        ElseIf ext.ToLower.Contains(".rendi") AndAlso strNombreArchivo.Substring(0, 5).ToUpper = "DCURU" Then
                             Dim objReader As StreamReader
                             Dim line As String
                             Dim TextoArchivosSap As String
@@ -376,6 +380,8 @@ Friend Class ClsRendiciones
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return Nothing
+        Finally
+            oledbConn.Close()
         End Try
 
     End Function
