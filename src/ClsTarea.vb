@@ -159,6 +159,7 @@ Public Class ClsTarea
         If guardar Then
             IniciarTrn()
         End If
+        Dim agregada As Boolean = False
         Try
             If Tarea.id = 0 Then
                 With Tarea
@@ -166,6 +167,7 @@ Public Class ClsTarea
                     .Insert(getConn, gettrn)
                     ' The task joins its line's in-memory list only after Insert succeeds.
                     .Comunicacion_linea.lst_Tarea.Add(Tarea)
+                    agregada = True
                 End With
             Else
                 Tarea.Update(getConn, gettrn)
@@ -176,6 +178,9 @@ Public Class ClsTarea
             End If
             Return True
         Catch ex As Exception
+            If agregada Then
+                Tarea.Comunicacion_linea.lst_Tarea.Remove(Tarea)
+            End If
             If guardar Then
                 gettrn.Rollback()
                 MessageBox.Show(ex.Message)
