@@ -334,9 +334,10 @@ Public Class ClsVendedor
             Entidad.lst_Proveedor.Add(ClsEntidades.Proveedor)
             MyBase.gettrn.Commit()
         Catch ex As Exception
-            ' The error is not rethrown, so the caller cannot tell a failed registration from a
+            ' The error is rethrown, so the caller can tell a failed registration from a
             ' successful one.
             MyBase.gettrn.Rollback()
+            Throw
         End Try
     End Sub
 
