@@ -49,9 +49,9 @@ Public Class ClsWebServices
     Public Function getVehiculosCliente() As List(Of VehiculoSiut)
         Try
 
-            ' The same fixed date is used as both ends of the range, so only that one day is
+            ' The current date is used as both ends of the range, so only that one day is
             ' queried.
-            Dim fecha = New Date(2016, 6, 1)
+            Dim fecha = Date.Today
 
             Dim fechaStr = getFormatoFechaWs(fecha)
 
@@ -66,12 +66,14 @@ Public Class ClsWebServices
             Dim json = "ZERO_RESULTS"
             Dim intentos = 3
 
-            ' At most three requests are made. Whatever the last attempt gave is returned, even if
-            ' still empty or "ZERO_RESULTS".
+            ' At most three requests are made. If the last attempt is still "ZERO_RESULTS", an
+            ' empty list is returned; an empty response deserializes to Nothing.
             While (json.Contains("ZERO_RESULTS") Or json.Length = 0) And intentos > 0
                 json = getJson(url)
-                ' An empty response deserializes to Nothing.
-                Vehiculos = Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of VehiculoSiut))(json)
+                ' A "ZERO_RESULTS" status is not deserialized, so the request is retried.
+                If Not json.Contains("ZERO_RESULTS") Then
+                    Vehiculos = Newtonsoft.Json.JsonConvert.DeserializeObject(Of List(Of VehiculoSiut))(json)
+                End If
                 intentos -= 1
             End While
 
@@ -118,9 +120,11 @@ Public Class ClsWebServices
         ' Any failure is swallowed and the result is an empty string.
         Try
             response = request.GetResponse()
-            Dim reader As New System.IO.StreamReader(response.GetResponseStream())
-            html = reader.ReadToEnd()
-            reader.Close()
+            Using response
+                Dim reader As New System.IO.StreamReader(response.GetResponseStream())
+                html = reader.ReadToEnd()
+                reader.Close()
+            End Using
 
         Catch w As Exception
 
