@@ -222,7 +222,7 @@ Public Class ClsZebraPrinter
 
     ''' <summary>
     ''' dwCount is the character count, which equals the ANSI byte count only when every character
-    ''' is single-byte. This always returns True, whatever the send result. The unmanaged buffer is
+    ''' is single-byte. This returns the send result. The unmanaged buffer is
     ''' allocated and freed here.
     ''' </summary>
     Public Shared Function SendStringToPrinter(szPrinterName As String, szString As String) As Boolean
@@ -235,9 +235,9 @@ Public Class ClsZebraPrinter
         ' the string to ANSI text.
         pBytes = Marshal.StringToCoTaskMemAnsi(szString)
         ' Send the converted ANSI string to the printer.
-        SendBytesToPrinter(szPrinterName, pBytes, dwCount)
+        Dim bResult As Boolean = SendBytesToPrinter(szPrinterName, pBytes, dwCount)
         Marshal.FreeCoTaskMem(pBytes)
-        Return True
+        Return bResult
     End Function
 
     ''' <summary>
