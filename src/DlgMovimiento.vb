@@ -9,6 +9,7 @@ Public Class DlgMovimiento
     Dim Cls As New ClsProducto
     Dim ClsCriterio As New criterio_busqueda
     Dim bgsCriterios As New BindingSource
+    Dim lstAgrupados As IList = New List(Of Object)
     Sub New(MostrarCriterioDeposito As Boolean, MostrarCriterioSucursal As Boolean, MostrarCriteriMotivo As Boolean)
 
         ' Llamada necesaria para el diseñador.
@@ -117,7 +118,7 @@ Public Class DlgMovimiento
 
             'Agrupar
             'Cargar datacontext
-            Me.dgvMovimientos.DataSource = (From m In Me.Cls.lst_Movimiento
+            Me.lstAgrupados = (From m In Me.Cls.lst_Movimiento
                                             Group By m.Producto_stk.producto_id, m.deposito_id, m.v_fechahora_agr, m.movimiento_estado_id, m.factura_id, m.remito_id, m.orden_linea_id
                                             Into Group
                                             Select New With {.cantidad = IIf(Group.First.Movimiento_estado.efecto = "NEUTRO", 0, Group.Count) _
@@ -130,8 +131,10 @@ Public Class DlgMovimiento
                                                              , .Remito = Group.First.Remito _
                                                              , .lstProductoStk = (From x In Group Select x.Producto_stk).ToList
                                                              }).OrderByDescending(Function(x) x.fechahora).ToList
+            Me.dgvMovimientos.DataSource = Me.lstAgrupados
         Else
             Me.dgvMovimientos.DataSource = Nothing
+            Me.lstAgrupados = New List(Of Object)
             MessageBox.Show("No se encontraron resultados para la búsqueda", "Atención", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
 
@@ -163,7 +166,7 @@ Public Class DlgMovimiento
 
     Private Sub dgvCriteriosBusqueda_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCriteriosBusqueda.CellClick
         If Me.dgvCriteriosBusqueda.Rows.Count > 0 Then
-            If Me.dgvCriteriosBusqueda.CurrentCell.ColumnIndex = Me.colBtnRem.Index Then
+            If e.RowIndex >= 0 AndAlso e.ColumnIndex = Me.colBtnRem.Index Then
                 'Remover Criterio de Busqueda
                 Me.ClsCriterio.RemoverCriterios(Me.dgvCriteriosBusqueda.CurrentRow.DataBoundItem)
                 Me.bgsCriterios.ResetBindings(False)
@@ -235,9 +238,12 @@ Public Class DlgMovimiento
         ' The typed text is used as a regular expression pattern, so characters such as . or *
         ' keep their pattern meaning. Both sides are lower-cased, which makes the match
         ' case-insensitive.
-        Me.dgvMovimientos.DataSource = (From m In Me.Cls.lst_Movimiento
-                                        Where System.Text.RegularExpressions.Regex.IsMatch(m.v_ProdStk.ToLower(), txtFiltrarResultados.Text.ToLower())
-                                        Select m).ToList
+        Try
+            Me.dgvMovimientos.DataSource = (From m In Me.lstAgrupados.Cast(Of Object)()
+                                            Where System.Text.RegularExpressions.Regex.IsMatch(m.v_ProdStk.ToLower(), txtFiltrarResultados.Text.ToLower())
+                                            Select m).ToList
+        Catch ex As ArgumentException
+        End Try
     End Sub
 
     Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
@@ -263,6 +269,7 @@ Public Class DlgMovimiento
         ' ShowDialog needs a top-level form, so any MDI parent is cleared first.
         frm.MdiParent = Nothing
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub btnVerRemito_Click(sender As Object, e As EventArgs) Handles btnVerRemito.Click
