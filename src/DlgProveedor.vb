@@ -29,7 +29,9 @@ Public Class DlgProveedor : Inherits modEntidad.DlgProveedor
 
     Private Sub dgvProveedores_KeyDown(sender As Object, e As KeyEventArgs) Handles dgvProveedores.KeyDown
         If e.KeyCode = Keys.Enter Then
-            btnGestionProveedor_Click(Nothing, Nothing)
+            If Not Me.Modal Then
+                btnGestionProveedor_Click(Nothing, Nothing)
+            End If
             ' Keeps the grid from moving to the next row on Enter.
             e.SuppressKeyPress = True
         End If
