@@ -21,10 +21,10 @@ Partial Public Class FrmAsociado
     Private tipoCarDocumentoCli As String = "DOCUMENTO CLIENTE"
     Private _tienePermisoVendedor As Boolean = False
     ''' <summary>
-    ''' Evaluated by the field initializer, before any constructor body runs, so it reads the
-    ''' session instance current at that moment, not the one the second constructor assigns.
+    ''' Set by each constructor from the session instance current at that moment; the second
+    ''' constructor sets it after assigning its session.
     ''' </summary>
-    Private esParaguay As Boolean = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
+    Private esParaguay As Boolean
     Private webcam As New modEntidad.WebCam
     Private traerFotosWS As Boolean = True
 
@@ -36,6 +36,7 @@ Partial Public Class FrmAsociado
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         Cls.Cliente.EstadoFila = "N"c
         Me.txtDocumento.Text = Dni
+        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
 
     End Sub
     ''' <summary>
@@ -54,6 +55,7 @@ Partial Public Class FrmAsociado
         Cls.Cliente.EstadoFila = "U"c
         Me.cbxSucursal.Enabled = False
         ClsVariablesSesion.Instancia = varSes
+        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
     Sub New(ByVal Cli As cliente)
 
@@ -65,6 +67,7 @@ Partial Public Class FrmAsociado
         Cls.Cliente.entidad_id = Cli.entidad_id
         Cls.Cliente.EstadoFila = "U"c
         Me.cbxSucursal.Enabled = False
+        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
 
     Sub New(ByVal ent As entidad)
@@ -74,6 +77,7 @@ Partial Public Class FrmAsociado
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         Cls.cargarEntidadEnCliente(ent)
+        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
 
 
