@@ -431,6 +431,7 @@ Partial Public Class FrmAsociado
         Dim fmail As New FrmMail(ClsVariablesSesion.Instancia)
         If fmail.ShowDialog = DialogResult.OK Then
             Cls.Cliente.lstMail.Add(fmail.Tag)
+            bgsEmail.DataSource = Cls.Cliente.lstMail.Where(Function(em) Not em.EstadoFila Like "D").ToList
             bgsEmail.ResetBindings(False)
         End If
 
@@ -445,6 +446,7 @@ Partial Public Class FrmAsociado
                 bgsEmail.DataSource = Cls.Cliente.lstMail.Where(Function(em) Not em.EstadoFila Like "D").ToList
             Else
                 Cls.Cliente.lstMail.Remove(lstMail.SelectedItem)
+                bgsEmail.DataSource = Cls.Cliente.lstMail.Where(Function(em) Not em.EstadoFila Like "D").ToList
             End If
             bgsEmail.ResetBindings(False)
         End If
