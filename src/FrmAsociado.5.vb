@@ -11,7 +11,7 @@ Partial Public Class FrmAsociado
 
     Private Sub btnBuscarDiagMed_Click(sender As Object, e As EventArgs) Handles btnBuscarDiagMed.Click
 
-        Dim frm As Form = New FrmCaracteristica(ClsVariablesSesion.Instancia, True, "DIAGNOSTICO", True)
+        Using frm As Form = New FrmCaracteristica(ClsVariablesSesion.Instancia, True, "DIAGNOSTICO", True)
         If frm.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' On OK the dialog returns its selected characteristics in Tag.
             For Each caracteristica As caracteristica In frm.Tag
@@ -34,6 +34,7 @@ Partial Public Class FrmAsociado
             ' changes. It has to be reassigned after every add or remove.
             dgvEntidadCaracteristicas.DataSource = Cls.Cliente.Entidad.lstEntidadCaracteristica.FindAll(Function(x) x.EstadoFila <> "D").ToList
         End If
+        End Using
     End Sub
 
     Private Sub dgvEntidadCaracteristicas_SelectionChanged(sender As Object, e As EventArgs) Handles dgvEntidadCaracteristicas.SelectionChanged
