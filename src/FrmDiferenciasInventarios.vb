@@ -68,13 +68,14 @@ Public Class FrmDiferenciasInventarios
     End Sub
 
     Private Sub btnRealizarControlDeposito_Click(sender As Object, e As EventArgs) Handles btnRealizarControlDeposito.Click
-        Dim newFrmDeposito As New FrmInventarioDeposito(Cls.InventarioDeposito)
+        Using newFrmDeposito As New FrmInventarioDeposito(Cls.InventarioDeposito)
         If newFrmDeposito.ShowDialog = Windows.Forms.DialogResult.OK Then
             Cls.InventarioDeposito = Nothing
             ' Re-runs the selection handler so the differences grid is rebuilt from the current
             ' row after the check.
             dgvInventarioDepositos_SelectionChanged(Nothing, Nothing)
         End If
+        End Using
     End Sub
     Private Sub btnExcel_Click(sender As Object, e As EventArgs) Handles btnExcel.Click
         If dgvDiferencias.RowCount = 0 Then Exit Sub
