@@ -71,11 +71,11 @@ Public Class FrmEnvioRecepcionBco
             For Each fila In lstfilt
                 If item.Importe > 0 Then
                     If fila.haber < fila.debe Then
-                        If item.Importe >= fila.debe Then
+                        If item.Importe >= fila.debe - fila.haber Then
+                            item.Importe -= fila.debe - fila.haber
                             fila.haber = fila.debe
-                            item.Importe -= fila.debe
                         Else
-                            fila.haber = item.Importe
+                            fila.haber += item.Importe
                             item.Importe -= item.Importe
                         End If
                     End If
@@ -102,7 +102,7 @@ Public Class FrmEnvioRecepcionBco
         lblTotalRecibido.Text = String.Format("{0:c}", sumRecibido)
         ' recibidoREG counts every response record, confirmed or not, so this can exceed 100 %.
         ' For example, 12 records against 10 charges shows 120.00 %.
-        lblPorcentajeReg.Text = String.Format("{0:P2}.", recibidoREG / enviadoREG)
+        lblPorcentajeReg.Text = String.Format("{0:P2}.", If(enviadoREG = 0, 0.0, recibidoREG / enviadoREG))
         ' A zero sent total shows 0 % instead of dividing.
         lblPorcentajeTotal.Text = String.Format("{0:P2}.", If(sumEnviado = 0, 0D, sumRecibido / sumEnviado))
 
