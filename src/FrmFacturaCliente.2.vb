@@ -71,6 +71,7 @@ Partial Public Class FrmFacturaCliente
                 fac_linea.Deposito = VNPLinea.Deposito
                 fac_linea.servicio_id = VNPLinea.servicio_id
                 fac_linea.promocion_linea_id = VNPLinea.promocion_linea_id
+                fac_linea.orden_id = VNPLinea.orden_id
 
                 ' An order line is kept only while its instalment still has a positive balance.
                 ' Otherwise the order, service and stock ids are cleared, so the line survives
