@@ -58,6 +58,7 @@ Partial Public Class FrmFacturaCliente
         If Cls.Factura.tipo_factura = "NOTA DE CREDITO" And Cls.Factura.lst_FacturaLinea.Count() = 0 Then
             MessageBox.Show("Ya se han devuelto todos los productos de la factura.")
             Me.Close()
+            Exit Sub
         End If
 
         lblTitulo.Text = "Factura"
