@@ -89,10 +89,10 @@ Partial Public Class FrmFacturaCliente
                         If DlgIngresarCantidad.ShowDialog = Windows.Forms.DialogResult.OK AndAlso CInt(DlgIngresarCantidad.Tag) <> 0 Then
                             .cantidad = CInt(DlgIngresarCantidad.Tag)
                         Else
-                            ' Cancelling, or entering 0, leaves the whole method. Products after
-                            ' this one are not added, and ActualizarLineas is not called for lines
+                            ' Cancelling, or entering 0, stops the loop. Products after
+                            ' this one are not added, and ActualizarLineas is still called for lines
                             ' already appended.
-                            Exit Sub
+                            Exit For
                         End If
                     End If
                     .vTipoIvaAdic = prod_stk.Producto.vTipoIvaAdic
@@ -272,7 +272,7 @@ Partial Public Class FrmFacturaCliente
             End If
             ' Removing a refinancing service also discards the pending journal entry tied to this
             ' invoice.
-            If Cls.FacturaLinea.servicio_id > 0 And Cls.FacturaLinea.Servicio.tipo = "REFINANCIACION" Then
+            If Cls.FacturaLinea.servicio_id > 0 AndAlso Cls.FacturaLinea.Servicio.tipo = "REFINANCIACION" Then
                 Dim libroDiario As New libro_diario
                 libroDiario = ClsCob.lst_LibroDiarioBlack.Find(Function(x) x.factura_origen_sub_id = Cls.Factura.id)
                 If Not libroDiario Is Nothing Then
@@ -300,8 +300,8 @@ Partial Public Class FrmFacturaCliente
         Call SeleccionarLinea() 'obtener el id de la linea para eliminar
         ' This removes every line whose stock item has the same producto_id, not only the selected
         ' row.
-        Cls.Factura.lst_FacturaLinea.RemoveAll(Function(x) x.Producto_stk.producto_id = Cls.FacturaLinea.Producto_stk.producto_id)
-        If Cls.FacturaLinea.servicio_id > 0 And Cls.FacturaLinea.Servicio.tipo = "REFINANCIACION" Then
+        Cls.Factura.lst_FacturaLinea.RemoveAll(Function(x) x Is Cls.FacturaLinea OrElse (Cls.FacturaLinea.producto_stk_id > 0 AndAlso x.Producto_stk.producto_id = Cls.FacturaLinea.Producto_stk.producto_id))
+        If Cls.FacturaLinea.servicio_id > 0 AndAlso Cls.FacturaLinea.Servicio.tipo = "REFINANCIACION" Then
             Dim libroDiario As New libro_diario
             libroDiario = ClsCob.lst_LibroDiarioBlack.Find(Function(x) x.factura_origen_sub_id = Cls.Factura.id)
             If Not libroDiario Is Nothing Then
@@ -366,7 +366,7 @@ Partial Public Class FrmFacturaCliente
         End If
         ' The grid may have no current row, or no bound item, when the menu opens.
         If Not dgvLineas.CurrentRow Is Nothing AndAlso Not dgvLineas.CurrentRow.DataBoundItem Is Nothing Then
-            btnDetalleCombo.Enabled = CType(dgvLineas.CurrentRow.DataBoundItem.Producto, producto).v_EsCombo
+            btnDetalleCombo.Enabled = CType(dgvLineas.CurrentRow.DataBoundItem.Producto, producto) IsNot Nothing AndAlso CType(dgvLineas.CurrentRow.DataBoundItem.Producto, producto).v_EsCombo
 
             Dim lst_factura_linea As List(Of factura_linea) = dgvLineas.CurrentRow.DataBoundItem.lstFacturaLinea
             ' If any grouped line comes from a prefactura line, the action adds current stock
