@@ -269,10 +269,10 @@ Partial Public Class FrmFacturaCliente
                     .iva = ivaMas.First.iva
                     .vTipoIvaAdic = ivaMas.First.vTipoIvaAdic
                 End If
-                Me.Cls.Factura.lst_FacturaLinea.Add(Me.Cls.FacturaLinea)
+                If Me.Cls.FacturaLinea.servicio_id = CInt(id) Then Me.Cls.Factura.lst_FacturaLinea.Add(Me.Cls.FacturaLinea)
             End With
 
-            ' If the service id differs from the parameter, the line stays added but the grid and
+            ' If the service id differs from the parameter, the line is not added and the grid and
             ' totals are not refreshed.
             If Not (Me.Cls.FacturaLinea.servicio_id = id) Then Exit Sub
             Cls.ActualizarGrilla(Me.dgvLineas, True)
@@ -413,8 +413,8 @@ Partial Public Class FrmFacturaCliente
             btnAgregarPago.Visible = False
             btnEliminarPago.Enabled = True
             btnModificarPago.Enabled = True
-            ' Change is offered only while the difference is negative.
-            If CalcularDiferencia() < 0 Then
+            ' Change is offered only while the difference is positive.
+            If CalcularDiferencia() > 0 Then
                 btnVuelto.Enabled = True
             End If
             ' Annul is offered only for a card payment that has a cupon, is not itself an
