@@ -12,6 +12,15 @@ Partial Public Class FrmFacturaCliente
     ''' </summary>
     Private Function CalcularTotalFactura() As Decimal
 
+        ' Runs before the sums below, so recalculated bonificacion values reach TotalPromo on
+        ' this call.
+        For Each lin As factura_linea In Cls.Factura.lst_FacturaLinea.Where(Function(l) l.promocion_linea_id > 0 And l.precio = 0).ToList()
+            If lin.Promocion_linea.tipo = "PORCENTAJE" Then
+                ' A PERCENTAGE promotion with a zero price is valued against the total before the
+                ' general discount. For example, 2000 with descuento 15 gives 300.
+                lin.bonificacion = Cls.Factura.v_TotSinBonifGral * lin.Promocion_linea.descuento / 100
+            End If
+        Next
         ' TotalPromo covers every promotion line. TotalPromoEsp covers only promotion lines with
         ' no order and no stock product. ControlarPromociones uses the gap between them.
         TotalPromo = Cls.Factura.lst_FacturaLinea.Where(Function(l) l.promocion_linea_id <> 0).ToList().Sum(Function(x) x.bonificacion)
@@ -25,15 +34,6 @@ Partial Public Class FrmFacturaCliente
         lblTotalFactura.Text = $"Total: {Total:c}"
         TotalPedido = Total
         CalcularDiferencia()
-        ' Runs after the sums above, so recalculated bonificacion values reach TotalPromo only on
-        ' the next call.
-        For Each lin As factura_linea In Cls.Factura.lst_FacturaLinea.Where(Function(l) l.promocion_linea_id > 0 And l.precio = 0).ToList()
-            If lin.Promocion_linea.tipo = "PORCENTAJE" Then
-                ' A PERCENTAGE promotion with a zero price is valued against the total before the
-                ' general discount. For example, 2000 with descuento 15 gives 300.
-                lin.bonificacion = Cls.Factura.v_TotSinBonifGral * lin.Promocion_linea.descuento / 100
-            End If
-        Next
         lblCantProductos.Text = "Productos: " & Cls.Factura.lst_FacturaLinea.Where(Function(l) l.producto_stk_id > 0).Sum(Function(l) l.cantidad)
         If nudCuotas.Value > 0 Then
             ' Uses v_TotalFactura, which excludes interest. For example, 1000 over 3 installments
@@ -55,9 +55,9 @@ Partial Public Class FrmFacturaCliente
             pago_tot += Pag.v_total
             If Pag.Forma_pago.tipo.Contains("CTA CTE") Then
                 If Pag.PagoCtaCte.interes > 0 Then
-                    ' The value is assigned, not added. With several financed CTA CTE payments,
-                    ' only the last one's interest counts.
-                    TotalIntereses = Pag.v_total - Pag.ImportePesos
+                    ' The value is added, so with several financed CTA CTE payments every
+                    ' payment's interest counts.
+                    TotalIntereses += Pag.v_total - Pag.ImportePesos
                     ' Recomputes the total so it includes the interest. The difference computed
                     ' inside still uses the old TotalPago until the call below.
                     CalcularTotalFactura()
