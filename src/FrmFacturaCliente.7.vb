@@ -160,6 +160,8 @@ Partial Public Class FrmFacturaCliente
                         ' through. Any exception from here on rolls back and refunds them,
                         ' including the credit note's depot prompt being cancelled.
                         Cls.IniciarTrn()
+                        Dim pagosLoteNuevo As New List(Of pago)
+                        Dim fiscalLoteNuevo As Boolean = False
 
                         Try
                             With Cls.Factura
@@ -185,6 +187,7 @@ Partial Public Class FrmFacturaCliente
                                         End If
                                         pagoTrj.PagoTarjeta.lote_id = ClsLoteTarj.Lote.id
                                         pagoTrj.PagoTarjeta.lote = ClsLoteTarj.Lote.nro_lote
+                                        pagosLoteNuevo.Add(pagoTrj)
                                     End If
                                 Next
                                 If .tipo_factura <> "NOTA DE CREDITO" Then
@@ -197,6 +200,7 @@ Partial Public Class FrmFacturaCliente
                                             cfiscal.FiscalLote = Cls.FiscalLote
                                             cfiscal.PersistirLote(Cls.getConn, Cls.gettrn)
                                             Cls.FiscalLote.id = cfiscal.FiscalLote.id
+                                            fiscalLoteNuevo = True
                                         End If
                                     End If
                                     If Cls.Factura.Prefactura.id > 0 Then
@@ -244,6 +248,11 @@ Partial Public Class FrmFacturaCliente
                             Alta = True
                         Catch ex As Exception
                             Cls.gettrn.Rollback()
+                            For Each pagoLote In pagosLoteNuevo
+                                pagoLote.PagoTarjeta.lote_id = 0
+                                pagoLote.PagoTarjeta.Lote_.id = 0
+                            Next
+                            If fiscalLoteNuevo Then Cls.FiscalLote.id = 0
                             MessageBox.Show("Ha ocurrido un error al intentar guardar los datos." & vbNewLine & ex.Message)
                             If Cls.Factura.tipo_factura = "VENTA" AndAlso Not respuestaMP Is Nothing AndAlso Not respuestaMP.Status Is Nothing AndAlso respuestaMP.Status.ToUpper = "APPROVED" Then
                                 modWebServices.mp_pago.DevolverPago(respuestaMP)
