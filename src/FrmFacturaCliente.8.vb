@@ -134,7 +134,7 @@ Partial Public Class FrmFacturaCliente
         If e.KeyChar = Chr(13) Then
             e.Handled = True
             SendKeys.Send("{TAB}")
-        ElseIf e.KeyChar = "t" AndAlso dgvPago.RowCount = 0 Then
+        ElseIf e.KeyChar = "t" AndAlso dgvPago.RowCount = 0 AndAlso IsNumeric(txtMonto.Text) Then
             ' Exists and Find use the same predicate, so Find below always returns a method and
             ' Forma_pago.id cannot hit Nothing.
             If ClsEnumerados.Instancia.Formas_Pago.Exists(Function(f) f.aplicable.ToLower.Contains("cliente") And f.tipo = "TARJETA" And f.hasAdicional("comprobante", "FACTURA")) Then
@@ -208,8 +208,8 @@ Partial Public Class FrmFacturaCliente
             ' 300.
             Return nudCuotas.Value * Math.Round((DirectCast(cbxFormaPago.SelectedItem, forma_pago).Moneda.CotizarDePeso(CDec(txtMonto.Text))), 2)
         Else
-            ' CDec throws if txtMonto is not numeric. btnAddPago checks IsNumeric first, but the
-            ' "t" shortcut does not.
+            ' CDec throws if txtMonto is not numeric. btnAddPago and the "t" shortcut check
+            ' IsNumeric first.
             Return nudCuotas.Value * CDec(txtMonto.Text)
         End If
     End Function
@@ -293,6 +293,7 @@ Partial Public Class FrmFacturaCliente
         End If
     End Sub
     Private Sub btnBuscarStockActual_Click(sender As Object, e As EventArgs) Handles btnBuscarStockActual.Click
+        If dgvLineas.CurrentRow Is Nothing Then Exit Sub
         Dim lineas As List(Of factura_linea) = dgvLineas.CurrentRow.DataBoundItem.lstFacturaLinea
         If lineas Is Nothing OrElse lineas.Count = 0 Then Return
 
