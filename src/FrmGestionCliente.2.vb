@@ -24,9 +24,11 @@ Partial Public Class FrmGestionCliente
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
         Cls.Cliente = cli
+        ClsCom.Cliente = cli
         Me.strPestañaActual = strPestañaActual
         Me.maximizada = maximizada
         Me.objetoAUbicar = objetoAUbicar
+        Inicializar()
         ' Add any initialization after the InitializeComponent() call.
 
     End Sub
@@ -75,7 +77,9 @@ Partial Public Class FrmGestionCliente
 
         AdecuarEstilos()
 
-        Me.WindowState = FormWindowState.Maximized
+        If Me.maximizada Then
+            Me.WindowState = FormWindowState.Maximized
+        End If
 
         ' Designer tab pages are dropped so only the four fixed tabs show, in this order;
         ' permitted tabs are inserted before tbpCuenta further down.
