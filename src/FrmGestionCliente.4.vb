@@ -362,6 +362,8 @@ Partial Public Class FrmGestionCliente
                     If Cls.EliminarPrefactura(dgvPrefactura.CurrentRow.DataBoundItem) Then
                         Cls.gettrn.Commit()
                         paso = True
+                    Else
+                        Cls.gettrn.Rollback()
                     End If
                 Catch ex As Exception
                     Cls.gettrn.Rollback()
@@ -382,7 +384,7 @@ Partial Public Class FrmGestionCliente
         For Each i As ToolStripItem In cmsPrefactura.Items
             i.Enabled = False
         Next
-        If dgvPrefactura.SelectedRows.Count = 1 And Not CType(dgvPrefactura.CurrentRow.DataBoundItem, prefactura).v_estaAnulada Then
+        If dgvPrefactura.CurrentRow IsNot Nothing AndAlso dgvPrefactura.SelectedRows.Count = 1 AndAlso Not CType(dgvPrefactura.CurrentRow.DataBoundItem, prefactura).v_estaAnulada Then
             btnEliminarPrefactura.Enabled = True
             btnFacturarPrefactura.Enabled = True
             btnFacturarPrefacturaPrueba.Enabled = True
@@ -418,11 +420,11 @@ Partial Public Class FrmGestionCliente
             If rvCuenta.ProcessingState <> ProcessingState.Processing Then
                 If verCuentaComprobane Then
                     Dim listComprobantes = ArmarListaFacturas()
-                    ' The start date becomes the newest date among the selected invoices, because
-                    ' the list is sorted by date descending and the first item is taken. For
-                    ' example, selecting invoices dated 10 March and 2 May sets the start to 2
-                    ' May.
-                    dtpDesdeCuenta.Value = (From f In listComprobantes Order By f.fecha Descending Select f).ToList.First.fecha
+                    ' The start date becomes the oldest date among the selected invoices, because
+                    ' the list is sorted by date ascending and the first item is taken. For
+                    ' example, selecting invoices dated 10 March and 2 May sets the start to 10
+                    ' March.
+                    dtpDesdeCuenta.Value = (From f In listComprobantes Order By f.fecha Ascending Select f).ToList.First.fecha
                     ' Only the numbers of the selected invoices are passed, which limits the new
                     ' statement to those invoices.
                     ecntanvo.CargarDatos(dtpDesdeCuenta.Value, dtpHastaCuenta.Value, Cls.Cliente, Nothing, (From f In listComprobantes Select f.nro_factura).ToList())
