@@ -86,6 +86,7 @@ Partial Public Class FrmGestionCliente
         End If
     End Sub
     Private Sub ReImprimirReciboToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReImprimirReciboToolStripMenuItem.Click
+        If dgvRecibos.CurrentRow Is Nothing Then Exit Sub
         Dim frm As New FrmConsultaReports : frm = New FrmConsultaReports
         Dim Report As New rptReciboDetallado(ClsVariablesSesion.Instancia)
         Report.CargarDatos(CType(dgvRecibos.CurrentRow.DataBoundItem, recibo), False)
@@ -234,12 +235,14 @@ Partial Public Class FrmGestionCliente
                             ' lines with one of them measuring 250 px in a 100 px box gives 2 +
                             ' Int(2.5) = 4 rows, or 60 px. A box with no lines keeps its height.
                             Dim alto As Integer = c.Lines.Length
-                            For Each s As Object In c.Lines
-                                If Me.CreateGraphics.MeasureString(s, New Font("Verdana", 8)).Width > c.Width Then
-                                    alto += Int(Me.CreateGraphics.MeasureString(s, New Font("Verdana", 8)).Width / c.Width)
-                                End If
-                                c.Height = alto * 15
-                            Next
+                            Using g As Graphics = Me.CreateGraphics, fnt As New Font("Verdana", 8)
+                                For Each s As Object In c.Lines
+                                    If g.MeasureString(s, fnt).Width > c.Width Then
+                                        alto += Int(g.MeasureString(s, fnt).Width / c.Width)
+                                    End If
+                                    c.Height = alto * 15
+                                Next
+                            End Using
                     End Select
                 Next
                 ' The entity label is right-aligned, with the "Para" label 3 px to its left. The
