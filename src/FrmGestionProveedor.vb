@@ -99,6 +99,8 @@ Public Class FrmGestionProveedor
 
     Private Sub FrmGestionProveedor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         modEstilos.ClsEstilo.AplicarEstilo(Me, modEntities.ClsVariablesSesion.Instancia)
+        Me.KeyPreview = True
+        If maximizada Then Me.WindowState = FormWindowState.Maximized
         Me.Text = "Gestión del proveedor: " & Cls.Proveedor.v_ProveedorAyN
         If maximizada Then Me.WindowState = FormWindowState.Maximized
 
