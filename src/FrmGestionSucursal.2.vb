@@ -294,7 +294,7 @@ Partial Public Class FrmGestionSucursal
             Else
                 dgvRemitoMovimientos.DataSource = New SortList(Of remitoLineaViewModel)(ClsModCompraRemito.getRemitoLineas(chkRemitoLineaAgrupado.Checked))
                 dgvRemitoMovimientos.Sort(colRemitoMoviminentoCodigo, System.ComponentModel.ListSortDirection.Ascending)
-                dgvRemitoMovimientos.Sort(colRemitoMoviminentoCodigo, System.ComponentModel.ListSortDirection.Ascending)
+                dgvRemitoLineaAgrupado.DataSource = Nothing
             End If
             gbxDetalleRemito.Text = "Detalle Remito Nro.: " & ClsModCompraRemito.Remito.num_remito
         Else
@@ -392,6 +392,7 @@ Partial Public Class FrmGestionSucursal
                         Cls.gettrn.Rollback()
                         MessageBox.Show("Error al intentar anular el remito." & vbNewLine & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
+                    BuscarRemitos()
                 End If
             End If
         End If
