@@ -234,6 +234,7 @@ Public Class FrmImportarPreciosExcel
     Private Sub btnImportar_Click(sender As Object, e As EventArgs) Handles btnImportar.Click
 
         LstTablaExcel = New List(Of TablaExcel)
+        btnActualizarPrecios.Enabled = False
         LstProductoNoEncontrado = New List(Of producto)
         Dim dt As New DataTable
         Dim dsExcel As New DataSet
@@ -265,7 +266,7 @@ Public Class FrmImportarPreciosExcel
                             ' CDec throws on non-numeric text. The Catch below then aborts the
                             ' whole import, and none of the rows read so far are shown.
                             .precioVenta = CDec(IIf(IsDBNull(row("Precio_Venta")) = True, 0, row("Precio_Venta")))
-                            .MayoristaBase = CDec(IIf(IsDBNull(row("Mayorista")) = True, 0, row("Mayorista")))
+                            .MayoristaBase = CDec(If(dt.Columns.Contains("Mayorista") = False OrElse IsDBNull(row("Mayorista")) = True, 0, row("Mayorista")))
                             ' LstTablaExcel holds only rows already matched to a product, so a
                             ' repeated code pair is flagged only when an earlier copy was matched.
                             ' Flagged rows are still added and updated, so a later duplicate
@@ -411,7 +412,7 @@ Public Class FrmImportarPreciosExcel
                 ' Same rule for the wholesale price, matching the form's note that a zero
                 ' wholesale price is not updated.
                 If tabImportarExcel.MayoristaBase > 0 Then
-                    tabImportarExcel.Producto.lstProductoCalculo = lstComp.FindAll(Function(x) x.producto_id = tabImportarExcel.Producto.id)
+                    If tabImportarExcel.precioVenta <= 0 Then tabImportarExcel.Producto.lstProductoCalculo = lstComp.FindAll(Function(x) x.producto_id = tabImportarExcel.Producto.id)
                     Dim calculo As New producto_calculo
                     calculo = tabImportarExcel.Producto.lstProductoCalculo.Find(Function(x) x.Tipo_producto_calculo.tipo = "MAYORISTA")
                     If calculo Is Nothing = False AndAlso calculo.id > 0 Then

@@ -339,12 +339,16 @@ Public Class StockTests
         Sesion.Abrir()
         Dim batidora = NuevoProducto("BATIDORA 500 W", "7790001000502", "BT-500", 40000)
         Dim licuadora = NuevoProducto("LICUADORA 1,5 L", "7790001000503", "LC-15", 35000)
+        ' A product with no stored price at all.
+        Dim tostadora = NuevoProducto("TOSTADORA", "7790001000504", "TS-1", 0)
+        Escalar("DELETE FROM producto_calculo WHERE producto_id=@p0", tostadora)
         Dim archivo = IO.Path.Combine(IO.Path.GetTempPath(), "precios_stock_" & Guid.NewGuid.ToString("N") & ".xlsx")
         Using libro As New XLWorkbook
             Dim hoja = libro.Worksheets.Add("Precios")
             Dim filas = {({"Codigo_Barra", "Codigo_Proveedor", "Precio_Venta", "Mayorista"}),
                          ({"7790001000502", "BT-500", "42000", "39000"}),
                          ({"", "LC-15", "36000", "0"}),
+                         ({"7790001000504", "TS-1", "15000", "14000"}),
                          ({"7799999999999", "", "1000", "0"})}
             For i = 0 To filas.Length - 1
                 For c = 0 To 3
@@ -360,7 +364,7 @@ Public Class StockTests
             f.Show()
             Application.DoEvents()
             Respondiendo(Sub() Campo(Of Button)(f, "btnImportar").PerformClick(), ElegirArchivo(archivo, "Open"))
-            Assert.Equal(2, Campo(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
+            Assert.Equal(3, Campo(Of DataGridView)(f, "dgvExcelProcesado").Rows.Count)
             Dim noEncontrados = Campo(Of DataGridView)(f, "dgvCodigosNoEncontrados")
             Assert.Equal("7799999999999", DirectCast(noEncontrados.Rows.Cast(Of DataGridViewRow).Single.DataBoundItem, producto).cod_bar)
             Respondiendo(Sub() Campo(Of Button)(f, "btnActualizarPrecios").PerformClick(), Pulsar("Yes"), Pulsar("OK"))
@@ -374,9 +378,11 @@ Public Class StockTests
         Assert.Equal(39000D, precio(batidora, "MAYORISTA"))
         Assert.Equal(36000D, precio(licuadora, "PRECIO VENTA"))
         Assert.Equal(0D, precio(licuadora, "MAYORISTA"))
+        Assert.Equal(15000D, precio(tostadora, "PRECIO VENTA"))
+        Assert.Equal(14000D, precio(tostadora, "MAYORISTA"))
         Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=@p0 AND importe=40000", batidora)))
         Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM producto_calculo_historico WHERE producto_id=@p0 AND importe=35000", licuadora)))
-        Assert.Equal(logs + 2, CLng(Escalar("SELECT COUNT(*) FROM log")))
+        Assert.Equal(logs + 3, CLng(Escalar("SELECT COUNT(*) FROM log")))
         Assert.Equal(1L, CLng(Escalar("SELECT COUNT(*) FROM log WHERE tabla='producto_calculo' AND clave=@p0", CStr(licuadora))))
     End Sub
 
