@@ -22,13 +22,14 @@ Public Class FrmInventarioDeposito
         ' topFila is the Y position of the next row in panel coordinates. Rows are 43 px apart, so
         ' the third row starts at 17 + 86 = 103.
         topFila = 17
-        Cls.InventarioDeposito.lst_InventarioDepositoProducto.OrderBy(Function(x) x.v_Producto)
+        Cls.InventarioDeposito.lst_InventarioDepositoProducto.Sort(Function(a, b) String.Compare(a.v_Producto, b.v_Producto))
         For Each p In Cls.InventarioDeposito.lst_InventarioDepositoProducto
             DibujarLinea(p)
         Next
         DibujarAgregarProducto()
 
-        lblCantProd.Text = "Productos: "
+        lblCantProd.Text = "Productos: " & Cls.InventarioDeposito.lst_InventarioDepositoProducto.Count.ToString
+        NUD_ValueChanged(Nothing, Nothing)
         lblTotSistema.Text = Cls.InventarioDeposito.lst_InventarioDepositoProducto.Sum(Function(x) x.sistema).ToString
 
     End Sub
@@ -194,7 +195,7 @@ Public Class FrmInventarioDeposito
         For Each Ctl As Control In pnlProductos.Controls
 
             If Ctl.Name.ToLower.Contains("lblproducto") Then
-                Ctl.Width = lblTitSistema.Left - lblTitProducto.Left
+                Ctl.Width = lblTitSistema.Left - pnlProductos.Left - Ctl.Left
             ElseIf Ctl.Name.ToLower.Contains("lblsistema") Then
                 Ctl.Left = lblTitSistema.Left - pnlProductos.Left
             ElseIf Ctl.Name.ToLower.Contains("nudfisico") Then
@@ -246,7 +247,7 @@ Public Class FrmInventarioDeposito
             sender.tag = Cls.InventarioDepositoProducto
             ToolTip1.SetToolTip(sender, Cls.InventarioDepositoProducto.v_Diferencias)
         End If
-        If Cls.InventarioDepositoProducto.lst_InventarioDiferencia.Count > 0 Then
+        If DirectCast(DirectCast(sender, Button).Tag, inventario_deposito_producto).lst_InventarioDiferencia.Count > 0 Then
             DirectCast(sender, Button).Image = My.Resources.Resources.notificaciones
         Else
             DirectCast(sender, Button).Image = My.Resources.Resources.buscar
@@ -272,6 +273,10 @@ Public Class FrmInventarioDeposito
                 .fisico = 1
                 .EstadoFila = "N"
             End With
+            If Cls.InventarioDeposito.lst_InventarioDepositoProducto.Exists(Function(x) x.producto_id = Cls.InventarioDepositoProducto.producto_id) Then
+                MessageBox.Show("El producto ya se encuentra en el inventario.", "Atención")
+                Exit Sub
+            End If
             Dim Aux As New Button
 
 
@@ -298,6 +303,7 @@ Public Class FrmInventarioDeposito
                 End If
 
                 DibujarLinea(Cls.InventarioDepositoProducto)
+                NUD_ValueChanged(Nothing, Nothing)
 
                 ' topFila has already advanced past the new row, so the add button ends up just
                 ' below it.
