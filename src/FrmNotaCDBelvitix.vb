@@ -47,8 +47,9 @@ Public Class FrmNotaCDBelvitix
         Me.cbxTipo.Text = "C"
         Me.cbxTipo.Enabled = False
 
-        ' Find returns Nothing when no point of sale matches, and reading .id then throws.
-        Cls.Factura.pto_vta_id = ClsEnumerados.Instancia.lstPtoVta.Find(Function(x) x.conciliado = Cls.Factura.conciliado And x.sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id And x.hasAdicional("TIPO_FACTURA", "FC")).id
+        ' Find returns Nothing when no point of sale matches, and the id is then left as it is.
+        Dim ptoVta = ClsEnumerados.Instancia.lstPtoVta.Find(Function(x) x.conciliado = Cls.Factura.conciliado And x.sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id And x.hasAdicional("TIPO_FACTURA", "FC"))
+        If ptoVta IsNot Nothing Then Cls.Factura.pto_vta_id = ptoVta.id
 
         Me.cbxPtoVta.SelectedValue = Cls.Factura.pto_vta_id
         Me.cbxPtoVta.Enabled = False
