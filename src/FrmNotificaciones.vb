@@ -76,6 +76,8 @@ Public Class FrmNotificaciones
             If Not .fecha_fin = "1900-01-01" Then
                 dtpFin.Value = .fecha_fin
                 chkFin.Checked = True
+            Else
+                chkFin.Checked = False
             End If
             .EstadoFila = "U"c
 
@@ -86,6 +88,12 @@ Public Class FrmNotificaciones
 
             ' A receptor with usuario_id > 0 is a user, otherwise one with rol_id > 0 is a role;
             ' only top-level nodes are searched, and their Tag must hold that type.
+            For Each nd As TreeNode In trvUsuariosEdicion.Nodes
+                nd.Checked = False
+            Next
+            For Each nd As TreeNode In trvRolesEdicion.Nodes
+                nd.Checked = False
+            Next
             For Each rec As notificacion_receptor In .lstNotificacionReceptor
                 If rec.usuario_id > 0 Then
                     For Each nd As TreeNode In trvUsuariosEdicion.Nodes
@@ -107,8 +115,8 @@ Public Class FrmNotificaciones
         With Cls.Notificacion
             .mensaje = CStr(myvar)
             .fecha_inicio = dtpInicio.Value
-            ' With chkFin unchecked, fecha_fin keeps whatever value it already had.
-            If chkFin.Checked Then .fecha_fin = dtpFin.Value
+            ' With chkFin unchecked, fecha_fin is set to 1900-01-01, meaning no end date.
+            If chkFin.Checked Then .fecha_fin = dtpFin.Value Else .fecha_fin = "1900-01-01"
         End With
         Try
             Cls.IniciarTrn()
