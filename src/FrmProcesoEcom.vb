@@ -21,6 +21,7 @@ Public Class FrmProcesoEcom
     Private Sub btnSeleArchivo_Click(sender As Object, e As EventArgs) Handles btnSeleArchivo.Click
         Cls.ImportarArchivoBcoCtes(ProgressBar1, LbaDetalle)
         dgvDescEcom.DataSource = Cls.lstArchivoEcom
+        lblError.Visible = False
         btnAceptar.Enabled = Cls.lstArchivoEcom.Count > 0
 
         If Cls.lstArchivoEcom.Count > 0 Then
