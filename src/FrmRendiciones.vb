@@ -121,7 +121,14 @@ Public Class FrmRendiciones
                             fecha = modEntities.ClsMain.FechaHoy.Day & modEntities.ClsMain.FechaHoy.Month & modEntities.ClsMain.FechaHoy.Year
                             ' Copy and then delete, so the original survives if the delete fails.
                             ' The user is then warned to remove it by hand.
-                            My.Computer.FileSystem.CopyFile(cual, cual & "_procesado" & fecha)
+                            Try
+                                My.Computer.FileSystem.CopyFile(cual, cual & "_procesado" & fecha)
+                            Catch ex As Exception
+                                MessageBox.Show("No se pudo copiar el archivo procesado. Por favor recuerde renombrarlo para no volver a procesarlo." & vbCrLf & ex.Message,
+                                                "Copiando archivo",
+                                                MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Continue For
+                            End Try
                             Try
                                 My.Computer.FileSystem.DeleteFile(cual)
                             Catch ex As Exception
