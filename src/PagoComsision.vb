@@ -11,7 +11,7 @@ Public Class PagoComsision
     Private _comisionPorcentaje As Decimal
     Private _comisionImporte As Decimal
     Private _descripcion As String
-    Private _id As Integer
+    Private _id As String
 
     Public Sub New()
         ID = 0
