@@ -20,6 +20,8 @@ Partial Public Class FrmGestionSucursal
 
         Dim objRemito As New ClsRemito
 
+        If dgvRemitos.CurrentRow Is Nothing Then Exit Sub
+
         objRemito.Remito = CType(dgvRemitos.CurrentRow.DataBoundItem, remito)
 
         ' Permission is checked before the prompt, so a user without ELIMINAR_REMITO never sees
