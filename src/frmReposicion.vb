@@ -471,7 +471,7 @@ Public Class FrmReposicion
                 txtBuscar.Focus()
             End If
         End If
-        btnConfirmar.Enabled = (Cls.DepositoOrigenSeleccionado.id <> Cls.DepositoDestinoSeleccionado.id)
+        btnConfirmar.Enabled = (Cls.DepositoOrigenSeleccionado.id <> Cls.DepositoDestinoSeleccionado.id) And Cls.DepositoOrigenSeleccionado.id > 0 AndAlso Cls.DepositoDestinoSeleccionado.id > 0
     End Sub
 
     Private Sub lblDepositoOrigen_Enter(sender As Object, e As EventArgs) Handles lblDepositoOrigen.Enter
