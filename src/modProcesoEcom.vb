@@ -23,7 +23,7 @@ Class ClsProcesoEcom : Inherits ClsMain
 
         Dim lines As String()
         If ofDialog.ShowDialog() = vbOK Then
-            Dim reader As New IO.StreamReader(ofDialog.FileName, System.Text.Encoding.Default)
+            Using reader As New IO.StreamReader(ofDialog.FileName, System.Text.Encoding.Default)
             Dim str As String = ""
             Dim contents As String = My.Computer.FileSystem.ReadAllText(ofDialog.FileName)
             Progress.Minimum = 0
@@ -63,6 +63,7 @@ Class ClsProcesoEcom : Inherits ClsMain
                 End If
                 str = reader.ReadLine()
             End While
+            End Using
 
             Dim customer = New List(Of cliente)
             Dim lstClientesDocu = lstArchivoEcom.Select(Function(ae) ae.documento).Distinct().ToList
@@ -93,7 +94,7 @@ Class ClsProcesoEcom : Inherits ClsMain
 
         Dim lines As String()
         If ofDialog.ShowDialog() = vbOK Then
-            Dim reader As New IO.StreamReader(ofDialog.FileName, System.Text.Encoding.Default)
+            Using reader As New IO.StreamReader(ofDialog.FileName, System.Text.Encoding.Default)
             Dim str As String = ""
             Dim contents As String = My.Computer.FileSystem.ReadAllText(ofDialog.FileName)
             Progress.Minimum = 0
@@ -130,6 +131,7 @@ Class ClsProcesoEcom : Inherits ClsMain
                 End If
                 str = reader.ReadLine()
             End While
+            End Using
 
             Dim customer = New List(Of cliente)
             Dim lstClientesDocu = lstArchivoEcom.Select(Function(ae) ae.documento).Distinct().ToList
