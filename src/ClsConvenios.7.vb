@@ -188,10 +188,10 @@ Partial Public Class ClsConvenios
 
                 ' Escribe el archivo
                 Dim txtFinal = txtaux & Environment.NewLine & txt
-                ' The third argument True appends, so choosing an existing file adds this content
-                ' after whatever it already holds. Encoding.ASCII turns any character outside
+                ' The third argument False replaces the content of an existing file. Encoding.ASCII
+                ' turns any character outside
                 ' ASCII into "?", which keeps one byte per character but alters such text.
-                My.Computer.FileSystem.WriteAllText(saveFileDialog.FileName, txtFinal, True, Encoding.ASCII)
+                My.Computer.FileSystem.WriteAllText(saveFileDialog.FileName, txtFinal, False, Encoding.ASCII)
 
                 cantErr = lstLibroDiarioErrores.Count
 
@@ -403,9 +403,9 @@ Partial Public Class ClsConvenios
                 Dim txtFinal = txtH & Environment.NewLine & txtD & txtT
 
                 ' The file is header, newline, then detail lines each ending in a newline, then
-                ' the trailer with no final newline. As in the Macro file, True appends to an
+                ' the trailer with no final newline. As in the Macro file, False replaces an
                 ' existing file and Encoding.ASCII replaces characters outside ASCII with "?".
-                My.Computer.FileSystem.WriteAllText(saveFileDialog.FileName, txtFinal, True, Encoding.ASCII)
+                My.Computer.FileSystem.WriteAllText(saveFileDialog.FileName, txtFinal, False, Encoding.ASCII)
                 cantErr = lstLibroDiarioErrores.Count
                 ' {0:c} formats the total with the current culture's currency symbol and
                 ' separators.

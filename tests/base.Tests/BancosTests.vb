@@ -358,6 +358,13 @@ Public Class BancosTests
         Assert.Equal("002833" & Space(10) & "00000" & "2850590" & "4" & "000000940090111" & "27332221111".PadLeft(22) & duarte.Proceso.Factura.id.ToString.PadLeft(15) & Space(6) & "20270315080" & Centavos(21000, 13),
                      l(1).Substring(0, 111))
         Assert.Equal("3", l(2).Substring(28, 1))
+        ' Saved twice to the same name, the file holds the last run alone.
+        Dim archivo = Path.Combine(Carpeta(), "archivo.txt")
+        Using b As New Dialogos(archivo, archivo)
+            c.GenerarArchivoMacro(New Date(2027, 3, 15), errores, "1")
+            c.GenerarArchivoMacro(New Date(2027, 3, 15), errores, "1")
+        End Using
+        Assert.Equal(l, File.ReadAllLines(archivo, Text.Encoding.ASCII))
     End Sub
 
     ''' <summary>Galicia: header and trailer (350 wide) carry the same count and total; each detail the CUIT, CBU and invoice.</summary>

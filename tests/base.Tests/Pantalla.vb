@@ -66,7 +66,8 @@ Friend Class Dialogos
                     f.DialogResult = DialogResult.OK
                 Else
                     DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Flags).GetValue(dlg), ComboBox).Text = rutas.Dequeue
-                    DirectCast(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick()
+                    ' Clicked after this tick, so a prompt it raises (such as overwriting a file) is answered.
+                    f.BeginInvoke(New Action(AddressOf DirectCast(GetType(FileDialog).GetField("openSaveButton", Flags).GetValue(dlg), Button).PerformClick))
                 End If
                 Continue For
             End If
