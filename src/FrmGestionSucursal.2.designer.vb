@@ -1,4 +1,0 @@
-Partial Class FrmGestionSucursal
-    Inherits System.Windows.Forms.Form
-
-End Class
