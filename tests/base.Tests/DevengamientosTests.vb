@@ -3,7 +3,7 @@ Imports base
 
 ''' <summary>
 ''' Accruals (FrmDevengamientos), the Ecom deductions file (FrmProcesoEcom) and the digital
-''' account (ClsCuentaDigital), issue 12.
+''' account (ClsCuentaDigital).
 ''' </summary>
 Public Class DevengamientosTests
 

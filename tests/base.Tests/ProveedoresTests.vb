@@ -1,7 +1,7 @@
 Imports base
 
 ''' <summary>
-''' Suppliers and salespeople (issue 16): the supplier search and its hub, the salespeople search,
+''' Suppliers and salespeople: the supplier search and its hub, the salespeople search,
 ''' and the commission payout of FrmPagoComisiones.
 ''' </summary>
 Public Class ProveedoresTests

@@ -96,7 +96,7 @@ Friend Module PruebasStock
     End Function
 End Module
 
-''' <summary>Stock: inventory counts (issue 13), transfers, price import and labels (issue 14).</summary>
+''' <summary>Stock: inventory counts, transfers, price import and labels.</summary>
 Public Class StockTests
 
     ''' <summary>Units of each product in the deposit now (view stock_actual).</summary>

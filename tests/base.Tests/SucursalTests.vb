@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.Drawing
 Imports base
 
-''' <summary>Branch management (issue 15): the remitos tab marks a note delivered, voids it or deletes it.</summary>
+''' <summary>Branch management: the remitos tab marks a note delivered, voids it or deletes it.</summary>
 Public Class SucursalTests
 
     ''' <summary>The branch screen on its remitos tab, showing the notes the branch sent (to customers when aClientes) in the last days.</summary>
