@@ -170,8 +170,8 @@ Partial Public Class FrmGestionCliente
     End Sub
 
     Private Sub btnFacturaMay_Click(sender As Object, e As EventArgs) Handles btnFacturaMay.Click, btnFacturaPruebaMay.Click
-        Dim Prueba As Boolean = (sender Is btnFacturaMay)
-        Dim mf = ClsPermisos.loadMForm(New FrmFacturaExistencia("FACTURA", True, Prueba, Cls.Cliente, True, Nothing, "", False))
+        Dim Conciliado As Boolean = (sender Is btnFacturaMay)
+        Dim mf = ClsPermisos.loadMForm(New FrmFacturaExistencia("FACTURA", True, Conciliado, Cls.Cliente, True, Nothing, "", False))
         ' ShowDialog cannot show a form that is an MDI child, so the parent is cleared first.
         mf.MdiParent = Nothing
         If mf.ShowDialog = DialogResult.OK Then
