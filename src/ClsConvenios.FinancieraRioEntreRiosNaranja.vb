@@ -314,7 +314,7 @@ Partial Public Class ClsConvenios
     ''' Writes the card automatic-debit file: a header, one detail per entry that has a card
     ''' voucher, and a trailer with count and total.
     ''' </summary>
-    Public Sub ArchivoNarajna(ByVal fechaVencimiento As Date, ByRef cantErr As Integer, nroLote As String)
+    Public Sub ArchivoNaranja(ByVal fechaVencimiento As Date, ByRef cantErr As Integer, nroLote As String)
         Dim frmCarga As New Form
         Dim prgCarga As New ProgressBar
         Dim lblCarga As New Label

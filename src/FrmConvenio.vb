@@ -191,7 +191,7 @@ Public Class FrmConvenio
                                 pasoPorAlgunConvenio = True
                                 cbxFormaPago.Focus()
                             ElseIf idFormaPago = "11410029" Then
-                                Cls.ArchivoNarajna(dtpVencBanco.Value, CantidadErrores, nudLoteSec.Value)
+                                Cls.ArchivoNaranja(dtpVencBanco.Value, CantidadErrores, nudLoteSec.Value)
                                 cantidadlineasArchivo = Cls.lstLibroDiario.Count - Cls.lstLibroDiarioErrores.Count
                                 pasoPorAlgunConvenio = True
                                 cbxFormaPago.Focus()

@@ -389,7 +389,7 @@ Public Class BancosTests
         Deuda(c, "Romero").Proceso.Factura.lst_Pago.First.PagoCtaCte.comprobante = "5895620000001234"
         Deuda(c, "Gómez").Proceso.Factura.lst_Pago.First.PagoCtaCte.comprobante = "5895620000005678"
         Dim errores = 0
-        Dim l = Generar(Sub() c.ArchivoNarajna(New Date(2027, 3, 15), errores, "1"))
+        Dim l = Generar(Sub() c.ArchivoNaranja(New Date(2027, 3, 15), errores, "1"))
         Assert.Equal(2, errores)
         Assert.Equal(4, l.Length)
         Assert.All(l, Sub(x) Assert.Equal(115, x.Length))
