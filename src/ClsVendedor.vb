@@ -48,16 +48,16 @@ Public Class ClsVendedor
         End Set
     End Property
 
-    Private _PagoComsision As PagoComsision
-    Public Property PagoComsision() As PagoComsision
+    Private _PagoComision As PagoComision
+    Public Property PagoComision() As PagoComision
         Get
-            If _PagoComsision Is Nothing Then
-                _PagoComsision = New PagoComsision
+            If _PagoComision Is Nothing Then
+                _PagoComision = New PagoComision
             End If
-            Return _PagoComsision
+            Return _PagoComision
         End Get
-        Set(ByVal value As PagoComsision)
-            _PagoComsision = value
+        Set(ByVal value As PagoComision)
+            _PagoComision = value
         End Set
     End Property
 
@@ -87,28 +87,28 @@ Public Class ClsVendedor
         End Set
     End Property
 
-    Private _LstFormaPagoComision As List(Of PagoComsision)
-    Public Property LstFormaPagoComision() As List(Of PagoComsision)
+    Private _LstFormaPagoComision As List(Of PagoComision)
+    Public Property LstFormaPagoComision() As List(Of PagoComision)
         Get
             If _LstFormaPagoComision Is Nothing Then
-                _LstFormaPagoComision = New List(Of PagoComsision)
+                _LstFormaPagoComision = New List(Of PagoComision)
             End If
             Return _LstFormaPagoComision
         End Get
-        Set(ByVal value As List(Of PagoComsision))
+        Set(ByVal value As List(Of PagoComision))
             _LstFormaPagoComision = value
         End Set
     End Property
 
-    Private _LstComboPagoComision As List(Of PagoComsision)
-    Public Property LstComboPagoComision() As List(Of PagoComsision)
+    Private _LstComboPagoComision As List(Of PagoComision)
+    Public Property LstComboPagoComision() As List(Of PagoComision)
         Get
             If _LstComboPagoComision Is Nothing Then
-                _LstComboPagoComision = New List(Of PagoComsision)
+                _LstComboPagoComision = New List(Of PagoComision)
             End If
             Return _LstComboPagoComision
         End Get
-        Set(ByVal value As List(Of PagoComsision))
+        Set(ByVal value As List(Of PagoComision))
             _LstComboPagoComision = value
         End Set
     End Property
@@ -159,7 +159,7 @@ Public Class ClsVendedor
                                         NombreFormaPago = Group.First.p.NombreFormaPago & " (" & Group.First.p.PagoCtaCte.cuotas & " cuotas)",
                                         importe = Group.Sum(Function(x) (x.fl.cantidad * x.fl.precio) - x.fl.bonificacion),
                                         refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) (g.fl.cantidad * g.fl.precio) - g.fl.bonificacion).Sum
-                                    ).Select(Function(item) New PagoComsision With {
+                                    ).Select(Function(item) New PagoComision With {
                                         .ID = CStr(item.forma_pago_id),
                                         .totalFpago = item.importe,
                                         .totalRefinanciado = item.refinanciado,
@@ -179,7 +179,7 @@ Public Class ClsVendedor
                                         NombreFormaPago = Group.First.p.NombreFormaPago & " (" & Group.First.p.PagoCtaCte.cuotas & " cuotas)",
                                         importe = Group.Sum(Function(x) (x.fl.cantidad * x.fl.precio) - x.fl.bonificacion),
                                         refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) (g.fl.cantidad * g.fl.precio) - g.fl.bonificacion).Sum
-                                    ).Select(Function(item) New PagoComsision With {
+                                    ).Select(Function(item) New PagoComision With {
                                         .ID = CStr(item.forma_pago_id),
                                         .totalFpago = item.importe,
                                         .totalRefinanciado = item.refinanciado,
@@ -214,7 +214,7 @@ Public Class ClsVendedor
                                     Select producto_id = Group.First.Producto_stk.producto_id,
                                         nombreCombo = "(# " & Group.Sum(Function(x) x.cantidad) & ") " & Group.First.descripcion,
                                         importe = Group.Sum(Function(x) (x.cantidad * x.precio) - x.bonificacion)
-                                    ).Select(Function(item) New PagoComsision With {
+                                    ).Select(Function(item) New PagoComision With {
                                         .ID = CStr(item.producto_id),
                                         .totalFpago = item.importe,
                                         .totalRefinanciado = 0,

@@ -22,8 +22,8 @@ Public Class FrmPagoComisiones
         dgvGastos.AutoGenerateColumns = False
 
         ' Typed from the start: Mono's grid reads the columns' properties when it is bound.
-        bgsFormaPago.DataSource = GetType(PagoComsision)
-        bgsCombo.DataSource = GetType(PagoComsision)
+        bgsFormaPago.DataSource = GetType(PagoComision)
+        bgsCombo.DataSource = GetType(PagoComision)
         bgsGasto.DataSource = GetType(factura_linea)
         dgvVentasFormasPago.DataSource = bgsFormaPago
         dgvVentasCombo.DataSource = bgsCombo
@@ -288,19 +288,19 @@ Public Class FrmPagoComisiones
         Dim frm As New FrmIngresar("Indique el " & txt & " de la comisión.", "Comisión " & sender.CurrentRow.DataBoundItem.descripcion, 0, "D", Max, True, True)
         If frm.ShowDialog = DialogResult.OK Then
             'actualizo el valor en el objeto
-            Cls.PagoComsision = Nothing
+            Cls.PagoComision = Nothing
 
             If sender.name = dgvVentasFormasPago.Name Then
-                Cls.PagoComsision = bgsFormaPago(bgsFormaPago.Position)
+                Cls.PagoComision = bgsFormaPago(bgsFormaPago.Position)
             ElseIf sender.name = dgvVentasCombo.Name Then
-                Cls.PagoComsision = bgsCombo(bgsCombo.Position)
+                Cls.PagoComision = bgsCombo(bgsCombo.Position)
             End If
 
             If txt = "porcentaje" Then
-                Cls.PagoComsision.comisionPorcentaje = frm.Tag
-                Cls.PagoComsision.comisionImporte =
+                Cls.PagoComision.comisionPorcentaje = frm.Tag
+                Cls.PagoComision.comisionImporte =
                 calcularComision("I"c,
-                            Cls.PagoComsision.totalAComisionar,
+                            Cls.PagoComision.totalAComisionar,
                             CDec(frm.Tag))
             End If
 

@@ -137,7 +137,7 @@ Public Class ProveedoresTests
 
                 ' The cash row's rate is raised to 6% by double-click.
                 Dim grilla = Campo(Of DataGridView)(f, "dgvVentasFormasPago")
-                Dim fila = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) TryCast(r.DataBoundItem, PagoComsision)?.ID = "1")
+                Dim fila = grilla.Rows.Cast(Of DataGridViewRow).Single(Function(r) TryCast(r.DataBoundItem, PagoComision)?.ID = "1")
                 grilla.CurrentCell = fila.Cells(0)
                 Respondiendo(Sub() Llamar(f, "dgvVentasFormasPago_CellDoubleClick", grilla, New DataGridViewCellEventArgs(0, fila.Index)), Ingresar("6"))
                 Dim cls = Campo(Of ClsVendedor)(f, "Cls")

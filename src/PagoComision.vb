@@ -3,7 +3,7 @@
 ''' totals, commission percentage and amount, description and identifier. Each property only stores
 ''' and returns its value.
 ''' </summary>
-Public Class PagoComsision
+Public Class PagoComision
 
     Private _totalAComisionar As Decimal
     Private _totalFpago As Decimal
