@@ -6,13 +6,13 @@ Imports modVentas
 Imports MySql.Data.MySqlClient
 ''' <summary>
 ''' Sales invoice workflow built on modVentas.ClsFacturaVta. Writes go through the inherited getConn
-''' and gettrn. ImrimirFacturasActualizarPtoVenta is the only method here that begins, commits or
+''' and gettrn. ImprimirFacturasActualizarPtoVenta is the only method here that begins, commits or
 ''' rolls back a transaction itself.
 ''' </summary>
 Public Class ClsFacturaVta
     Inherits modVentas.ClsFacturaVta
     ''' <summary>
-    ''' Tasks created here link to ClsCom's current communication line. crearComunicionPreFactura is
+    ''' Tasks created here link to ClsCom's current communication line. crearComunicacionPreFactura is
     ''' what persists one on this instance.
     ''' </summary>
     Private ClsCom As New modComunicacion.ClsComunicacion(modEntities.ClsVariablesSesion.Instancia)
@@ -1256,7 +1256,7 @@ Public Class ClsFacturaVta
     ''' the pre-sale to it, and adds a follow-up task unless the client is wholesale or a line is a
     ''' course.
     ''' </summary>
-    Sub crearComunicionPreFactura()
+    Sub crearComunicacionPreFactura()
         If Prefactura.comunicacion_linea_id = 0 Then
 
             With ClsCom
@@ -1412,7 +1412,7 @@ Public Class ClsFacturaVta
     ''' values are logged. A failure rolls back that invoice and stops the loop; invoices before it
     ''' stay committed.
     ''' </summary>
-    Public Function ImrimirFacturasActualizarPtoVenta(ByVal grilla As DataGridView, ByVal NuevoPtoVta As pto_vta, ByVal unaSolaLinea As Boolean) As List(Of factura)
+    Public Function ImprimirFacturasActualizarPtoVenta(ByVal grilla As DataGridView, ByVal NuevoPtoVta As pto_vta, ByVal unaSolaLinea As Boolean) As List(Of factura)
         Dim LstF As New List(Of factura)
         Try
 

@@ -10,7 +10,7 @@ Public Class DlgMovimiento
     Dim ClsCriterio As New criterio_busqueda
     Dim bgsCriterios As New BindingSource
     Dim lstAgrupados As IList = New List(Of Object)
-    Sub New(MostrarCriterioDeposito As Boolean, MostrarCriterioSucursal As Boolean, MostrarCriteriMotivo As Boolean)
+    Sub New(MostrarCriterioDeposito As Boolean, MostrarCriterioSucursal As Boolean, MostrarCriterioMotivo As Boolean)
 
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
@@ -19,14 +19,14 @@ Public Class DlgMovimiento
         With ClsCriterio
             .MostrarDeposito = MostrarCriterioDeposito
             .MostrarSucursal = MostrarCriterioSucursal
-            .MostrarMotivo = MostrarCriteriMotivo
+            .MostrarMotivo = MostrarCriterioMotivo
         End With
     End Sub
     ''' <summary>
     ''' Binds the dialog to one product and warehouse. The three flags decide which criteria types
     ''' are offered.
     ''' </summary>
-    Sub New(Producto As producto, Deposito As deposito, MostrarCriterioDeposito As Boolean, MostrarCriterioSucursal As Boolean, MostrarCriteriMotivo As Boolean)
+    Sub New(Producto As producto, Deposito As deposito, MostrarCriterioDeposito As Boolean, MostrarCriterioSucursal As Boolean, MostrarCriterioMotivo As Boolean)
 
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
@@ -38,7 +38,7 @@ Public Class DlgMovimiento
         With ClsCriterio
             .MostrarDeposito = MostrarCriterioDeposito
             .MostrarSucursal = MostrarCriterioSucursal
-            .MostrarMotivo = MostrarCriteriMotivo
+            .MostrarMotivo = MostrarCriterioMotivo
         End With
     End Sub
     Private Sub DlgMovimiento_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -61,7 +61,7 @@ Public Class DlgMovimiento
             ' When both product and warehouse are known, a date-range criterion is added before
             ' the first search so it starts with one.
             Me.cbxCriterios.SelectedItem = "Desde - Hasta"
-            btnAddCrietrio_Click(Nothing, Nothing)
+            btnAddCriterio_Click(Nothing, Nothing)
         End If
         'Buscar
         btnBuscar_Click(Nothing, Nothing)
@@ -149,7 +149,7 @@ Public Class DlgMovimiento
     ''' the updated list, and finally the input controls are rebuilt for the new selection. Load
     ''' also calls this with Nothing arguments.
     ''' </summary>
-    Private Sub btnAddCrietrio_Click(sender As Object, e As EventArgs) Handles btnAddCriterio.Click
+    Private Sub btnAddCriterio_Click(sender As Object, e As EventArgs) Handles btnAddCriterio.Click
         'Agregar Criterio seleccionado a Lista de Criterios a buscar
         Me.ClsCriterio.AgregarCriterios(Me.gbxFiltros.Controls, Me.cbxCriterios)
         'Cargar Grilla de Criterios

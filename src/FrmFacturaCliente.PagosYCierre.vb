@@ -227,13 +227,13 @@ Partial Public Class FrmFacturaCliente
             bgsPagos.ResetBindings(False)
             ' Any difference left after the payment is added as an adjustment line.
             If CalcularDiferencia() <> 0 Then
-                AgregarDiferecia()
+                AgregarDiferencia()
             End If
             ActualizarLineas()
         End If
     End Sub
 
-    Private Sub AgregarDiferecia()
+    Private Sub AgregarDiferencia()
         Dim mResult As DialogResult
         mResult = MessageBox.Show("Existe una diferencia de " & CalcularDiferencia() & ". Se agregará en concepto de ajuste", "Atención", MessageBoxButtons.OK)
         If mResult = DialogResult.OK Then

@@ -239,7 +239,7 @@ Partial Public Class FrmFacturaCliente
                 bgsPagos.ResetBindings(False)
                 'FIX DE VUELTO valor='NO'
                 If CalcularDiferencia() <> Decimal.Zero And parametro.GetValor("ACEPTA MAS DE UNA FORMA DE PAGO", "NO", "Especifica si al momento de facturar al cliente se reciben mas de una forma de pago").ToUpper = "NO" Then
-                    AgregarDiferecia()
+                    AgregarDiferencia()
                 End If
                 ' Interest is recalculated after the new payment is in the list, so it includes
                 ' that payment.

@@ -203,7 +203,7 @@ Public Class FrmPrefacturaCliente
                     Throw New Exception(Cls.MensajeProductosNoEnStock())
                 End If
                 If generarComunicacion() Then
-                    Cls.crearComunicionPreFactura()
+                    Cls.crearComunicacionPreFactura()
                 End If
                 Cls.gettrn.Commit()
                 ' OK is set only after the commit, so callers can tell a saved pro-forma from a
