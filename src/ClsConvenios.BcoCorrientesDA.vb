@@ -47,7 +47,6 @@ Partial Public Class ClsConvenios
                     Dim importeDiv As Decimal = parametro.GetValor("IMPORTE CUOTA DIVIDIDO", "100", "Importe de la cuota cuando voy a dividir")
                     Dim mesesCobro As Integer = parametro.GetValor("MESES ULTIMO COBRO", "3", "Cantidad de meses que miro para calcular si debo dividir la cuota")
 
-                    formu = New Form
                     Dim pgBar As New ProgressBar
                     Dim lblAvance As New Label
 

@@ -39,7 +39,6 @@ Partial Public Class ClsConvenios
                         cantArchivos = Math.Ceiling(importeTotal / CDbl(limArchBcoCtes))
                     End If
 
-                    fProgreso = New Form
                     Dim pbProgreso As New ProgressBar
                     Dim lblProgreso As New Label
                     fProgreso = FormularioProgreso(pbProgreso, lblProgreso)

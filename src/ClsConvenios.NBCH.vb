@@ -56,7 +56,6 @@ Partial Public Class ClsConvenios
 
                     End If
 
-                    FormularioProgreso = New Form
                     Dim BarraProgreso As New ProgressBar
                     Dim labelProcesando As New Label
                     FormularioProgreso = FuncUtiles.FormularioProgreso(BarraProgreso, labelProcesando)

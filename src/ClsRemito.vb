@@ -410,10 +410,10 @@ Public Class ClsRemito
 
                 Dim precioSinIvaCalculado As Decimal = linea.Producto_Stk.precio
                 Dim precioConIvaCalculado As Decimal = linea.Producto_Stk.vPrecioActualizado
-                Dim precioCosto As Decimal = CType(linea.Producto_Stk.costo, Decimal)
+                Dim precioCosto As Decimal = linea.Producto_Stk.costo
 
                 ' HASTA AHORA NO ENTIENDO PARA QUE GUARDA EL PORCENTAJE DE UTILIDAD. HAY COSTO BRUTO Y FINAL Y EL PORCENTAJE QUE MODIFICA EL PRECIO
-                Dim porcentajeUtilidad As Decimal = If(precioCosto = 0D, 0D, 100 * (precioSinIvaCalculado / CType(precioCosto, Decimal) - 1))
+                Dim porcentajeUtilidad As Decimal = If(precioCosto = 0D, 0D, 100 * (precioSinIvaCalculado / precioCosto - 1))
 
 
                 ' Every stock unit of the product listed by FillListToActualizarPrecio gets the

@@ -87,7 +87,7 @@ Partial Public Class FrmGestionCliente
     End Sub
     Private Sub ReImprimirReciboToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReImprimirReciboToolStripMenuItem.Click
         If dgvRecibos.CurrentRow Is Nothing Then Exit Sub
-        Dim frm As New FrmConsultaReports : frm = New FrmConsultaReports
+        Dim frm As New FrmConsultaReports
         Dim Report As New rptReciboDetallado(ClsVariablesSesion.Instancia)
         Report.CargarDatos(CType(dgvRecibos.CurrentRow.DataBoundItem, recibo), False)
         With frm
