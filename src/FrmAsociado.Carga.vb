@@ -21,8 +21,7 @@ Partial Public Class FrmAsociado
     Private tipoCarDocumentoCli As String = "DOCUMENTO CLIENTE"
     Private _tienePermisoVendedor As Boolean = False
     ''' <summary>
-    ''' Set by each constructor from the session instance current at that moment; the second
-    ''' constructor sets it after assigning its session.
+    ''' Set on load from the form's session (the one the second constructor assigns).
     ''' </summary>
     Private esParaguay As Boolean
     Private webcam As New modEntidad.WebCam
@@ -36,7 +35,6 @@ Partial Public Class FrmAsociado
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         Cls.Cliente.EstadoFila = "N"c
         Me.txtDocumento.Text = Dni
-        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
 
     End Sub
     ''' <summary>
@@ -55,7 +53,6 @@ Partial Public Class FrmAsociado
         Cls.Cliente.EstadoFila = "U"c
         Me.cbxSucursal.Enabled = False
         ClsVariablesSesion.Instancia = varSes
-        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
     Sub New(ByVal Cli As cliente)
 
@@ -67,7 +64,6 @@ Partial Public Class FrmAsociado
         Cls.Cliente.entidad_id = Cli.entidad_id
         Cls.Cliente.EstadoFila = "U"c
         Me.cbxSucursal.Enabled = False
-        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
 
     Sub New(ByVal ent As entidad)
@@ -77,13 +73,13 @@ Partial Public Class FrmAsociado
 
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         Cls.cargarEntidadEnCliente(ent)
-        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
     End Sub
 
 
     Private Sub FrmAsociado_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim cart As String
         modEstilos.ClsEstilo.AplicarEstilo(Me, ClsVariablesSesion.Instancia)
+        esParaguay = ClsVariablesSesion.Instancia.Empresa.getAdicional("nombre_campo_cuit") = "RUC"
 
         Me.txtDocumento.MaxLength = CInt(ClsEnumerados.Instancia.getPrecisionColumn("entidad", "nro_documento"))
         Me.txtApellido.MaxLength = CInt(ClsEnumerados.Instancia.getLengthColumn("entidad", "apellido"))
