@@ -474,14 +474,13 @@ Partial Public Class ClsConvenios
                     .columnaNombre = "external_id"
                     .columnaOrden = 3
                     .filaOrden = i
-                    ' external_id and tax_id both carry the invoice id.
                     .valor = asiento.Proceso.Factura.id
                     filas.Add(fila.Clone)
 
                     .columnaNombre = "tax_id"
                     .columnaOrden = 4
                     .filaOrden = i
-                    .valor = asiento.Proceso.Factura.id
+                    .valor = asiento.Entidad.cuitOdni.Replace("-", "").Replace(".", "")
                     filas.Add(fila.Clone)
 
                     .columnaNombre = "address_line_1"

@@ -111,9 +111,9 @@ Public Class ClsCuentaDigital
     End Sub
 
     ''' <summary>
-    ''' The three lines balance: the gross amount is credited once and debited as the commission
-    ''' plus the gross minus the commission. With gross 1000 and commission 50, the credit is 1000
-    ''' and the debits are 50 and 950.
+    ''' The three lines balance: the gross amount is credited once and debited as the gross minus
+    ''' the commission (receivable) plus the commission. With gross 1000 and commission 50, the
+    ''' credit is 1000 and the debits are 950 and 50.
     ''' </summary>
     Private Sub PagoDigitalContable(pd As pago_digital, P As proceso)
         Dim lb As New libro_diario
@@ -136,7 +136,7 @@ Public Class ClsCuentaDigital
         'por el neto que se va a recibir
         lb = New libro_diario With {
                .cuenta_id = pd.Cuenta_digital.Cuenta.acobrar,
-               .debe = pd.importe_comision,
+               .debe = pd.importe_bruto - pd.importe_comision,
                .haber = 0,
                .proceso_id = P.id,
                .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id,
@@ -150,7 +150,7 @@ Public Class ClsCuentaDigital
         'por la comision
         lb = New libro_diario With {
                .cuenta_id = pd.Cuenta_digital.cuenta_id,
-               .debe = pd.importe_bruto - pd.importe_comision,
+               .debe = pd.importe_comision,
                .haber = 0, 
                .proceso_id = P.id,
                .sucursal_id = ClsVariablesSesion.Instancia.Sucursal.id,

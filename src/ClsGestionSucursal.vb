@@ -357,8 +357,8 @@ Public Class ClsGestionSucursal
     End Sub
 
     Public Sub CargarListaPedidos(Recibidos As Boolean, desde As Date, hasta As Date, SucursalId As Integer)
-        ' The same SucursalId is passed for both branch arguments.
-        lstPedido = modEntities.pedido.FillListByFiltrer(desde, hasta, SucursalId, SucursalId)
+        ' Received orders are those whose destination is the branch; sent ones, its origin.
+        lstPedido = modEntities.pedido.FillListByFiltrer(desde, hasta, IIf(Recibidos, 0, SucursalId), IIf(Recibidos, SucursalId, 0))
     End Sub
 
     Public Sub CambiarEstado(P As pedido, estado As String)

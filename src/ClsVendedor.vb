@@ -116,8 +116,9 @@ Public Class ClsVendedor
     ''' <summary>
     ''' Fills LstFormaPagoComision and LstComboPagoComision for the seller's invoices between desde
     ''' and hasta. Amounts are quantity times price minus bonificacion, and refinancing is excluded
-    ''' from the base. Example: a group with 50000 invoiced, of which 10000 is refinanced,
-    ''' commissions 40000; at a rate of 5 that gives 2000.
+    ''' from the base. An invoice paid in parts counts its lines in each payment's group by that
+    ''' payment's share of what was paid. Example: a group with 50000 invoiced, of which 10000 is
+    ''' refinanced, commissions 40000; at a rate of 5 that gives 2000.
     ''' </summary>
     Public Sub CargarListasPagoComision(desde As Date, hasta As Date, Vendedor As modEntities.entidad, periodo As String)
         Dim VarPeriodo As String = periodo
@@ -153,12 +154,14 @@ Public Class ClsVendedor
                                     Join p In lstPago On f.id Equals p.factura_id
                                     Join fl In lstFacturaLineaVendedor On f.id Equals fl.factura_id
                                     Where Not fl.Producto_stk.v_EsCombo
+                                    Let pagado = lstPago.Where(Function(q) q.factura_id = f.id).Sum(Function(q) q.importe)
+                                    Let parte = If(pagado = 0, 0D, p.importe / pagado)
                                     Group By p.forma_pago_id, p.PagoCtaCte.cuotas Into Group
                                     Select forma_pago_id = Group.First.p.forma_pago_id,
                                         cantidadCuotas = Group.First.p.PagoCtaCte.cuotas,
                                         NombreFormaPago = Group.First.p.NombreFormaPago & " (" & Group.First.p.PagoCtaCte.cuotas & " cuotas)",
-                                        importe = Group.Sum(Function(x) (x.fl.cantidad * x.fl.precio) - x.fl.bonificacion),
-                                        refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) (g.fl.cantidad * g.fl.precio) - g.fl.bonificacion).Sum
+                                        importe = Group.Sum(Function(x) x.parte * ((x.fl.cantidad * x.fl.precio) - x.fl.bonificacion)),
+                                        refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) g.parte * ((g.fl.cantidad * g.fl.precio) - g.fl.bonificacion)).Sum
                                     ).Select(Function(item) New PagoComision With {
                                         .ID = CStr(item.forma_pago_id),
                                         .totalFpago = item.importe,
@@ -174,11 +177,13 @@ Public Class ClsVendedor
             LstFormaPagoComision = (From f In lstFacturaVendedor
                                     Join p In lstPago On f.id Equals p.factura_id
                                     Join fl In lstFacturaLineaVendedor On f.id Equals fl.factura_id
+                                    Let pagado = lstPago.Where(Function(q) q.factura_id = f.id).Sum(Function(q) q.importe)
+                                    Let parte = If(pagado = 0, 0D, p.importe / pagado)
                                     Group By p.forma_pago_id, p.PagoCtaCte.cuotas Into Group
                                     Select forma_pago_id = Group.First.p.forma_pago_id,
                                         NombreFormaPago = Group.First.p.NombreFormaPago & " (" & Group.First.p.PagoCtaCte.cuotas & " cuotas)",
-                                        importe = Group.Sum(Function(x) (x.fl.cantidad * x.fl.precio) - x.fl.bonificacion),
-                                        refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) (g.fl.cantidad * g.fl.precio) - g.fl.bonificacion).Sum
+                                        importe = Group.Sum(Function(x) x.parte * ((x.fl.cantidad * x.fl.precio) - x.fl.bonificacion)),
+                                        refinanciado = Group.Where(Function(g) g.fl.Servicio.tipo = "REFINANCIACION").Select(Function(g) g.parte * ((g.fl.cantidad * g.fl.precio) - g.fl.bonificacion)).Sum
                                     ).Select(Function(item) New PagoComision With {
                                         .ID = CStr(item.forma_pago_id),
                                         .totalFpago = item.importe,

@@ -426,8 +426,8 @@ Partial Public Class FrmAsociado
     End Sub
 
     Public Sub calcularImc()
-        ' Both values must be numeric, and a height typed as "0" is excluded before getIMC.
-        If IsNumeric(txtPeso.Text) AndAlso IsNumeric(txtEstatura.Text) AndAlso txtEstatura.Text <> "0" Then
+        ' Both values must be numeric, and a height of zero, however typed, is excluded before getIMC.
+        If IsNumeric(txtPeso.Text) AndAlso IsNumeric(txtEstatura.Text) AndAlso CDec(txtEstatura.Text) <> 0 Then
             ' Writing txtImc raises txtImc_TextChanged, which refreshes the nutritional diagnosis.
             txtImc.Text = CType(cliente_nutricional.getIMC(txtPeso.Text, txtEstatura.Text), String)
         Else

@@ -113,7 +113,7 @@ Class ClsProcesoEcom : Inherits ClsMain
                         .clave_pres = ""
                         .nombre = str.Substring(234, 30)
                         .tipo_doc = 0
-                        .documento = CUInt(str.Substring(82, 11))
+                        .documento = CULng(str.Substring(82, 11))
                         ' The bank file has no social fee, so only importe_servicio is deducted
                         ' for these lines.
                         .cuota_soc = 0
@@ -233,7 +233,7 @@ Class ArchivoEcom
     Property clave_pres As String = ""
     Property nombre As String = ""
     Property tipo_doc As Integer = 0
-    Property documento As UInteger = 0
+    Property documento As ULong = 0
     Property cuota_soc As Decimal = 0.00
     Property signo As Integer = 0
     Property importe_servicio As Decimal = 0.00

@@ -1,8 +1,8 @@
 Namespace Global.modEntities
     ''' <summary>
     ''' A digital collection account (a payment platform account) of an entity: payments received
-    ''' through it go to its account (cuenta_id); its Cuenta's acobrar account holds the
-    ''' platform's commission.
+    ''' through it leave the net to be received on its Cuenta's acobrar account and the platform's
+    ''' commission on its account (cuenta_id).
     ''' </summary>
     Public Class cuenta_digital
         Inherits EntidadBase

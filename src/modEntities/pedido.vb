@@ -16,9 +16,9 @@ Namespace Global.modEntities
             Update(conn, Nothing)
         End Sub
 
-        ''' <summary>The orders between two dates (by day) that a branch made or received (0 = any).</summary>
+        ''' <summary>The orders between two dates (by day) from one branch to another (0 = any).</summary>
         Public Shared Function FillListByFiltrer(ByVal desde As Date, ByVal hasta As Date, ByVal sucursal_origen_id As Integer, ByVal sucursal_destino_id As Integer) As List(Of pedido)
-            Return ListaSQL(Of pedido)(Nothing, "SELECT * FROM pedido WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND (@p2=0 OR sucursal_origen_id=@p2 OR sucursal_destino_id=@p3) ORDER BY fechahora",
+            Return ListaSQL(Of pedido)(Nothing, "SELECT * FROM pedido WHERE DATE(fechahora)>=@p0 AND DATE(fechahora)<=@p1 AND (@p2=0 OR sucursal_origen_id=@p2) AND (@p3=0 OR sucursal_destino_id=@p3) ORDER BY fechahora",
                                        desde.Date, hasta.Date, sucursal_origen_id, sucursal_destino_id)
         End Function
     End Class

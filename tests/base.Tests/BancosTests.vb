@@ -456,7 +456,7 @@ Public Class BancosTests
         Dim comafi = Generar(Sub() c.GenerarArchivoComafi(New Date(2027, 3, 15), errores, "1"))
         Assert.Equal("first_name;last_name;email;external_id;tax_id;address_line_1;country;city;state;zip_code;phone", comafi(0))
         Assert.Equal(5, comafi.Length)
-        Assert.StartsWith("Romero;Ana Beatriz;;" & romero.Proceso.Factura.id & ";" & romero.Proceso.Factura.id & ";Av. Alberdi 401;ARG;Resistencia;Chaco;3500;", comafi(1))
+        Assert.StartsWith("Romero;Ana Beatriz;;" & romero.Proceso.Factura.id & ";27301112225;Av. Alberdi 401;ARG;Resistencia;Chaco;3500;", comafi(1))
     End Sub
 #End Region
 

@@ -155,6 +155,11 @@ Public Class ClientesTests
             Assert.Equal("Debe ingresar el Nombre", ep.GetError(nom))
             nom.Text = "ELENA"
 
+            ' A height of zero typed with decimals gives no index.
+            Campo(Of TextBox)(f, "txtPeso").Text = "70"
+            Campo(Of TextBox)(f, "txtEstatura").Text = "0,00"
+            Assert.Equal("", Campo(Of TextBox)(f, "txtImc").Text)
+
             ' The locality follows the province, and one must be chosen.
             Dim prov = Campo(Of ComboBox)(f, "cbxProvincia"), loc = Campo(Of ComboBox)(f, "cbxLocalidad")
             prov.SelectedValue = 2

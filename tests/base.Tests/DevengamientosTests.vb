@@ -118,9 +118,9 @@ Public Class DevengamientosTests
         ' (Not on a bank agreement's account: those debts come from sales, which the debit files read.)
         Deuda(socio, 11410005, 1000D, ClsMain.FechaHoy.AddDays(-20), "T-ECOM-1")
         Deuda(socio, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-4")
-        Dim otro = NuevoSocio(41000004)
+        Dim otro = NuevoSocio(20410000049)
         Deuda(otro, 11410004, 1000D, ClsMain.FechaHoy.AddDays(-5), "T-ECOM-O")
-        Using f = Importar(LineaBcoCtes(41000002, "PRUEBA SOCIO", 1500D), LineaBcoCtes(41000004, "PRUEBA OTRO", 100D),
+        Using f = Importar(LineaBcoCtes(41000002, "PRUEBA SOCIO", 1500D), LineaBcoCtes(20410000049, "PRUEBA OTRO", 100D),
                            LineaBcoCtes(99999991, "DESCONOCIDO", 50D))
             Dim grilla = Campo(Of DataGridView)(f, "dgvDescEcom")
             Assert.Equal(3, grilla.Rows.Count)
@@ -184,7 +184,7 @@ Public Class DevengamientosTests
         Dim p = UltimoProceso("PAGO DIGITAL")
         Dim lineas = EntidadBase.ListaSQL(Of libro_diario)(Nothing, "SELECT * FROM libro_diario WHERE proceso_id=@p0 ORDER BY id", p)
         Assert.Equal({11110001, 11430301, 11120001}, lineas.Select(Function(l) l.cuenta_id).ToArray)
-        Assert.Equal({0D, 50D, 950D}, lineas.Select(Function(l) l.debe).ToArray)
+        Assert.Equal({0D, 950D, 50D}, lineas.Select(Function(l) l.debe).ToArray)
         Assert.Equal(1000D, lineas(0).haber)
         Assert.All(lineas, Sub(l) Assert.Equal("CUPON-77", l.comprobante))
 

@@ -116,6 +116,15 @@ Public Class ProveedoresTests
         Assert.False(ClsVendedor.InfoParaMostrar.PasoCorte)
         Dim bajo = cls.LstFormaPagoComision.Single
         Assert.Equal({10D, 400D}, {bajo.comisionPorcentaje, bajo.comisionImporte})
+
+        ' A sale of 20000 paid 12000 in cash and 8000 on account counts each part once.
+        Dim partida = semana.AddDays(-28)
+        Venta(partida, 1, 20000D)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "UPDATE pago SET importe=12000 WHERE id=LAST_INSERT_ID()")
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO pago (factura_id, recibo_id, proceso_id, forma_pago_id, importe, anulado, vuelto, fechahora) " &
+                                "SELECT factura_id, 0, 0, 2, 8000, 0, 0, fechahora FROM pago WHERE id=LAST_INSERT_ID()")
+        cls.CargarListasPagoComision(partida, partida.AddDays(6), vendedor, "SEMANAL")
+        Assert.Equal({12000D, 8000D}, cls.LstFormaPagoComision.OrderBy(Function(c) c.ID).Select(Function(c) c.totalFpago))
     End Sub
 
     <Fact>

@@ -112,4 +112,16 @@ Public Class SucursalTests
         Assert.Equal(1, CInt(Escalar("SELECT deposito_id FROM stock_actual WHERE producto_stk_id=@p0", unidad.id)))
         Assert.True(CBool(Escalar("SELECT anulado FROM remito WHERE id=@p0", r.id)))
     End Sub
+
+    <Fact>
+    Public Sub LosPedidosRecibidosLleganALaSucursalYLosEnviadosSalenDeElla()
+        Sesion.Abrir()
+        Dim dia = ClsMain.FechaHoy.AddDays(-300)
+        EntidadBase.EjecutarSQL(Nothing, Nothing, "INSERT INTO pedido (fechahora, sucursal_origen_id, sucursal_destino_id, estado) VALUES (@p0, 1, 2, 'PENDIENTE'), (@p0, 2, 1, 'PENDIENTE')", dia)
+        Dim cls As New ClsGestionSucursal
+        cls.CargarListaPedidos(True, dia, dia, 1)
+        Assert.Equal({2}, cls.lstPedido.Select(Function(p) p.sucursal_origen_id))
+        cls.CargarListaPedidos(False, dia, dia, 1)
+        Assert.Equal({2}, cls.lstPedido.Select(Function(p) p.sucursal_destino_id))
+    End Sub
 End Class
