@@ -146,6 +146,9 @@ Public Class ClsVendedor
             comisionAcumulada = 10
         End If
 
+        ' What was paid on each invoice, for each payment's share of its lines.
+        Dim pagado = lstPago.GroupBy(Function(q) q.factura_id).ToDictionary(Function(g) g.Key, Function(g) g.Sum(Function(q) q.importe))
+
         If VarPeriodo.ToUpper = "SEMANAL" Then
             ' In the weekly case, combo lines are left out here because they are commissioned per
             ' product in LstComboPagoComision. Groups key on payment method and instalment count,
@@ -154,8 +157,7 @@ Public Class ClsVendedor
                                     Join p In lstPago On f.id Equals p.factura_id
                                     Join fl In lstFacturaLineaVendedor On f.id Equals fl.factura_id
                                     Where Not fl.Producto_stk.v_EsCombo
-                                    Let pagado = lstPago.Where(Function(q) q.factura_id = f.id).Sum(Function(q) q.importe)
-                                    Let parte = If(pagado = 0, 0D, p.importe / pagado)
+                                    Let parte = If(pagado(f.id) = 0, 0D, p.importe / pagado(f.id))
                                     Group By p.forma_pago_id, p.PagoCtaCte.cuotas Into Group
                                     Select forma_pago_id = Group.First.p.forma_pago_id,
                                         cantidadCuotas = Group.First.p.PagoCtaCte.cuotas,
@@ -177,8 +179,7 @@ Public Class ClsVendedor
             LstFormaPagoComision = (From f In lstFacturaVendedor
                                     Join p In lstPago On f.id Equals p.factura_id
                                     Join fl In lstFacturaLineaVendedor On f.id Equals fl.factura_id
-                                    Let pagado = lstPago.Where(Function(q) q.factura_id = f.id).Sum(Function(q) q.importe)
-                                    Let parte = If(pagado = 0, 0D, p.importe / pagado)
+                                    Let parte = If(pagado(f.id) = 0, 0D, p.importe / pagado(f.id))
                                     Group By p.forma_pago_id, p.PagoCtaCte.cuotas Into Group
                                     Select forma_pago_id = Group.First.p.forma_pago_id,
                                         NombreFormaPago = Group.First.p.NombreFormaPago & " (" & Group.First.p.PagoCtaCte.cuotas & " cuotas)",
